@@ -1,0 +1,59 @@
+Partial Class NewPOS
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnlFooter As System.Windows.Forms.Panel
+    Friend WithEvents lblExit As System.Windows.Forms.Label
+    Friend WithEvents pnlTop As System.Windows.Forms.Panel
+    Friend WithEvents picLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlSpacer2 As System.Windows.Forms.Panel
+    Friend WithEvents pnlItemGroup As System.Windows.Forms.Panel
+    Friend WithEvents pnlSpacer1 As System.Windows.Forms.Panel
+    Friend WithEvents lblIGNUp As System.Windows.Forms.Label
+    Friend WithEvents lblIGNDown As System.Windows.Forms.Label
+    Friend WithEvents lblFavoriteItems As System.Windows.Forms.Label
+    Friend WithEvents pnlSpacer5 As System.Windows.Forms.Panel
+    Friend WithEvents lblLayoutView As System.Windows.Forms.Label
+    Friend WithEvents lblSalePointPageUp As System.Windows.Forms.Label
+    Friend WithEvents lblSalePointPageDown As System.Windows.Forms.Label
+    Friend WithEvents pnlSpacer4 As System.Windows.Forms.Panel
+    Friend WithEvents pnlCanvas As System.Windows.Forms.Panel
+    Friend WithEvents pnlInvoiceHeader As System.Windows.Forms.Panel
+    Friend WithEvents pnlSpacer6 As System.Windows.Forms.Panel
+    Friend WithEvents pnlInvoice As System.Windows.Forms.Panel
+    Friend WithEvents pnlItemMenu As System.Windows.Forms.Panel
+    Friend WithEvents pnlSpacer3 As System.Windows.Forms.Panel
+    Friend WithEvents lblSelectedSalePoint As System.Windows.Forms.Label
+    Friend WithEvents lblNetPay As System.Windows.Forms.Label
+    Friend WithEvents lblPay As System.Windows.Forms.Label
+    Friend WithEvents lblPrint As System.Windows.Forms.Label
+    Friend WithEvents lblOrderTicket As System.Windows.Forms.Label
+    Friend WithEvents lblSelectedSection As System.Windows.Forms.Label
+    Friend WithEvents pnlNavigate As System.Windows.Forms.Panel
+    Friend WithEvents lblNavigateNext As System.Windows.Forms.Label
+    Friend WithEvents lblNavigateUp As System.Windows.Forms.Label
+    Friend WithEvents lblNavigatePrevious As System.Windows.Forms.Label
+    Friend WithEvents lblCheckInDateTime As System.Windows.Forms.Label
+    Friend WithEvents lblIncreaseQuantity As System.Windows.Forms.Label
+    Friend WithEvents lblMenuItemQuantity As System.Windows.Forms.Label
+    Friend WithEvents lblDecreaseQuantity As System.Windows.Forms.Label
+    Friend WithEvents ttPOS As System.Windows.Forms.ToolTip
+    Friend WithEvents lblAddSalePoint As System.Windows.Forms.Label
+    Friend WithEvents lblDeleteOrderTicket As System.Windows.Forms.Label
+    Friend WithEvents lblPriceList As System.Windows.Forms.Label
+    Friend WithEvents pnlAmount As System.Windows.Forms.Panel
+    Friend WithEvents pnlSalePoint As System.Windows.Forms.Panel
+    Friend WithEvents dgvInvoiceDetails As System.Windows.Forms.DataGridView
+    Friend WithEvents lblItemQuantity As System.Windows.Forms.Label
+    Friend WithEvents lblItemPrice As System.Windows.Forms.Label
+    Friend WithEvents lblParticulars As System.Windows.Forms.Label
+    Friend WithEvents colFullItemName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colItemPrice As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colItemQuantity As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colInvoiceAutoID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colItemAmount As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colOTStatusID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colOTStatusColor As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents lblSetting As System.Windows.Forms.Label
+    Friend WithEvents lblItemManegment As System.Windows.Forms.Label
+
+End Class

@@ -85,6 +85,19 @@ Public Module AppEnums
         SELF_CONSUMABLES
     End Enum
 
+    ''' <summary>
+    ''' The ITEM_TYPE values that the item views sell: Items20 keeps the POS item and the grouped
+    ''' sets, POS2Items20 the selling, raw material and kitchen consumable items.
+    ''' </summary>
+    Public Enum ItemType
+        POS_ITEM = ITEM_TYPE.AVAILABLE_FOR_SALE_INHOUSE
+        UNIT_GROUPED_SET = ITEM_TYPE.AVAILABLE_FOR_SALE_TRADING
+        VALUE_GROUPED_SET = ITEM_TYPE.AVAILABLE_FOR_SALE_SERVICE
+    End Enum
+    Public Const SellingItemTypeID As Integer = ITEM_TYPE.AVAILABLE_FOR_SALE_INHOUSE
+    Public Const RawMaterialItemTypeID As Integer = ITEM_TYPE.RAW_MATERIAL_INGREDIENT
+    Public Const KitchenConsumableItemTypeID As Integer = ITEM_TYPE.SELF_CONSUMABLES
+
     Public Enum STN_TYPE
         STN_DEFAULT
         STN_DEFAULT_RETURN

@@ -71,7 +71,7 @@ Public Class CheckOut
                                     " FROM tblSettlement30 WHERE IsSettled=0" & _
                                     " AND UserAutoID='" & CurrentUser.UserInfoAutoID & "' AND IsDeleted=0"
 
-            Dim CurrentData As OleDb.OleDbDataReader = DB.LoadDataReader(SQLiST)
+            Dim CurrentData As Common.DbDataReader = DB.LoadDataReader(SQLiST)
             Dim InvoiceCount As Int32 = 0
             Dim AmountValue As Double = 0
             ' If no row comes back, both values stay 0.
@@ -91,7 +91,7 @@ Public Class CheckOut
         Try
 
             Dim OpenInvoice As Int32 = 0
-            Dim SQLiST As String = "SELECT COUNT('DISTINCT GroupAutoID') AS InviceCount FROM tblInvoice30" & _
+            Dim SQLiST As String = "SELECT COUNT(DISTINCT GroupAutoID) AS InviceCount FROM tblInvoice30" & _
                                                 " WHERE IsDeleted=0 AND UserAutoID='" & CurrentUser.UserInfoAutoID & "' AND InvoiceStatusID IN (0,2) "
 
             Dim tblTable As DataTable = DB.ExecuteQuery(SQLiST)

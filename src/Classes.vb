@@ -40,12 +40,12 @@ Public Class InvoiceNumbePolicy
             Dim MyDT As New DataTable
 
             Select Case _InvoiceStrategies
-                Case AppEnums.InvoiceStrategies.BASED_ON_GROUP
+                Case AppEnums.InvoiceStrategies.GROUPWISE
                     'use group series
                     MyDT = objBuffer.GetInvoiceGroups
                     MyDR = MyDT.Select("InvoiceGroupID=" & InvoiceGroupID & "")
 
-                Case AppEnums.InvoiceStrategies.BASED_ON_SECTION
+                Case AppEnums.InvoiceStrategies.SECTIONWISE
                     'use section  series
                     MyDT = objBuffer.GetSections
                     ' Single quotes are doubled so a quote inside SectionAutoID cannot end the
@@ -104,20 +104,20 @@ Public Class InvoiceNumbePolicy
 
             ' MyTableName, MyCondition and varMyDate are placeholders filled in by the steps
             ' below. Invoices stored with number '0' or blank are never counted.
-            _MySql = "SELECT COUNT('DISTINCT GroupAutoID') AS InvoiceStartNumber FROM MyTableName WHERE IsDeleted=0 AND InvoiceNumber<>'0' AND InvoiceNumber IS NOT NULL AND InvoiceNumber<>'' MyCondition"
+            _MySql = "SELECT COUNT(DISTINCT GroupAutoID) AS InvoiceStartNumber FROM MyTableName WHERE IsDeleted=0 AND InvoiceNumber<>'0' AND InvoiceNumber IS NOT NULL AND InvoiceNumber<>'' MyCondition"
 
 
             ' Any other strategy has already returned "0" above, so both placeholders are
             ' always replaced by this point.
             Select Case _InvoiceStrategies
-                Case AppEnums.InvoiceStrategies.BASED_ON_GROUP
+                Case AppEnums.InvoiceStrategies.GROUPWISE
                     'use group series
 
                     _MySql = _MySql.Replace("MyTableName", "tblSettlement30")
                     ' InvoiceGroupID is numeric, so it is added without quotes.
                     _MySql = _MySql.Replace("MyCondition", "AND InvoiceGroupID=" & InvoiceGroupID & "")
 
-                Case AppEnums.InvoiceStrategies.BASED_ON_SECTION
+                Case AppEnums.InvoiceStrategies.SECTIONWISE
                     'use section  series
                     _MySql = _MySql.Replace("MyTableName", "tblInvoice30")
                     _MySql = _MySql.Replace("MyCondition", "AND SectionAutoID='" & Replace(SectionAutoID, "'", "''") & "'")
@@ -126,22 +126,22 @@ Public Class InvoiceNumbePolicy
             ' Each reset rule limits which invoices are counted, so the series restarts when a
             ' new window begins.
             Select Case _InvoiceResetPolicy
-                Case AppEnums.INVOICE_RESET_POLICY.BASED_ON_INVOICE_START_DATE
+                Case AppEnums.INVOICE_RESET_POLICY.AS_ON_PERTICULAR_DATE
                     _MySql = _MySql & " AND varMyDate>='" & Format(_InvoiceStartDate, "dd MMM yyyy") & "'"
 
-                Case AppEnums.INVOICE_RESET_POLICY.DailyBasis
+                Case AppEnums.INVOICE_RESET_POLICY.DAILY
                     Dim MyDate As Date = MyDateTime
                     ' Comparing the formatted day text on both sides ignores the time of day,
                     ' so every invoice from the same calendar day is counted.
                     _MySql = _MySql & " AND FORMAT(varMyDate,'dd MMM yyyy')='" & Format(MyDate, "dd MMM yyyy") & "'"
 
-                Case AppEnums.INVOICE_RESET_POLICY.MONTHLY_BASIS
+                Case AppEnums.INVOICE_RESET_POLICY.MONTHLY
                     ' For a date on the 15th, the window runs from the 1st of that month to
                     ' the 15th at 23:59:59.
                     Dim MonthStartDate As Date = Format(New Date(MyDateTime.Year, MyDateTime.Month, 1), "dd MMM yyyy")
                     _MySql = _MySql & " AND varMyDate BETWEEN '" & Format(MonthStartDate, "dd MMM yyyy") & "' AND '" & Format(MyDateTime, "dd MMM yyyy") & " 23:59:59'"
 
-                Case AppEnums.INVOICE_RESET_POLICY.YEARLY_BASIS
+                Case AppEnums.INVOICE_RESET_POLICY.YEARLY
                     ' The year starts on 1 April of the year returned by DB.GetDateTime, not
                     ' the year of MyDateTime.
                     Dim MonthStartDate As Date = Format(New Date(DB.GetDateTime.Year, 4, 1), "dd MMM yyyy")
@@ -149,7 +149,7 @@ Public Class InvoiceNumbePolicy
 
                 ' No date filter is added, so every issued invoice in the group or section is
                 ' counted.
-                Case AppEnums.INVOICE_RESET_POLICY.NO_RESET
+                Case AppEnums.INVOICE_RESET_POLICY.NEVER
 
             End Select
 
@@ -158,16 +158,16 @@ Public Class InvoiceNumbePolicy
             ' placeholder. Group series are dated by InvoiceDate and section series by
             ' CheckInDateTime.
             Select Case _InvoiceStrategies
-                Case AppEnums.InvoiceStrategies.BASED_ON_GROUP
+                Case AppEnums.InvoiceStrategies.GROUPWISE
                     'use group series
                     _MySql = _MySql.Replace("varMyDate", "InvoiceDate")
 
-                Case AppEnums.InvoiceStrategies.BASED_ON_SECTION
+                Case AppEnums.InvoiceStrategies.SECTIONWISE
                     'use section  series
                     _MySql = _MySql.Replace("varMyDate", "CheckInDateTime")
             End Select
 
-            Dim MyDR As OleDbDataReader = DB.LoadDataReader(_MySql)
+            Dim MyDR As Common.DbDataReader = DB.LoadDataReader(_MySql)
 
             Dim InVeneerNumber As Double = 0
 

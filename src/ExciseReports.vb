@@ -34,7 +34,7 @@ Public Class ExciseReports
         _MyDate = MyDate
         _SectionAutoIDs = SectionAutoIDs
         sMySQL = "SELECT LocationAutoID FROM tblSection WHERE SectionAutoID IN('" & _SectionAutoIDs & "') AND IsDeleted=0"
-        Dim MyReader As OleDb.OleDbDataReader = DB.LoadDataReader(sMySQL)
+        Dim MyReader As Common.DbDataReader = DB.LoadDataReader(sMySQL)
         If MyReader.Read Then
             sLocationAutoID = MyReader("LocationAutoID")
         End If
@@ -460,12 +460,12 @@ Public Class ExciseReports
             Dim LocalSubItemDataTable As DataTable = DB.ExecuteQuery(sMySQL)
             'Getting Local Sub Items and Imported Sub Items
 
-            For Each MyRow As DataRow In SubItemDataTable.Rows
-                FullTable.Columns.Add("Imported " & MyRow("SubItem"), Type.GetType("System.Double"))
+            For Each SubItemRow As DataRow In SubItemDataTable.Rows
+                FullTable.Columns.Add("Imported " & SubItemRow("SubItem"), Type.GetType("System.Double"))
             Next
 
-            For Each MyRow As DataRow In LocalSubItemDataTable.Rows
-                FullTable.Columns.Add("Local " & MyRow("SubItem"), Type.GetType("System.Double"))
+            For Each SubItemRow As DataRow In LocalSubItemDataTable.Rows
+                FullTable.Columns.Add("Local " & SubItemRow("SubItem"), Type.GetType("System.Double"))
             Next
 
             Dim SubItemName As String = Nothing
@@ -1136,7 +1136,7 @@ Public Class ExciseReports
             If ItemGroupID <> Nothing Then
                 ItemCondition = " AND ItemGroupID IN(" & ItemGroupID & ")"
             End If
-            Dim MyReader As Data.OleDb.OleDbDataReader
+            Dim MyReader As Common.DbDataReader
 
             'Getting Purchase Quantites'
                 sMySQL = "SELECT StoreAutoID,ItemMAutoID,SubItemID,IIF(ISNULL(SUM(ApplicableQuantity)),0,SUM(ApplicableQuantity)) AS PurchaseQuantity " & _
@@ -1220,7 +1220,7 @@ Public Class ExciseReports
         Try
             SubItemCondition = " (DepartmentAutoID='" & LocationAutoID & "' AND ItemMAutoID='" & ItemMAutoID & "' AND SubItemID=" & SubItemID & " AND IsDeleted=0)"
             'outer opening balance'
-            Dim MyReader As OleDb.OleDbDataReader
+            Dim MyReader As Common.DbDataReader
             Dim OpeningBalance As Double = 0
             Try
                 MyReader = DB.LoadDataReader("SELECT OpeningBalance FROM tblStockLevel WHERE " & SubItemCondition)

@@ -40,7 +40,7 @@ Public Class FloorLayout
     End Property
     Public Sub New(ByVal KeyAutoID As String)
         Try
-            Dim dr As OleDbDataReader
+            Dim dr As Common.DbDataReader
             Dim SQL As String = "SELECT TOP 1 * FROM tblFloorLayout WHERE SectionAutoID = '" & Replace(KeyAutoID, "'", "''") & "' AND IsDeleted=0"
             dr = DB.LoadDataReader(SQL)
             If dr.Read() Then
@@ -55,7 +55,7 @@ Public Class FloorLayout
         End Try
     End Sub
 
-    Private Sub SetValues(ByVal _Reader As OleDbDataReader)
+    Private Sub SetValues(ByVal _Reader As Common.DbDataReader)
         Try
             With _Reader
                 _FloorLayoutAutoID = .Item("FloorLayoutAutoID").ToString.Replace("'", "´")

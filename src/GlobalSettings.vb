@@ -358,7 +358,7 @@ Public Class GlobalSettings
 
         Try
 
-            Dim Reader As OleDb.OleDbDataReader
+            Dim Reader As Common.DbDataReader
             Dim strSQL As String
 
             ' TOP 1 with no ORDER BY: when more than one row has IsDeleted=0, which row loads is
@@ -388,7 +388,7 @@ Public Class GlobalSettings
 
     End Sub
 
-    Private Sub SetValues(ByVal _Reader As OleDb.OleDbDataReader)
+    Private Sub SetValues(ByVal _Reader As Common.DbDataReader)
         ' A failure on any column ends the whole block. Fields assigned before it keep the values
         ' read, and the rest keep their type defaults (Nothing or 0), not the values from
         ' ResetValues.

@@ -94,7 +94,7 @@ Public Class IngredientSetup
     End Property
     Public Sub New(ByVal KeyAutoID As String)
         Try
-            Dim dr As OleDbDataReader
+            Dim dr As Common.DbDataReader
             Dim SQL As String = "SELECT TOP 1 * FROM tblIngredientSetup WHERE IngredientSetupAutoID = '" & Replace(KeyAutoID, "'", "''") & "' AND IsDeleted=0"
             dr = DB.LoadDataReader(SQL)
             If dr.Read() Then
@@ -109,7 +109,7 @@ Public Class IngredientSetup
         End Try
     End Sub
 
-    Private Sub SetValues(ByVal _Reader As OleDbDataReader)
+    Private Sub SetValues(ByVal _Reader As Common.DbDataReader)
         Try
             With _Reader
                 _IngredientSetupAutoID = .Item("IngredientSetupAutoID").ToString.Replace("'", "´")
@@ -203,7 +203,7 @@ Public Class IngredientSetup
     End Sub
 
     Public Sub GetInhouseCost(ByVal sItemAutoID As String, ByRef FoodCost As Double, ByRef Favorite As Boolean, ByRef ShelfLife As Integer)
-        Dim dr As OleDbDataReader
+        Dim dr As Common.DbDataReader
         Dim MySQL As String
         Try
             MySQL = LoadQuery.GetQuery(25)

@@ -1011,7 +1011,7 @@ Public Class Invoice30
                     irD = New InvoiceRowD(drx)
                     irD.InvoiceNumber = InvoiceNumber
                     irD.InvoiceTypeID = InvoiceTypeID
-                    irD.InvoiceStatusID = AppEnums.InvoiceStatusID.CLOSED
+                    irD.InvoiceStatusID = AppEnums.InvoiceStatusID.BILLED
                     irD.SalePointTitle = SalePoint.SalePointTitle
 
                     If irD.ServiceChargeAmount = 0 Then
@@ -1114,7 +1114,7 @@ Public Class Invoice30
                             Case AutoSettlementType.Coupon
                                 st1.IsSettled = SettlementStatusID.SETTLED
                                 st1.PaidCoupon = st1.NetPaidAmount
-                            Case AutoSettlementType.CreditOnly
+                            Case AutoSettlementType.DO_NOT_SETTLE
                                 st1.IsSettled = SettlementStatusID.UNSETTLED
                             Case Else
                                 st1.IsSettled = SettlementStatusID.UNSETTLED
@@ -1843,7 +1843,7 @@ Public Class Invoice30
                             d.Item("DiscountAmount") = DiscountAmountPerItem + DiscountAmountPerItemRemainder
                             d.Item("DiscountPercentage") = 0
                             DiscountAmountPerItemRemainder = 0
-                        Case PrecentageAmountModeID.PRECENTAGE
+                        Case PrecentageAmountModeID.PERCENTAGE
                             d.Item("DiscountPercentage") = DiscountAmount
                             d.Item("DiscountAmount") = Round(MyAmount * 0.01 * DiscountAmount, RoundType.DollarRoundOff, _TaxRoundingDigit)
                     End Select

@@ -148,7 +148,7 @@ Public Class LocalSettings
     ''' </summary>
     Sub New(ByVal KeyAutoID As String)
         Try
-            Dim _Reader As OleDbDataReader
+            Dim _Reader As Common.DbDataReader
             ' Soft-deleted rows are skipped, so a key whose only row is deleted falls back to
             ' defaults.
             Dim SQL As String = "SELECT TOP 1 * FROM tblSettingsL WHERE SettingLAutoID = '" & Replace(KeyAutoID, "'", "''") & "' AND IsDeleted=0"
@@ -172,7 +172,7 @@ Public Class LocalSettings
     ''' If a conversion fails, the catch stops the copy there. Fields after that point keep whatever
     ''' values they had before.
     ''' </summary>
-    Private Sub SetValues(ByVal _Reader As OleDbDataReader)
+    Private Sub SetValues(ByVal _Reader As Common.DbDataReader)
         Try
             With _Reader
                 ' Quotes become ´ so the text can be placed inside quoted SQL literals in Update,

@@ -402,12 +402,12 @@ Public Class ManageSection
     Private Sub SetDataToGrid(sender As System.Object, e As System.EventArgs) Handles lblSearch.Click
         Try
             lblStatus.Text = Nothing
-            Dim sQuery As String = DLLObjects.LoadQuery.GetQuery(AppEnums.LoadQueryType.SECTION_SEARCH_BY_KEYWORD)
+            Dim sQuery As String = DLLObjects.LoadQuery.GetQuery(AppEnums.Query.GET_SECTIONS)
             Dim dt As DataTable
             ' Single quotes are doubled before the text is put into the query template. This keeps
             ' a title such as O'Brien from breaking the SQL string.
             sQuery = sQuery.Replace("varSearchText", txtSearch.Text.Trim.Replace("'", "''"))
-            sQuery = sQuery.Replace("varPromptSeparator", AppEnums.Prompts.SectionType)
+            sQuery = sQuery.Replace("varPromptSeparator", AppEnums.PromptSeparator.SECTION_TYPE)
             dt = DLLObjects.DB.ExecuteQuery(sQuery)
             ' Focus goes to the grid when there are results, so Enter opens the first one.
             ' Otherwise focus returns to the search box.

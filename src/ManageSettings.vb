@@ -100,7 +100,7 @@ Public Class ManageSettings
 
     Private Sub PopulateContains()
         Try
-            Dim strSQL As String = "SELECT PromptTag,PromptValue FROM  ST_Prompts WHERE PromptSeparator= " & AppEnums.PromptSeparator.GROUP & " AND IsDeleted=0"
+            Dim strSQL As String = "SELECT PromptTag,PromptValue FROM  ST_Prompts WHERE PromptSeparator= " & AppEnums.PromptSeparator.ITEM_GROUP & " AND IsDeleted=0"
             Dim Dt_PermitRequiredGroupID As DataTable = LiveLineD20.DLLObjects.DB.LoadDataTable(strSQL)
             ' An extra "Unspecified" row with value 999 is appended, so the permit group list
             ' always has an entry for no group; it is selected by default further down.
@@ -116,7 +116,7 @@ Public Class ManageSettings
             ' This expects at least five time slab rows, taken in PromptPriority order. With
             ' fewer, the row lookups throw, the Catch reports it, and the classic section list
             ' below is never bound.
-            strSQL = "SELECT PromptTag,PromptValue FROM ST_Prompts WHERE PromptSeparator= " & AppEnums.PromptSeparator.TIME_SLAB & "AND IsDeleted=0 ORDER BY PromptPriority"
+            strSQL = "SELECT PromptTag,PromptValue FROM ST_Prompts WHERE PromptSeparator= " & AppEnums.PromptSeparator.TIME_SLAB & " AND IsDeleted=0 ORDER BY PromptPriority"
             Dim Dt_TimeSlab As DataTable = LiveLineD20.DLLObjects.DB.LoadDataTable(strSQL)
             lblTimeSlabUptoID1.Text = Dt_TimeSlab.Rows.Item(0)("PromptTag").ToString
             lblTimeSlabUptoID2.Text = Dt_TimeSlab.Rows.Item(1)("PromptTag").ToString
@@ -312,17 +312,17 @@ Public Class ManageSettings
             ' Only POS_ANALYSIS lets the user pick the section. ANALYSIS_ONLY shows it as "Default
             ' Section" but keeps it read-only.
             Select Case CType(objSetting.LocalSetting.POSModeID, AppEnums.POSMODE)
-                Case AppEnums.POSMODE.POS_ONLY
+                Case AppEnums.POSMODE.POS
                     Me.lblClassicSection.Enabled = False
                     cmbClassicSection.Enabled = False
 
-                Case AppEnums.POSMODE.POS_ANALYSIS
+                Case AppEnums.POSMODE.POS_CLASSIC
                     cmbClassicSection.Enabled = True
                     lblClassicSection.Enabled = True
                     lblClassicSection.Text = "Classic Section"
 
 
-                Case AppEnums.POSMODE.ANALYSIS_ONLY
+                Case AppEnums.POSMODE.POS_DUOS
                     cmbClassicSection.Enabled = False
                     lblClassicSection.Enabled = False
                     lblClassicSection.Text = "Default Section"

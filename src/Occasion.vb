@@ -15,7 +15,7 @@ Public Class Occasion
     Public Property OccasionTime As Date
     Public Property IsDeleted As Integer
 #End Region
-    Private Sub SetValues(ByVal _Reader As OleDb.OleDbDataReader)
+    Private Sub SetValues(ByVal _Reader As Common.DbDataReader)
         Try
 
             With _Reader
@@ -51,7 +51,7 @@ Public Class Occasion
     Sub New(ByVal KeyAutoID As String)
         Try
             Dim _SQL As String = "SELECT TOP 1 * FROM tblOccasion WHERE OccasionAutoID = '" & Replace(KeyAutoID, "'", "''") & "' AND IsDeleted=0"
-            Dim _Reader As OleDb.OleDbDataReader = DB.LoadDataReader(_SQL)
+            Dim _Reader As Common.DbDataReader = DB.LoadDataReader(_SQL)
             If _Reader.Read Then
                 SetValues(_Reader)
                 _Reader.Close()

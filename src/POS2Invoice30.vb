@@ -1212,7 +1212,7 @@ Public Class POS2Invoice30
                     Dim _irD As New POS2InvoiceRowD(GroupDataRow)
                     _irD.InvoiceNumber = MyInvoiceNumber
                     _irD.InvoiceTypeID = InvoiceTypeID
-                    _irD.InvoiceStatusID = AppEnums.InvoiceStatusID.INVOICED
+                    _irD.InvoiceStatusID = AppEnums.InvoiceStatusID.BILLED
                     _irD.SalePointTitle = SalePoint.SalePointTitle
                     ' A zero charge clears its percentage so the printed invoice, which takes MAX
                     ' of the percentage, shows no rate that was not charged.
@@ -1314,10 +1314,10 @@ Public Class POS2Invoice30
                         ' Auto settlement books the whole amount as cash or as coupon and marks it
                         ' settled. Otherwise the standard invoice stays open for payment.
                         Select Case AutoSettlementMode
-                            Case AppEnums.AutoSettlementType.SETTLE_AS_CASH
+                            Case AppEnums.AutoSettlementType.CASH
                                 sett30.IsSettled = True
                                 sett30.PaidCashAmount = sett30.NetPaidAmount
-                            Case AppEnums.AutoSettlementType.SETTLE_AS_INSIDE_GIFT_COUPON
+                            Case AppEnums.AutoSettlementType.COUPON
                                 sett30.IsSettled = True
                                 sett30.PaidCoupon = sett30.NetPaidAmount
                             Case Else

@@ -1,6 +1,6 @@
-Imports RalbeVelD20
-Imports RalbeVelD20.DLLObjects
-Imports RalbeVelD20.RalbeVel20Functions
+Imports LiveLineD20
+Imports LiveLineD20.DLLObjects
+Imports LiveLineD20.LiveLine20Functions
 
 Public Class POS2Items20
     Private _ItemPageSize As Short = 10

@@ -941,7 +941,7 @@ Public Class POS2SalePointView
     ''' OCCUPIED rows are checked, so EDITED and RESERVED slots stay as they are.
     ''' </summary>
     Private Sub FreeSalePoints()
-        Me._MySql = "SELECT DISTINCT SessionAutoID FROM tblInvoice30 WHERE InvoiceStatusID IN (" & InvoiceStatus.PENDING & "," & InvoiceStatus.HOLD & " ) AND IsDeleted=0"
+        Me._MySql = "SELECT DISTINCT SessionAutoID FROM tblInvoice30 WHERE InvoiceStatusID IN (" & AppEnums.InvoiceStatusID.OPEN & "," & AppEnums.InvoiceStatusID.EDIT_OPEN & " ) AND IsDeleted=0"
         Dim InvoiceSessions As DataTable = DB.ExecuteQuery(Me._MySql)
 
         ' Select returns an array, so FreeSalePoint may remove rows from the table during this

@@ -21,7 +21,7 @@ Public Class ParcelTag
     Public Property UserAutoID As String
     Public Property IsDeleted As Integer
 #End Region
-    Private Sub SetValues(ByVal _Reader As OleDb.OleDbDataReader)
+    Private Sub SetValues(ByVal _Reader As Common.DbDataReader)
         Try
 
             With _Reader
@@ -69,7 +69,7 @@ Public Class ParcelTag
     Sub New(ByVal KeyAutoID As String)
         Try
             Dim _SQL As String = "SELECT TOP 1 * FROM tblParcelTag WHERE ParcelTagAutoID = '" & Replace(KeyAutoID, "'", "''") & "' AND IsDeleted=0"
-            Dim _Reader As OleDb.OleDbDataReader = DB.LoadDataReader(_SQL)
+            Dim _Reader As Common.DbDataReader = DB.LoadDataReader(_SQL)
             If _Reader.Read Then
                 SetValues(_Reader)
                 _Reader.Close()

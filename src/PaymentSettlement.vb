@@ -1,6 +1,6 @@
-Imports RalbeVelD20
-Imports RalbeVelD20.RalbeVel20Functions
-Imports RalbeVelD20.DLLObjects
+Imports LiveLineD20
+Imports LiveLineD20.LiveLine20Functions
+Imports LiveLineD20.DLLObjects
 Imports DordeRo.AppEnums
 
 Partial Public Class PaymentSettlement
@@ -122,7 +122,7 @@ Partial Public Class PaymentSettlement
             ' NULL, whose empty text makes Val return 0. Single quotes are doubled for the SQL
             ' literal.
             Dim sDiscountSQL As String = "SELECT SUM(DiscountAmount) AS DiscountAmount FROM tblInvoice30 WHERE GroupAutoID='" & Replace(objPaymentSettlement.GroupAutoID, "'", "''") & "' AND IsDeleted=0"
-            Dim objReader As OleDb.OleDbDataReader = DB.LoadDataReader(sDiscountSQL)
+            Dim objReader As Common.DbDataReader = DB.LoadDataReader(sDiscountSQL)
             Dim iDiscounAmount As Double = 0
             If objReader.Read Then
                 iDiscounAmount = Val(objReader.Item("DiscountAmount").ToString)

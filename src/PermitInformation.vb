@@ -29,7 +29,7 @@ Public Class PermitInformation
         Try
 
             Dim _sql As String
-            Dim _Reader As OleDbDataReader
+            Dim _Reader As Common.DbDataReader
 
             _sql = "SELECT TOP 1 * FROM tblPermitInformation WHERE PermitInformationAutoID = '" & Replace(KeyAutoID, "'", "''") & "' AND IsDeleted=0"
             _Reader = DB.LoadDataReader(_sql)
@@ -55,7 +55,7 @@ Public Class PermitInformation
 
     End Sub
 
-    Private Sub SetValues(ByVal _Reader As OleDbDataReader)
+    Private Sub SetValues(ByVal _Reader As Common.DbDataReader)
 
         Try
 

@@ -51,7 +51,7 @@ Public Class PriceList
         Try
 
             Dim _sql As String
-            Dim _Reader As OleDbDataReader
+            Dim _Reader As Common.DbDataReader
 
             _sql = "SELECT TOP 1 * FROM tblPriceList WHERE PriceListAutoID = '" & Replace(KeyAutoID, "'", "''") & "' AND IsDeleted=0"
             _Reader = DB.LoadDataReader(_sql)
@@ -77,7 +77,7 @@ Public Class PriceList
 
     End Sub
 
-    Private Sub SetValues(ByVal _Reader As OleDbDataReader)
+    Private Sub SetValues(ByVal _Reader As Common.DbDataReader)
 
         Try
 

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports MySqlConnector
 ''' <summary>
 ''' Failures are reported through OnError and never thrown to the caller, so callers must handle
 ''' that event to see them.
@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 Public Class Remote
 
     Public Event OnError(ByVal ErrorObject As ErrObject)
-    Private _SqlConnection As OleDbConnection
+    Private _SqlConnection As MySqlConnection
     Private _SQLConnectionString As String = Nothing
 
     ''' <summary>
@@ -14,7 +14,7 @@ Public Class Remote
     ''' </summary>
     Public Sub New(ByVal SQLConnectionString As String)
         _SQLConnectionString = SQLConnectionString
-        _SqlConnection = New OleDbConnection(_SQLConnectionString)
+        _SqlConnection = New MySqlConnection(_SQLConnectionString)
     End Sub
 
     Public Sub New(ByVal ServerName As String, ByVal CatalogName As String, ByVal UserName As String, ByVal Password As String)
@@ -27,7 +27,7 @@ Public Class Remote
             _SQLConnectionString = _SQLConnectionString.Replace("varInitialCatalog", CatalogName)
             _SQLConnectionString = _SQLConnectionString.Replace("varServerName", ServerName)
 
-            _SqlConnection = New OleDbConnection(_SQLConnectionString)
+            _SqlConnection = New MySqlConnection(_SQLConnectionString)
         Catch ex As Exception
             RaiseEvent OnError(Err)
         End Try
@@ -49,7 +49,7 @@ Public Class Remote
                     Return dt
                 End If
             End If
-            Dim da As New OleDbDataAdapter(SelectSQLString, _SqlConnection)
+            Dim da As New MySqlDataAdapter(LiveLineD20.DB30.ToMariaDB(SelectSQLString), _SqlConnection)
             da.Fill(dt)
             _SqlConnection.Close()
         Catch ex As Exception
@@ -70,7 +70,7 @@ Public Class Remote
                     Exit Sub
                 End If
             End If
-            Dim cmd As New OleDbCommand(SQLString, _SqlConnection)
+            Dim cmd As New MySqlCommand(LiveLineD20.DB30.ToMariaDB(SQLString), _SqlConnection)
             cmd.ExecuteNonQuery()
             _SqlConnection.Close()
         Catch ex As Exception

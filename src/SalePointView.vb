@@ -1,5 +1,5 @@
-Imports RalbeVelD20.DLLObjects
-Imports RalbeVelD20.RalbeVel20Functions
+Imports LiveLineD20.DLLObjects
+Imports LiveLineD20.LiveLine20Functions
 Public Class SalePointView
 
 #Region "Declarations"

@@ -63,7 +63,7 @@ Public Class Section
     ''' <summary>
     ''' Must map the same columns as the DataRow overload below. Change both together.
     ''' </summary>
-    Private Sub SetValues(ByVal _Reader As OleDbDataReader)
+    Private Sub SetValues(ByVal _Reader As Common.DbDataReader)
         Try
             With _Reader
                 ' Apostrophes become ´ on read as well as on save. Loaded text never holds a

@@ -221,7 +221,7 @@ Public Class SectionFloorLayout
 
     Private Sub lblTitle_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTitle.Click
         Try
-            Dim dt As DataTable = DLLObjects.DB.FilterDataTable(objBuffer.GetSections, "SectionTypeID=" & SalePointView.SalePointType.SeatingPlace & "", "SectionTitle")
+            Dim dt As DataTable = DLLObjects.DB.FilterDataTable(objBuffer.GetSections, "SectionTypeID=" & AppEnums.SectionType.DEFAULT_SALE_POINT & "", "SectionTitle")
             Dim MyHandler As New ShowChoice("Select Section", ShowChoice.FORM_MODE.CHOICE_MODE, dt, "SectionAutoID", "SectionTitle", True, True, Nothing, False)
             MyHandler.ShowDialog()
             If MyHandler.GetResults.ReturnType = DLLObjects.MyReturnType.SingleValue Then
@@ -241,7 +241,7 @@ Public Class SectionFloorLayout
             ' Tag is "1" or "-1". The index wraps, so with 4 sections, 3 + 1 goes to 0 and 0 - 1
             ' goes to 3. The index does not follow sections picked through the title.
             MyCount += ButtonSender.Tag
-            Dim dt As DataTable = DLLObjects.DB.FilterDataTable(objBuffer.GetSections, "SectionTypeID=" & SalePointView.SalePointType.SeatingPlace & "", "SectionTitle")
+            Dim dt As DataTable = DLLObjects.DB.FilterDataTable(objBuffer.GetSections, "SectionTypeID=" & AppEnums.SectionType.DEFAULT_SALE_POINT & "", "SectionTitle")
             If MyCount > dt.Rows.Count - 1 Then
                 MyCount = 0
             End If

@@ -498,7 +498,7 @@ Public Class frmPublish
 #End Region
 
     Private Sub ConnecttoDatabase(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblLastPublishCaption.Click
-        Dim drResults As OleDb.OleDbDataReader
+        Dim drResults As Common.DbDataReader
         Try
             lblStatus.Text = "Connecting to Database..."
             If Not ConnectOnePOSMISDatabase() Then

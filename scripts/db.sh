@@ -3,6 +3,7 @@
 #   scripts/db.sh start   start the server on 127.0.0.1:3310 (data in .run/mariadb), create the dordero login
 #   scripts/db.sh load    drop and recreate the four databases and load src/Database/*.sql in name order
 #   scripts/db.sh stop    stop the server
+# DB_PORT names another port (default 3310).
 # Each step can be repeated.
 set -eu
 
@@ -12,7 +13,7 @@ DATA="$RUN/mariadb"
 SOCK="$RUN/mariadb.sock"
 PIDFILE="$RUN/mariadb.pid"
 LOG="$RUN/mariadb.log"
-PORT=3310
+PORT=${DB_PORT:-3310}
 DATABASES="DordeRo DordeRoClub DwellInn DordeRoMIS"
 
 find_server() {

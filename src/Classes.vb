@@ -145,7 +145,7 @@ Public Class InvoiceNumbePolicy
                     ' The year starts on 1 April of the year returned by DB.GetDateTime, not
                     ' the year of MyDateTime.
                     Dim MonthStartDate As Date = Format(New Date(DB.GetDateTime.Year, 4, 1), "dd MMM yyyy")
-                    _MySql = _MySql & " AND varMyDate BETWEEN '" & Format(MonthStartDate, "dd MMM yyyy") & "' AND '" & Format(MyDateTime, "dd MMM yyyy") & "'"
+                    _MySql = _MySql & " AND varMyDate BETWEEN '" & Format(MonthStartDate, "dd MMM yyyy") & "' AND '" & Format(MyDateTime, "dd MMM yyyy") & " 23:59:59'"
 
                 ' No date filter is added, so every issued invoice in the group or section is
                 ' counted.

@@ -103,6 +103,23 @@ Public Class BillingTests
     End Sub
 
     <Fact>
+    Public Sub ARoomServiceBillIsPostedToTheHotelAndAClubGuestsBillToTheClub()
+        StartPOS()
+        DefaultModule.objSetting.GlobalSetting.DwellInnDatabase = "DwellInn"
+        _Enivornment.Setting10 = True
+        Dim SessionAutoID As String = OrderAt("T6", "ID-1").SessionAutoID
+        _SalePointView.SetGuestDetails(SessionAutoID, "Club Guest", "CLUB-MEMBER-1", 2)
+        Dim Booking As New DataTable
+        Booking.Columns.Add("BookingMAutoID") : Booking.Columns.Add("BookingAutoID") : Booking.Columns.Add("BookingDetails")
+        Booking.Rows.Add("BM-1", "BD-1", "Room 101")
+        Dim Amount As Double = _Invoice30.PrintInvoice(_Invoice30.GetInvoiceDetails, _SalePointView.GetSalePoint(SessionAutoID), AppEnums.InvoiceTypeID.STANDARD, True, 0, Nothing, 1, "", Booking.Rows(0))
+        Dim Row As DataRow = Settlement(SessionAutoID)
+        Assert.Equal(CInt(AppEnums.SettlementTypeID.ROOM_SERVICE), CInt(Row("SettlementTypeID")))
+        Assert.Equal(Amount, CDbl(DB.Scalar("SELECT TransactionAmount FROM DwellInn.SL_BillingDetails WHERE TransactionReferenceAutoID=@p0 AND IsDeleted=0", Row("GroupAutoID"))))
+        Assert.Equal(Amount, CDbl(DB.Scalar("SELECT BillAmount FROM DordeRoClub.tblClubPurchase WHERE ClubPurchaseAutoID=@p0 AND ClubMemberAutoID='CLUB-MEMBER-1'", Row("GroupAutoID"))))
+    End Sub
+
+    <Fact>
     Public Sub VATAndServiceTaxAreOnTheDiscountedAmountWhenTheSettingSaysSo()
         For Each OnDiscounted As Integer In {-1, 0}
             StartPOS(VATOnDiscountedAmount:=OnDiscounted)

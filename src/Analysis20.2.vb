@@ -75,19 +75,19 @@ Partial Public Class Analysis20
 
             For Each dr In dt.Rows
                 'Chargeable Qty
-                foundRows = dtDetailed.Select("InvoiceTypeID=" & DetailedInvoiceBillType.BillingItems & " AND [Full Item Name]='" & dr("Full Item Name").ToString.Replace("'", "''") & "'")
+                foundRows = dtDetailed.Select("InvoiceTypeID=" & AppEnums.InvoiceTypeID.STANDARD & " AND [Full Item Name]='" & dr("Full Item Name").ToString.Replace("'", "''") & "'")
                 If foundRows.Length > 0 Then
                     dr("Chargeable Quantity") = foundRows(0)("Item Quantity")
                 End If
 
                 'Complementary Qty
-                foundRows = dtDetailed.Select("InvoiceTypeID=" & DetailedInvoiceBillType.ComplementaryItems & " AND [Full Item Name]='" & dr("Full Item Name").ToString.Replace("'", "''") & "'")
+                foundRows = dtDetailed.Select("InvoiceTypeID=" & AppEnums.InvoiceTypeID.COMPLEMENTRY & " AND [Full Item Name]='" & dr("Full Item Name").ToString.Replace("'", "''") & "'")
                 If foundRows.Length > 0 Then
                     dr("Complementary Quantity") = foundRows(0)("Item Quantity")
                 End If
 
                 'Non Chargeable
-                foundRows = dtDetailed.Select("InvoiceTypeID=" & DetailedInvoiceBillType.ImpsTransactions & " AND [Full Item Name]='" & dr("Full Item Name").ToString.Replace("'", "''") & "'")
+                foundRows = dtDetailed.Select("InvoiceTypeID=" & AppEnums.InvoiceTypeID.NON_CHARGEABLE & " AND [Full Item Name]='" & dr("Full Item Name").ToString.Replace("'", "''") & "'")
                 If foundRows.Length > 0 Then
                     dr("Non Chargeable Quantity") = foundRows(0)("Item Quantity")
                 End If

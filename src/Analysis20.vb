@@ -56,14 +56,14 @@ Partial Public Class Analysis20
         Dim DT, DT2 As DataTable
         Try
             SQL = LoadQuery.GetQuery(194)
-            SQL = SQL.Replace("varInvoiceTypeID", CInt(AppEnums.InvoiceTypeID.Sale) & "," & CInt(AppEnums.InvoiceTypeID.CREDITNOTE) & "," & CInt(AppEnums.InvoiceTypeID.DISCOUNT))
-            SQL = SQL.Replace("varInvoiceStatusID", CInt(AppEnums.InvoiceStatusID.SETTLED))
+            SQL = SQL.Replace("varInvoiceTypeID", CInt(AppEnums.InvoiceTypeID.STANDARD) & "," & CInt(AppEnums.InvoiceTypeID.COMPLEMENTRY) & "," & CInt(AppEnums.InvoiceTypeID.PACKAGE))
+            SQL = SQL.Replace("varInvoiceStatusID", CInt(AppEnums.InvoiceStatusID.BILLED))
             SQL = SQL.Replace("varSQLCondition", _SQLCondition)
             DT = DB.ExecuteQuery(SQL)
             Row = DT.Rows(0)
 
             SQL = LoadQuery.GetQuery(195)
-            SQL = SQL.Replace("varSettlementTypeID", CInt(AppEnums.SettlementTypeID.Complementry) & ", " & CInt(AppEnums.SettlementTypeID.CASH) & ", " & CInt(AppEnums.SettlementTypeID.CREDIT))
+            SQL = SQL.Replace("varSettlementTypeID", CInt(AppEnums.SettlementTypeID.COMPLEMENTARY) & ", " & CInt(AppEnums.SettlementTypeID.STANDARD) & ", " & CInt(AppEnums.SettlementTypeID.ROOM_SERVICE))
             SQL = SQL.Replace("varFromDate", _AnalysisParameters.FromDate)
             SQL = SQL.Replace("varToDate", _AnalysisParameters.ToDate)
             SQL = SQL.Replace("varSectionAutoIDs", "'" & _AnalysisParameters.SectionAutoIDs & "'")
@@ -78,8 +78,8 @@ Partial Public Class Analysis20
             _ReturnParameters.RoundingDifference = CDbl(Row("NetValue") - DT2.Rows(0)("NetPaidAmount"))
 
             SQL = LoadQuery.GetQuery(196)
-            SQL = SQL.Replace("varInvoiceTypeID", CInt(AppEnums.InvoiceTypeID.Sale) & "," & CInt(AppEnums.InvoiceTypeID.CREDITNOTE))
-            SQL = SQL.Replace("varInvoiceStatusID", CInt(AppEnums.InvoiceStatusID.SETTLED))
+            SQL = SQL.Replace("varInvoiceTypeID", CInt(AppEnums.InvoiceTypeID.NON_CHARGEABLE) & "," & CInt(AppEnums.InvoiceTypeID.COMPLEMENTRY))
+            SQL = SQL.Replace("varInvoiceStatusID", CInt(AppEnums.InvoiceStatusID.BILLED))
             SQL = SQL.Replace("varSQLCondition", _SQLCondition)
             DT = DB.ExecuteQuery(SQL)
             Row = DT.Rows(0)
@@ -117,13 +117,13 @@ Partial Public Class Analysis20
             DT = GenerateSaleTable()
             SQL = LoadQuery.GetQuery(4)
             SQL = SQL.Replace("varGroupCondition", _AnalysisParameters.GroupCaption)
-            SQL = SQL.Replace("varInvoiceStatusID", CInt(AppEnums.InvoiceStatusID.SETTLED))
+            SQL = SQL.Replace("varInvoiceStatusID", CInt(AppEnums.InvoiceStatusID.BILLED))
             SQL = SQL.Replace("varCondition", _TodaysSQLCondition)
             DTSettled = DB.ExecuteQuery(SQL)
 
             SQL = LoadQuery.GetQuery(4)
             SQL = SQL.Replace("varGroupCondition", _AnalysisParameters.GroupCaption)
-            SQL = SQL.Replace("varInvoiceStatusID", CInt(AppEnums.InvoiceStatusID.UNSETTLED) & "," & CInt(AppEnums.InvoiceStatusID.NONSETTLED))
+            SQL = SQL.Replace("varInvoiceStatusID", CInt(AppEnums.InvoiceStatusID.OPEN) & "," & CInt(AppEnums.InvoiceStatusID.EDIT_OPEN))
             SQL = SQL.Replace("varCondition", _TodaysSQLCondition)
             DTUnSettled = DB.ExecuteQuery(SQL)
 
@@ -160,7 +160,7 @@ Partial Public Class Analysis20
         Try
             MyTable = GenerateSaleTable()
             SQL = LoadQuery.GetQuery(4)
-            SQL = SQL.Replace("varInvoiceStatusID", CInt(AppEnums.InvoiceStatusID.SETTLED))
+            SQL = SQL.Replace("varInvoiceStatusID", CInt(AppEnums.InvoiceStatusID.BILLED))
             SQL = SQL.Replace("varGroupCondition", _AnalysisParameters.GroupCaption)
             SQL = SQL.Replace("varCondition", _SQLCondition)
             DT = DB.ExecuteQuery(SQL)

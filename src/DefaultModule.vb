@@ -44,6 +44,7 @@ Public Module DefaultModule
     ''' <summary>Builds the settings, buffer, environment and printing objects of the signed-in session.</summary>
     Public Sub InitializeSession()
         objSetting = New Settings(License.Info.LocalMACAddress)
+        MyTodaysDate = DB.GetDateTime()
         objBuffer = New Buffer
         _Enivornment = New DordeRoEnvironment
         MyPrint40 = New Print40
@@ -58,9 +59,14 @@ Public Module DefaultModule
     Public Function StartUpForm() As Form
         With objSetting.LocalSetting
             If String.IsNullOrEmpty(.SettingLAutoID) Then Return New ManageSettings
-            ' The touch and classic POS (1), the analysis dashboard (2) and the cash counter (3)
-            ' join here as they come into the build.
-            Return New ManageSettings
+            ' The touch and classic POS (1) and the cash counter (3) join here as they come into the
+            ' build.
+            Select Case .StartUpID
+                Case Settings.StartUp.ANALYSIS
+                    Return New AnalysisDashboard
+                Case Else
+                    Return New ManageSettings
+            End Select
         End With
     End Function
 

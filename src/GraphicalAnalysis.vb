@@ -136,6 +136,7 @@ Public Class GraphicalAnalysis
             Dim BarGraph As DataTable = objAnalysis.GenerateBarGraph
             ' Nothing compared with an Integer means 0, so this exits when the table has no rows.
             If BarGraph.Rows.Count = Nothing Then Exit Sub
+            ShowChart("Sale Per Day", BarGraph)
 
         Catch ex As Exception
             ShowError(Err)
@@ -153,6 +154,7 @@ Public Class GraphicalAnalysis
             ' earlier InitParameters call.
             Dim PieChart As DataTable = objAnalysis.GenerateGroupPieChart
             If PieChart.Rows.Count = Nothing Then Exit Sub
+            ShowChart("Group Wise Sale", PieChart)
         Catch ex As Exception
             ShowError(Err)
         End Try
@@ -169,6 +171,7 @@ Public Class GraphicalAnalysis
             ' InitParameters first.
             Dim objData As DataTable = objAnalysis.GenerateSubGroupPieChart
             If objData.Rows.Count = Nothing Then Exit Sub
+            ShowChart("Club Group Wise Sale", objData)
         Catch ex As Exception
             ShowError(Err)
         End Try
@@ -205,10 +208,8 @@ Public Class GraphicalAnalysis
     ' / --------------------------------------------------------------
     Private Sub ShowBarChart(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblShowBarChart.Click
         Try
-            InitParameters()
-            Dim BarGraph As DataTable = objAnalysis.GenerateBarGraph
-            If BarGraph.Rows.Count = Nothing Then Exit Sub
-
+            ClearCharts(False)
+            ShowBarGraph()
         Catch ex As Exception
 
         End Try
@@ -221,15 +222,77 @@ Public Class GraphicalAnalysis
     ' / --------------------------------------------------------------
     Private Sub ShowPieCharts(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblShowPieChart.Click
         Try
+            ClearCharts(True)
             InitParameters()
-            Dim PieChart As DataTable = objAnalysis.GenerateGroupPieChart
-            If PieChart.Rows.Count = Nothing Then Exit Sub
-            If PieChart.Rows.Count = Nothing Then Exit Sub
+            ShowGroupPieChart()
+            ShowSubGroupPieChart()
         Catch ex As Exception
 
         End Try
     End Sub
 
+#End Region
+
+#Region "Drawing"
+    ' The charts on pnlGraph: a title and a table whose first column names each slice or bar and
+    ' whose second column holds its amount.
+    Private _Charts As New List(Of KeyValuePair(Of String, DataTable))
+    Private _PieCharts As Boolean
+
+    Private Sub ClearCharts(ByVal PieCharts As Boolean)
+        _Charts.Clear()
+        _PieCharts = PieCharts
+        lblStatus.Text = "No results were found for specified criteria."
+        pnlGraph.Invalidate()
+    End Sub
+
+    Private Sub ShowChart(ByVal Title As String, ByVal Data As DataTable)
+        _Charts.Add(New KeyValuePair(Of String, DataTable)(Title, Data))
+        lblStatus.Text = Nothing
+        pnlGraph.Invalidate()
+    End Sub
+
+    Private Sub DrawCharts(ByVal sender As Object, ByVal e As PaintEventArgs) Handles pnlGraph.Paint
+        Dim Colours() As Color = {Color.SteelBlue, Color.Orange, Color.SeaGreen, Color.IndianRed, Color.MediumPurple, Color.Goldenrod, Color.Teal, Color.SlateGray}
+        Dim MyFont As New Font("Tahoma", 8)
+        Dim Width As Integer = pnlGraph.Width \ Math.Max(1, _Charts.Count)
+        For i As Integer = 0 To _Charts.Count - 1
+            Dim Area As New Rectangle(i * Width + 10, 10, Width - 20, pnlGraph.Height - 20)
+            Dim Data As DataTable = _Charts(i).Value
+            e.Graphics.DrawString(_Charts(i).Key, New Font("Tahoma", 10, FontStyle.Bold), Brushes.Black, Area.X, Area.Y)
+            Dim Total As Double = 0, Largest As Double = 0
+            For Each Row As DataRow In Data.Rows
+                Total += Math.Max(0, Val(Row(1).ToString))
+                Largest = Math.Max(Largest, Val(Row(1).ToString))
+            Next
+            If Total <= 0 Then Continue For
+            If _PieCharts Then
+                Dim Side As Integer = Math.Min(Area.Width \ 2, Area.Height - 40)
+                Dim Angle As Single = 0
+                For r As Integer = 0 To Data.Rows.Count - 1
+                    Dim Value As Double = Math.Max(0, Val(Data.Rows(r)(1).ToString))
+                    Dim Sweep As Single = CSng(360 * Value / Total)
+                    Using MyBrush As New SolidBrush(Colours(r Mod Colours.Length))
+                        e.Graphics.FillPie(MyBrush, Area.X, Area.Y + 30, Side, Side, Angle, Sweep)
+                        e.Graphics.FillRectangle(MyBrush, Area.X + Side + 10, Area.Y + 30 + r * 18, 12, 12)
+                    End Using
+                    e.Graphics.DrawString(Data.Rows(r)(0).ToString & "  " & Format(Value, "0.00") & " (" & Format(100 * Value / Total, "0.0") & "%)", MyFont, Brushes.Black, Area.X + Side + 26, Area.Y + 29 + r * 18)
+                    Angle += Sweep
+                Next
+            Else
+                Dim BarWidth As Integer = Math.Max(4, (Area.Width - 20) \ Math.Max(1, Data.Rows.Count) - 8)
+                Dim Bottom As Integer = Area.Bottom - 20
+                For r As Integer = 0 To Data.Rows.Count - 1
+                    Dim Value As Double = Val(Data.Rows(r)(1).ToString)
+                    Dim BarHeight As Integer = CInt((Bottom - Area.Y - 50) * Math.Max(0, Value) / Largest)
+                    Dim X As Integer = Area.X + 10 + r * (BarWidth + 8)
+                    e.Graphics.FillRectangle(Brushes.SteelBlue, X, Bottom - BarHeight, BarWidth, BarHeight)
+                    e.Graphics.DrawString(Format(Value, "0"), MyFont, Brushes.Black, X, Bottom - BarHeight - 14)
+                    e.Graphics.DrawString(Data.Rows(r)(0).ToString, MyFont, Brushes.Black, X, Bottom + 2)
+                Next
+            End If
+        Next
+    End Sub
 #End Region
 
 End Class

@@ -280,7 +280,7 @@ Public Class GraphicalAnalysis
                     Angle += Sweep
                 Next
             Else
-                Dim BarWidth As Integer = Math.Max(4, (Area.Width - 20) \ Math.Max(1, Data.Rows.Count) - 8)
+                Dim BarWidth As Integer = Math.Min(60, Math.Max(4, (Area.Width - 20) \ Math.Max(1, Data.Rows.Count) - 8))
                 Dim Bottom As Integer = Area.Bottom - 20
                 For r As Integer = 0 To Data.Rows.Count - 1
                     Dim Value As Double = Val(Data.Rows(r)(1).ToString)

@@ -237,6 +237,34 @@ Public Class AnalysisTests
     End Sub
 
     <Fact>
+    Public Sub AnEmptyPeriodGivesNoResults()
+        WriteMarch()
+        Dim Result As Analysis20.ReturnParameters = New Analysis20(March("01 Jan 2025", "31 Jan 2025")).DoAnalysis()
+        Assert.Equal(0.0, Result.InvoiceValue)
+        Assert.Equal(0.0, Result.NetValue)
+        Assert.Equal(0, Result.TotalBusinessDays)
+        Using frm As New SaleReports(March("01 Jan 2025", "31 Jan 2025"))
+            frm.Show()
+            Assert.Contains("No results were found", Messages(Sub() Invoke(frm, "ExportToCSV", Nothing, Nothing)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WithoutTheDashboardRightThePanelsStayHidden()
+        TestDatabase.SignInAsAdministrator()
+        DB.Run("DELETE FROM ST_UP_UserRights WHERE UserInfoAutoID='ADMIN' AND AccessRightID=@p0", CInt(AppEnums.AccessRights.ANALYSIS_DASHBOARD))
+        Try
+            Using frm As New AnalysisDashboard
+                frm.Show()
+                Assert.False(CType(Member(frm, "pnlTodaysBusiness"), Panel).Visible)
+                Assert.True(CType(Member(frm, "pnlFilter"), Panel).Visible)
+            End Using
+        Finally
+            DB.Run("INSERT INTO ST_UP_UserRights (UserInfoAutoID,AccessRightID) VALUES ('ADMIN',@p0)", CInt(AppEnums.AccessRights.ANALYSIS_DASHBOARD))
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub StartUpTwoOpensTheDashboard()
         TestDatabase.SignInAsAdministrator()
         DefaultModule.objSetting.LocalSetting.SettingLAutoID = "THIS-MACHINE"

@@ -49,6 +49,7 @@ Public Module DefaultModule
         MyPrint40 = New Print40
         MyReport = New Report10
         MyBrowserPrint10 = New BrowserPrint10
+        IO.Directory.CreateDirectory(_MyPath)
         _MyConnectionString = ConnectionString("DordeRoClub")
         _MyOrganizationTitle = objSetting.GlobalSetting.OutletTitle
         bBeep = objSetting.LocalSetting.Sound <> 0

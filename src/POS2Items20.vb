@@ -335,8 +335,8 @@ Public Class POS2Items20
                     ' MyGroupID of -1 tells the ITEM branch that FilterID is a group ID rather
                     ' than a category ID.
                     If _ShowCategories = False Then
-                        GetItemPage(POS2Items20.ItemPageLevels.ITEM, FilterID)
                         _ItemPageStatus.MyGroupID = -1
+                        GetItemPage(POS2Items20.ItemPageLevels.ITEM, FilterID)
                         Exit Try
                     End If
                     Dim LastID As Integer = -1
@@ -627,7 +627,7 @@ Public Class POS2Items20
                 Return _PriceListTitleID
             End If
 
-            _MySql = "SELECT * FROM dbo.tblPriceList WHERE '" & Format(DB.GetDateTime, "dd MMM yyyy") & "' BETWEEN ActivationDate AND ExpiryDate IsDeleted=0 AND IsPause=0 AND  ORDER BY PriceListTitleID"
+            _MySql = "SELECT * FROM dbo.tblPriceList WHERE '" & Format(DB.GetDateTime, "dd MMM yyyy") & "' BETWEEN ActivationDate AND ExpiryDate AND IsDeleted=0 AND IsPause=0 ORDER BY PriceListTitleID"
             Dim mDT1 As DataTable = DB.ExecuteQuery(_MySql)
 
             'We will set next item pricelist change date time, so that the pricelist table will be revisited on the next day

@@ -25,11 +25,11 @@ Public Class ItemManagement
     Private txtVAT As New TextBox With {.Left = 110, .Top = 120, .Width = 60}
     Private txtServiceTax As New TextBox With {.Left = 290, .Top = 120, .Width = 60}
     Private txtServiceCharge As New TextBox With {.Left = 470, .Top = 120, .Width = 60}
-    Private dgvSubItems As New DataGridView With {.Left = 10, .Top = 152, .Width = 560, .Height = 260, .Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Bottom}
-    Private lblNew As New Label With {.Left = 10, .Top = 424, .Width = 80, .Text = "New", .Cursor = Cursors.Hand, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left}
-    Private lblUpdate As New Label With {.Left = 100, .Top = 424, .Width = 80, .Text = "Update", .Cursor = Cursors.Hand, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left}
-    Private lblExit As New Label With {.Left = 190, .Top = 424, .Width = 80, .Text = "Exit", .Cursor = Cursors.Hand, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left}
-    Private lblStatus As New Label With {.Left = 280, .Top = 424, .Width = 290, .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left}
+    Private dgvSubItems As New DataGridView With {.Left = 10, .Top = 152, .Width = 560, .Height = 260}
+    Private lblNew As New Label With {.Left = 10, .Top = 424, .Width = 80, .Text = "New", .Cursor = Cursors.Hand}
+    Private lblUpdate As New Label With {.Left = 100, .Top = 424, .Width = 80, .Text = "Update", .Cursor = Cursors.Hand}
+    Private lblExit As New Label With {.Left = 190, .Top = 424, .Width = 80, .Text = "Exit", .Cursor = Cursors.Hand}
+    Private lblStatus As New Label With {.Left = 280, .Top = 424, .Width = 290}
     Private _ItemMAutoID As String = Nothing
     Private _Mode As AppEnums.ITEMPOSMODE
     Private _PriceLists As DataTable
@@ -70,9 +70,8 @@ Public Class ItemManagement
             Prompts.PopulateCombo(cmbSubGroup, AppEnums.PromptSeparator.ITEM_CLUB_GROUP)
             Prompts.PopulateCombo(cmbCounter, AppEnums.PromptSeparator.COUNTER_ID)
             objBuffer.PopulateContains(cmbInvoiceGroup, objBuffer.GetInvoiceGroups, "InvoiceGroupTitle", "InvoiceGroupID")
-            Dim colSubItem As New DataGridViewComboBoxColumn With {.Name = "SubItemID", .HeaderText = "Sub item", .DisplayMember = "PromptTag", .ValueMember = "PromptValue",
-                .DataSource = DB.Query("SELECT PromptTag,PromptValue FROM ST_Prompts WHERE PromptSeparator=@p0 AND IsDeleted=0 ORDER BY PromptPriority,PromptValue", AppEnums.PromptSeparator.SUB_ITEM)}
-            dgvSubItems.Columns.Add(colSubItem)
+            ' The sub item cells hold the titles of ST_Prompts 2005 (blank is sub item 0).
+            dgvSubItems.Columns.Add("SubItem", "Sub item")
             dgvSubItems.Columns.Add("ItemCode", "Code")
             dgvSubItems.Columns.Add("FullItemName", "Full item name")
             _PriceLists = objBuffer.GetPriceLists
@@ -121,7 +120,7 @@ Public Class ItemManagement
                 If cmbInvoiceGroup.Items.Count > 0 Then cmbInvoiceGroup.SelectedIndex = 0
                 txtVAT.Text = "0" : txtServiceTax.Text = "0" : txtServiceCharge.Text = "0"
                 chkDiscount.Checked = True
-                If dgvSubItems.Columns.Count > 0 Then dgvSubItems.Rows.Add(New Object() {0})
+                If dgvSubItems.Columns.Count > 0 Then dgvSubItems.Rows.Add(New Object() {Prompts.GetTag(0, AppEnums.PromptSeparator.SUB_ITEM)})
                 Exit Sub
             End If
             With Master.Rows(0)
@@ -143,8 +142,9 @@ Public Class ItemManagement
             ' One grid row per sub item, its price on each list in that list's column.
             Dim GridRow As DataGridViewRow = Nothing
             For Each MyRow As DataRow In Details.Rows
-                If GridRow Is Nothing OrElse CInt(GridRow.Cells("SubItemID").Value) <> CInt(MyRow("SubItemID")) Then
-                    GridRow = dgvSubItems.Rows(dgvSubItems.Rows.Add(CInt(MyRow("SubItemID")), MyRow("ItemCode").ToString, MyRow("FullItemName").ToString))
+                If GridRow Is Nothing OrElse CInt(GridRow.Tag) <> CInt(MyRow("SubItemID")) Then
+                    GridRow = dgvSubItems.Rows(dgvSubItems.Rows.Add(Prompts.GetTag(CInt(MyRow("SubItemID")), AppEnums.PromptSeparator.SUB_ITEM), MyRow("ItemCode").ToString, MyRow("FullItemName").ToString))
+                    GridRow.Tag = CInt(MyRow("SubItemID"))
                 End If
                 If dgvSubItems.Columns.Contains("PL" & MyRow("PriceListTitleID").ToString) Then GridRow.Cells("PL" & MyRow("PriceListTitleID").ToString).Value = MyRow("Amount").ToString
             Next
@@ -153,14 +153,27 @@ Public Class ItemManagement
         End Try
     End Sub
 
-    ''' <summary>The value of a look-up chosen or typed; a new title is added to ST_Prompts.</summary>
-    Private Function PromptID(ByVal MyCombo As ComboBox, ByVal Separator As Integer) As Integer
-        Dim MyText As String = MyCombo.Text.Trim
+    ''' <summary>The sub item title of a grid row, blank for sub item 0.</summary>
+    Private Function SubItemTitle(ByVal GridRow As DataGridViewRow) As String
+        Dim MyText As String = If(GridRow.Cells("SubItem").Value, "").ToString.Trim.ToUpper
+        If MyText = Prompts.GetTag(0, AppEnums.PromptSeparator.SUB_ITEM).ToUpper Then Return ""
+        Return MyText
+    End Function
+
+    ''' <summary>The value of a look-up title chosen or typed; a new title is added to ST_Prompts. Blank is 0.</summary>
+    Private Function PromptID(ByVal MyText As String, ByVal Separator As Integer) As Integer
+        MyText = MyText.Trim
         If MyText = Nothing Then Return 0
         Dim Found As DataTable = DB.Query("SELECT PromptValue FROM ST_Prompts WHERE PromptSeparator=@p0 AND PromptTag=@p1 AND IsDeleted=0", Separator, MyText)
         If Found.Rows.Count > 0 Then Return CInt(Found.Rows(0)(0))
         Dim NewID As Integer = CInt(DB.Scalar("SELECT IFNULL(MAX(PromptValue),0)+1 FROM ST_Prompts WHERE PromptSeparator=@p0", Separator))
         DB.Run("INSERT INTO ST_Prompts (PromptSeparator, PromptValue, PromptTag, PromptPriority, IsDeleted) VALUES (@p0,@p1,@p2,@p1,0)", Separator, NewID, MyText)
+        Return NewID
+    End Function
+
+    Private Function PromptID(ByVal MyCombo As ComboBox, ByVal Separator As Integer) As Integer
+        Dim MyText As String = MyCombo.Text.Trim
+        Dim NewID As Integer = PromptID(MyText, Separator)
         Prompts.PopulateCombo(MyCombo, Separator)
         MyCombo.SelectedValue = NewID
         Return NewID
@@ -175,12 +188,12 @@ Public Class ItemManagement
                 Exit Sub
             End If
             ' Each sub item once, its code not used by another row, and a price on at least one list.
-            Dim SubItems As New List(Of Integer), Codes As New List(Of String), Priced As Boolean = False
+            Dim SubItems As New List(Of String), Codes As New List(Of String), Priced As Boolean = False
             For Each GridRow As DataGridViewRow In dgvSubItems.Rows
                 If GridRow.IsNewRow Then Continue For
-                Dim MySubItemID As Integer = CInt(Val(If(GridRow.Cells("SubItemID").Value, 0).ToString))
+                Dim MySubItem As String = SubItemTitle(GridRow)
                 Dim MyCode As String = If(GridRow.Cells("ItemCode").Value, "").ToString.Trim
-                If SubItems.Contains(MySubItemID) Then
+                If SubItems.Contains(MySubItem) Then
                     LiveLine20Functions.DisplayStatusMessage("Sub item twice", lblStatus, Color.Red)
                     Exit Sub
                 End If
@@ -188,7 +201,7 @@ Public Class ItemManagement
                     LiveLine20Functions.DisplayStatusMessage("Code " & MyCode & " Already Exist", lblStatus, Color.Red)
                     Exit Sub
                 End If
-                SubItems.Add(MySubItemID) : Codes.Add(MyCode)
+                SubItems.Add(MySubItem) : Codes.Add(MyCode)
                 For Each MyRow As DataRow In _PriceLists.Rows
                     If If(GridRow.Cells("PL" & MyRow("PriceListTitleID").ToString).Value, "").ToString.Trim <> Nothing Then Priced = True
                 Next
@@ -218,7 +231,7 @@ Public Class ItemManagement
             Dim Kept As New List(Of String)
             For Each GridRow As DataGridViewRow In dgvSubItems.Rows
                 If GridRow.IsNewRow Then Continue For
-                Dim MySubItemID As Integer = CInt(Val(If(GridRow.Cells("SubItemID").Value, 0).ToString))
+                Dim MySubItemID As Integer = PromptID(SubItemTitle(GridRow), AppEnums.PromptSeparator.SUB_ITEM)
                 Dim FullItemName As String = If(GridRow.Cells("FullItemName").Value, "").ToString.Trim
                 If FullItemName = Nothing Then
                     FullItemName = txtItemName.Text.Trim

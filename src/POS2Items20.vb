@@ -651,10 +651,10 @@ Public Class POS2Items20
                 Return DefaultPriceListID
             End If
             Dim mDT3 As New DataTable()
-            mDT3.Rows.Add("PriceListTitleID")
-            mDT3.Rows.Add("StartTime", Type.GetType("System.DateTime"))
-            mDT3.Rows.Add("EndTime", Type.GetType("System.DateTime"))
-            mDT3.Rows.Add("Position", Type.GetType("System.Double"))
+            mDT3.Columns.Add("PriceListTitleID")
+            mDT3.Columns.Add("StartTime", Type.GetType("System.DateTime"))
+            mDT3.Columns.Add("EndTime", Type.GetType("System.DateTime"))
+            mDT3.Columns.Add("Position", Type.GetType("System.Double"))
             Dim dr2 As DataRow
 
             For Each dr As DataRow In mDT2.Select("", "StartTime DESC")
@@ -673,7 +673,7 @@ Public Class POS2Items20
                 End If
             Next
 
-            Dim mFilteredDR() As DataRow = mDT3.Select("StartTime<='" & MyDateTime & "' AND " & MyDateTime & ">EndTime")
+            Dim mFilteredDR() As DataRow = mDT3.Select("StartTime<='" & MyDateTime & "' AND EndTime>'" & MyDateTime & "'")
             If mFilteredDR.Length > 0 Then
                 ' The chosen price list stays cached until its end time.
                 sNextPriceListChangeDateTime = mFilteredDR(0)("EndTime")

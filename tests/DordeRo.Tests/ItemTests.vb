@@ -101,4 +101,12 @@ Public Class ItemTests
         Assert.Equal("Masala Chai", Page.Rows(2)("ItemTitle").ToString)
     End Sub
 
+    <Fact>
+    Public Sub TheClassicCatalogueTakesTheHappyHourListInItsHoursOnly()
+        TestDatabase.SignInAsAdministrator()
+        Dim List2 As Integer = SecondPriceList()
+        Assert.Equal(List2, New POS2Items20(10, 7, False).GetCurrentPriceList(1, Today.AddDays(1).AddHours(18)))
+        Assert.Equal(1, New POS2Items20(10, 7, False).GetCurrentPriceList(1, Today.AddDays(1).AddHours(12)))
+    End Sub
+
 End Class

@@ -5,7 +5,7 @@ Imports LiveLineD20.DLLObjects
 ''' The item master: the items of tblItemM with their group, category and sub group, and their
 ''' tblItemD rows, one per sub item and price list, with code, name, price, taxes, invoice group,
 ''' order-ticket counter and discount flag (what query 86 and the order engines read). A group,
-''' category, sub group or counter typed that is not in its list is added to ST_Prompts. A blank
+''' category, sub group, counter or sub item typed that is not in its list is added to ST_Prompts. A blank
 ''' price leaves the sub item off that price list.
 ''' </summary>
 Public Class ItemManagement
@@ -31,6 +31,7 @@ Public Class ItemManagement
     Private lblExit As New Label With {.Left = 190, .Top = 424, .Width = 80, .Text = "Exit", .Cursor = Cursors.Hand}
     Private lblStatus As New Label With {.Left = 280, .Top = 424, .Width = 290}
     Private _ItemMAutoID As String = Nothing
+    ''' <summary>The callers open it in DORDERO mode: the items it adds are POS items (ItemType.POS_ITEM).</summary>
     Private _Mode As AppEnums.ITEMPOSMODE
     Private _PriceLists As DataTable
 
@@ -53,7 +54,6 @@ Public Class ItemManagement
         AddHandler Load, AddressOf FormLoad
         AddHandler txtSearch.TextChanged, Sub() ShowItems()
         AddHandler dgvItems.SelectionChanged, AddressOf SelectItem
-        AddHandler dgvSubItems.DataError, Sub(s As Object, e As DataGridViewDataErrorEventArgs) e.ThrowException = False
         AddHandler lblNew.Click, Sub() SetItem(Nothing)
         AddHandler lblUpdate.Click, AddressOf UpdateItem
         AddHandler lblExit.Click, Sub() Close()

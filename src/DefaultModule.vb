@@ -52,6 +52,7 @@ Public Module DefaultModule
         _MyConnectionString = ConnectionString("DordeRoClub")
         _MyOrganizationTitle = objSetting.GlobalSetting.OutletTitle
         bBeep = objSetting.LocalSetting.Sound <> 0
+        ApplicationEssential.MyTodaysDate = DB.GetDateTime
     End Sub
 
     ''' <summary>The screen that LocalSetting.StartUpID names; the configuration while this machine has no settings row.</summary>

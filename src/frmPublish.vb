@@ -6,7 +6,8 @@ Imports System.IO
 Public Class frmPublish
     Dim DBPublish As DB30
     Dim sMySQL As String = Nothing
-    Private _ApplicationPath As String = AppDomain.CurrentDomain.BaseDirectory + "Environment\OnePOSMISConnectionString.SETTINGS"
+    ' Mono 6.8 ignores MONO_IOMAP, so a "\" inside the path would name a file, not the Environment folder.
+    Private _ApplicationPath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Environment", "OnePOSMISConnectionString.SETTINGS")
     Dim LastPublishDateTime As Date = "01 Jan 1800 00:00"
     Dim MyConnectionString As String = Nothing
     Dim bUpdating As Boolean = False

@@ -124,8 +124,15 @@ Namespace LiveLineD20
             Return u.UserInfoAutoID
         End Function
 
+        ''' <summary>The user name and password this dialog is answered with when no window may be shown (tests);
+        ''' Nothing: it answers Cancel.</summary>
+        Public Shared Property HeadlessSignIn As String()
+
         Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
+            If NoUI() Then
+                If HeadlessSignIn IsNot Nothing AndAlso Check(HeadlessSignIn(0), HeadlessSignIn(1)) Then Return DialogResult.OK
+                Return DialogResult.Cancel
+            End If
             Return MyBase.ShowDialog()
         End Function
 

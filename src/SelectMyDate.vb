@@ -8,33 +8,35 @@ Imports LiveLineD20.DLLObjects
 Public Class SelectMyDate
     Inherits Form
 
-    Private calDate As New MonthCalendar With {.MaxSelectionCount = 1, .Location = New Point(12, 12)}
+    Private dtpDate As New DateTimePicker With {.Format = DateTimePickerFormat.Custom, .CustomFormat = "dd MMM yyyy", .Location = New Point(12, 12), .Width = 200}
+    Private WithEvents btnOK As New Button With {.Text = "OK", .Location = New Point(56, 48), .Width = 75}
+    Private WithEvents btnCancel As New Button With {.Text = "Cancel", .Location = New Point(137, 48), .Width = 75}
     Private _Result As MyReturnType = MyReturnType.Cancel
 
     Public Sub New()
         Text = "Select Date"
         FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(250, 210)
+        StartPosition = FormStartPosition.CenterScreen
+        ClientSize = New Size(224, 84)
         MaximizeBox = False
         MinimizeBox = False
-        KeyPreview = True
-        Controls.Add(calDate)
-        AddHandler calDate.DateSelected, AddressOf DateChosen
+        Controls.AddRange(New Control() {dtpDate, btnOK, btnCancel})
+        AcceptButton = btnOK
+        CancelButton = btnCancel
     End Sub
 
     Public Property MyDateString() As String
         Get
-            Return Format(calDate.SelectionStart, "dd MMM yyyy")
+            Return Format(dtpDate.Value, "dd MMM yyyy")
         End Get
         Set(ByVal value As String)
-            If IsDate(value) Then calDate.SetDate(CDate(value))
+            If IsDate(value) Then dtpDate.Value = CDate(value)
         End Set
     End Property
 
     Public ReadOnly Property MyDate() As Date
         Get
-            Return calDate.SelectionStart.Date
+            Return dtpDate.Value.Date
         End Get
     End Property
 
@@ -44,14 +46,13 @@ Public Class SelectMyDate
         End Get
     End Property
 
-    Private Sub DateChosen(ByVal sender As Object, ByVal e As DateRangeEventArgs)
+    Private Sub DateChosen(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         _Result = MyReturnType.Okay
         Close()
     End Sub
 
-    Private Sub KeyOperations(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.Enter Then DateChosen(Nothing, Nothing)
-        If e.KeyCode = Keys.Escape Then Close()
+    Private Sub CloseForm(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
+        Close()
     End Sub
 
 End Class

@@ -55,12 +55,12 @@ Public Class frmPublish
 
     Private Sub KeyOperations(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
-            Select Case e.KeyCode
+            Select Case e.KeyData
                 Case Keys.Escape
                     Close()
-                Case e.Modifiers = Keys.Control And Keys.D1, e.Modifiers = Keys.Control And Keys.NumPad1
+                Case Keys.Control Or Keys.D1, Keys.Control Or Keys.NumPad1
                     ShowModifyDate(lblToDate, Nothing)
-                Case e.Modifiers = Keys.Control And Keys.Enter
+                Case Keys.Control Or Keys.Enter
                     PublishData(Nothing, Nothing)
             End Select
         Catch ex As Exception

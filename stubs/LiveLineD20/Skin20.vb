@@ -31,6 +31,16 @@ Namespace LiveLineD20
 
         Public Sub SkinForm(ByVal form As Form)
             form.BackColor = MySkin.FormBackGroundColor
+            ' Mono docks a designer panel's children before the form's font scaling moves them (a label docked
+            ' Right lands outside the panel), so every container is laid out again once the form is shown.
+            AddHandler form.Shown, Sub() LayOutAgain(form)
+        End Sub
+
+        Private Sub LayOutAgain(ByVal parent As Control)
+            For Each child As Control In parent.Controls
+                LayOutAgain(child)
+            Next
+            parent.PerformLayout()
         End Sub
 
         Public Sub SkinPanel(ByVal panel As Control, Optional ByVal unused As Object = Nothing)

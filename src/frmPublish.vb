@@ -6,7 +6,8 @@ Imports System.IO
 Public Class frmPublish
     Dim DBPublish As DB30
     Dim sMySQL As String = Nothing
-    Private _ApplicationPath As String = AppDomain.CurrentDomain.BaseDirectory + "Environment\OnePOSMISConnectionString.SETTINGS"
+    ' Mono 6.8 ignores MONO_IOMAP, so a "\" inside the path would name a file, not the Environment folder.
+    Private _ApplicationPath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Environment", "OnePOSMISConnectionString.SETTINGS")
     Dim LastPublishDateTime As Date = "01 Jan 1800 00:00"
     Dim MyConnectionString As String = Nothing
     Dim bUpdating As Boolean = False
@@ -54,12 +55,12 @@ Public Class frmPublish
 
     Private Sub KeyOperations(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
-            Select Case e.KeyCode
+            Select Case e.KeyData
                 Case Keys.Escape
                     Close()
-                Case e.Modifiers = Keys.Control And Keys.D1, e.Modifiers = Keys.Control And Keys.NumPad1
+                Case Keys.Control Or Keys.D1, Keys.Control Or Keys.NumPad1
                     ShowModifyDate(lblToDate, Nothing)
-                Case e.Modifiers = Keys.Control And Keys.Enter
+                Case Keys.Control Or Keys.Enter
                     PublishData(Nothing, Nothing)
             End Select
         Catch ex As Exception

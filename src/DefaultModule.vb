@@ -58,9 +58,12 @@ Public Module DefaultModule
     Public Function StartUpForm() As Form
         With objSetting.LocalSetting
             If String.IsNullOrEmpty(.SettingLAutoID) Then Return New ManageSettings
-            ' The touch and classic POS (1), the analysis dashboard (2) and the cash counter (3)
-            ' join here as they come into the build.
-            Return New ManageSettings
+            ' The touch and classic POS (1) and the analysis dashboard (2) join here as they come
+            ' into the build.
+            Select Case .StartUpID
+                Case Settings.StartUp.CASHIER : Return New PaymentSettlement
+                Case Else : Return New ManageSettings
+            End Select
         End With
     End Function
 

@@ -41,7 +41,7 @@ Partial Public Class PaymentSettlement
     Friend WithEvents colSessionAutoID As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents lblSettlmentDate As System.Windows.Forms.Label
 
-    Private Sub ShowDate(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowDate(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblFromDate.Click, lblToDate.Click
         Try
             Dim lbl As Label = CType(sender, Label)
             ModifyDate(lbl)
@@ -51,7 +51,7 @@ Partial Public Class PaymentSettlement
     End Sub
 
 
-    Private Sub SelectionofRowFromGrid(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectionofRowFromGrid(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblUp.Click, lblDown.Click
         Try
             Me.tmrPaymentSettelement.Enabled = False
             Me.dgvSearch.Focus()
@@ -67,17 +67,17 @@ Partial Public Class PaymentSettlement
         End Try
     End Sub
 
-    Private Sub LostFocusForTextBox(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LostFocusForTextBox(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtInvoiceNumber.LostFocus, txtCreditCard.LostFocus, txtCreditOnly.LostFocus, txtCuppon.LostFocus, txtMembershipCard.LostFocus, txtOtherAmount.LostFocus, txtTipAmount.LostFocus, txtNarration.LostFocus, txtSearchCustomer.LostFocus
         Skin.SetHoverColor(sender, Skin20.FocusType.Leave)
     End Sub
 
-    Private Sub GotFocusForTextBox(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GotFocusForTextBox(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtInvoiceNumber.GotFocus, txtCreditCard.GotFocus, txtCreditOnly.GotFocus, txtCuppon.GotFocus, txtMembershipCard.GotFocus, txtOtherAmount.GotFocus, txtTipAmount.GotFocus, txtNarration.GotFocus, txtSearchCustomer.GotFocus
         Dim txtBox As TextBox = CType(sender, TextBox)
         Skin.SetHoverColor(sender, Skin20.FocusType.GotFocus)
         txtBox.SelectAll()
     End Sub
 
-    Private Sub SetAmount(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SetAmount(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblCash.Click, lblCreditCard.Click, lblCreditOnly.Click, lblCuppon.Click, lblMembershipCard.Click, lblOtherAmount.Click
         Try
             txtCreditCard.Text = 0
             txtCreditOnly.Text = 0
@@ -112,7 +112,7 @@ Partial Public Class PaymentSettlement
         End Try
     End Sub
 
-    Private Sub SelectCustomerName(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectCustomerName(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblCustomerName.Click
         Try
             If Me.lblCustomerName.Visible = False Then
                 Exit Sub
@@ -179,7 +179,7 @@ Partial Public Class PaymentSettlement
         End Try
     End Sub
 
-    Private Sub SetRefreshInterval(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SetRefreshInterval(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmSetRefreshInterval.Click
         Try
             If Me.bAutoRefresh = False Then
                 Exit Sub
@@ -205,7 +205,7 @@ Partial Public Class PaymentSettlement
         End Try
     End Sub
 
-    Private Sub cmsPaymentSetellement_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub cmsPaymentSetellement_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmsPayRefreshTime.Opening
         Try
             If bAutoRefresh Then
                 tsmSetRefreshInterval.Visible = True
@@ -217,11 +217,11 @@ Partial Public Class PaymentSettlement
         End Try
     End Sub
 
-    Private Sub tmrPaymentSettelement_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tmrPaymentSettelement_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrPaymentSettelement.Tick
         LoadTransactions(Settlement30.SearchMode.LOAD)
     End Sub
 
-    Private Sub ShowUnsettleInvoices(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowUnsettleInvoices(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblRefresh.Click
         If Me.bAutoRefresh = True Then
             txtSearchCustomer.Text = Nothing
             Me.tmrPaymentSettelement.Enabled = True
@@ -231,7 +231,7 @@ Partial Public Class PaymentSettlement
         LoadTransactions(Settlement30.SearchMode.LOAD)
     End Sub
 
-    Private Sub SortResults(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SortResults(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbldgvInvoiceNumber.Click, lbldgvInvoiceGroup.Click
         Try
             Dim lblbtn As Label
             lblbtn = CType(sender, Label)
@@ -241,7 +241,7 @@ Partial Public Class PaymentSettlement
         End Try
     End Sub
 
-    Private Sub InvoicePreview(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub InvoicePreview(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmPreview.Click
         Try
             If dgvSearch.RowCount = 0 Then Exit Sub
             Dim strGroupAutoID As String = dgvSearch.Item("colGroupAutoID", dgvSearch.CurrentRow.Index).Value.ToString
@@ -252,13 +252,13 @@ Partial Public Class PaymentSettlement
         End Try
     End Sub
 
-    Private Sub InvoicePrint(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub InvoicePrint(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblPrint.Click, tsmPrint.Click
         If dgvSearch.RowCount = 0 Then Exit Sub
         Dim strSessionAutoID As String = dgvSearch.Item("colSessionAutoID", dgvSearch.CurrentRow.Index).Value.ToString
         objInvoice30.PrintInvoices(strSessionAutoID, 1, Nothing)
     End Sub
 
-    Private Sub EditInvoice(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub EditInvoice(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblEdit.Click, tsmBillEdit.Click
         Try
             If dgvSearch.RowCount = 0 Then Exit Sub
             If CheckAccessRight(AppEnums.AccessRights.SETTLEMENT_EDIT_INVOICE, False, False) = False Then Exit Sub
@@ -284,13 +284,16 @@ Partial Public Class PaymentSettlement
         End Try
     End Sub
 
-    Private Sub LoadSubMenu(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LoadSubMenu(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAnalysis.Click, lblAccount.Click, lblContactManager.Click
         Dim lbl As Label = CType(sender, Label)
         Dim objForm As New Form
         Select Case lbl.Name
             Case "lblAnalysis"
                 If CheckAccessRight(AppEnums.AccessRights.ANALYSIS_ACCESS, False, False) = False Then Exit Sub
-                objForm = New AnalysisDashboard
+                ' The dashboard is reached by name until it joins the build (issues 9 and 10).
+                Dim MyDashboard As Type = Type.GetType("DordeRo.AnalysisDashboard")
+                If MyDashboard Is Nothing Then Exit Sub
+                objForm = Activator.CreateInstance(MyDashboard)
             Case "lblAccount"
                 If CheckAccessRight(AppEnums.AccessRights.MANAGE_ACCOUNTS, False, False) = False Then Exit Sub
                 If lblCustomerName.Tag = Nothing Then
@@ -312,12 +315,12 @@ Partial Public Class PaymentSettlement
 
     End Sub
 
-    Private Sub RemoveContactReference(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RemoveContactReference(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblRemoveContactReference.Click
         lblCustomerName.Text = "Select Customer [F7]"
         lblCustomerName.Tag = Nothing
     End Sub
 
-    Private Sub lblSettlmentDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblSettlmentDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblSettlmentDate.Click
         Try
             If Me.lblSettlmentDate.Text = Nothing Then Exit Sub
             ModifyDate(lblSettlmentDate)
@@ -326,7 +329,7 @@ Partial Public Class PaymentSettlement
         End Try
     End Sub
 
-    Private Sub UpdateClubMember(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateClubMember(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblClubMember.Click
         Try
             If dgvSearch.Rows.Count = 0 Then Exit Sub
             If _Enivornment.Setting10 = False Then Exit Sub
@@ -386,11 +389,11 @@ Partial Public Class PaymentSettlement
 
     End Sub
 
-    Private Sub dgvSearch_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub dgvSearch_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgvSearch.DoubleClick
         InvoicePreview(Nothing, Nothing)
     End Sub
 
-    Private Sub CloseForm(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CloseForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblExit.Click
         tmrPaymentSettelement.Enabled = False
         Me.Close()
     End Sub

@@ -6,7 +6,7 @@ Partial Public Class PaymentSettlement
     Private objPaymentSettlement As Settlement30
 
 
-    Private Sub SettleRoomService(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SettleRoomService(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblRoomService.Click
         Try
             If objSetting.GlobalSetting.DwellInnDatabase = Nothing Then Exit Sub
             ' Comparing Count with Nothing means comparing with 0, so an empty grid exits.

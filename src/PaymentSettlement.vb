@@ -10,13 +10,17 @@ Partial Public Class PaymentSettlement
     ''' This loads the settlement for the current grid row and sets the settle and void buttons by
     ''' its type. Types other than the three handled leave the buttons as they are.
     ''' </summary>
-    Private Sub SetDataToControls(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SetDataToControls(ByVal sender As Object, ByVal e As EventArgs) Handles dgvSearch.SelectionChanged
         Try
             ClearControls()
             ' CurrentRow is read below, so an empty grid must leave before it.
-            If dgvSearch.RowCount = 0 Then
+            If dgvSearch.RowCount = 0 OrElse Disposing Then
                 Exit Sub
             End If
+            ' Mono leaves a freshly bound list with its first row selected but no current row, so
+            ' the call after binding makes that row current; while binding there is none yet.
+            If dgvSearch.CurrentRow Is Nothing AndAlso sender Is Nothing Then dgvSearch.CurrentCell = dgvSearch.Item("colInvoiceNumber", 0)
+            If dgvSearch.CurrentRow Is Nothing Then Exit Sub
             objPaymentSettlement = New Settlement30(dgvSearch.Item("colSettlementAutoID", dgvSearch.CurrentRow.Index).Value)
             SetPaymentDetails()
             ' Green is the default; complimentary and void rows switch it to red below.
@@ -171,7 +175,7 @@ Partial Public Class PaymentSettlement
         End Try
     End Sub
 
-    Private Sub PaymentCalculation(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub PaymentCalculation(ByVal sender As Object, ByVal e As EventArgs) Handles txtCreditCard.TextChanged, txtCreditOnly.TextChanged, txtCuppon.TextChanged, txtMembershipCard.TextChanged, txtOtherAmount.TextChanged
         Try
             ' Assigned without a cast check, so a sender that is not a TextBox fails here and is
             ' reported by ShowError.
@@ -227,7 +231,7 @@ Partial Public Class PaymentSettlement
         End Try
     End Sub
 
-    Private Sub SettlePayment(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SettlePayment(ByVal sender As Object, ByVal e As EventArgs) Handles cmdSettle.Click
         Try
             Dim sAllianceID As String = Nothing
 
@@ -337,11 +341,11 @@ Partial Public Class PaymentSettlement
                     ' in are all zero.
                     objPaymentSettlement.PaidComplementary = iNetAmount
                     objPaymentSettlement.SettlementTypeID = SettlementTypeID.COMPLEMENTARY
-                    DB.Execute("UPDATE tblInvoice30 SET InvoiceTypeID=" & InvoiceTypeID.COMPLIMENTARY_ROOM_SERVICE & ",InvoiceStatusID= " & InvoiceStatusID.ACTIVE & " WHERE GroupAutoID='" & Replace(objPaymentSettlement.GroupAutoID, "'", "''") & "'")
+                    DB.Execute("UPDATE tblInvoice30 SET InvoiceTypeID=" & InvoiceTypeID.COMPLEMENTRY & ",InvoiceStatusID= " & InvoiceStatusID.BILLED & " WHERE GroupAutoID='" & Replace(objPaymentSettlement.GroupAutoID, "'", "''") & "'")
                 End If
                 If _IsVoid Then
                     objPaymentSettlement.SettlementTypeID = SettlementTypeID.VOID
-                    DB.Execute("UPDATE tblInvoice30 SET InvoiceTypeID=" & InvoiceTypeID.VOID_ROOM_SERVICE & ",InvoiceStatusID= " & InvoiceStatusID.ACTIVE & " WHERE GroupAutoID='" & Replace(objPaymentSettlement.GroupAutoID, "'", "''") & "'")
+                    DB.Execute("UPDATE tblInvoice30 SET InvoiceTypeID=" & InvoiceTypeID.VOID & ",InvoiceStatusID= " & InvoiceStatusID.BILLED & " WHERE GroupAutoID='" & Replace(objPaymentSettlement.GroupAutoID, "'", "''") & "'")
                 End If
 
                 ' The voucher amount is read from the credit text box, not from the
@@ -359,7 +363,7 @@ Partial Public Class PaymentSettlement
             Else
                 objPaymentSettlement.SettlementTypeID = SettlementTypeID.STANDARD
                 objPaymentSettlement.PaidComplementary = 0
-                DB.Execute("UPDATE tblInvoice30 SET InvoiceTypeID=" & InvoiceTypeID.STANDARD_ROOM_SERVICE & ",InvoiceStatusID= " & InvoiceStatusID.ACTIVE & " WHERE GroupAutoID='" & Replace(objPaymentSettlement.GroupAutoID, "'", "''") & "'")
+                DB.Execute("UPDATE tblInvoice30 SET InvoiceTypeID=" & InvoiceTypeID.STANDARD & ",InvoiceStatusID= " & InvoiceStatusID.BILLED & " WHERE GroupAutoID='" & Replace(objPaymentSettlement.GroupAutoID, "'", "''") & "'")
                 objPaymentSettlement.Update()
                 ' The current row is patched in place instead of reloading, so the selection stays
                 ' on the same invoice.
@@ -385,7 +389,7 @@ Partial Public Class PaymentSettlement
     ''' Void is only enabled for unsettled standard or room-service rows and for voided rows, so the
     ''' settled branch below acts as undo void.
     ''' </summary>
-    Private Sub SettleVoid(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SettleVoid(ByVal sender As Object, ByVal e As EventArgs) Handles cmdVoid.Click
         Try
             lblStatus.Text = Nothing
             Dim dVoidDate As Date = MyDate
@@ -393,7 +397,7 @@ Partial Public Class PaymentSettlement
             If objPaymentSettlement.IsSettled = False Then
                 Dim frmMessageBox As New MessageBox2("You are about to VOID Current Invoice" & ControlChars.NewLine & "Continue?", "Confirm VOID", MessageBox2.MessageIcons.WARNING, bBeep, 10, Nothing, True)
                 frmMessageBox.ShowDialog()
-                If frmMessageBox.GetResults Then
+                If frmMessageBox.GetResults = DLLObjects.MyReturnType.Yes Then
                     If Me.txtNarration.Text.Trim.ToString = Nothing Then
                         DisplayStatusMessage("Enter Narration", lblStatus, Color.Red, True)
                         Me.txtNarration.Focus()

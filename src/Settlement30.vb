@@ -32,7 +32,12 @@ Public Class Settlement30
     Public Property TimeSlabID As Short
     Public Property IsModified As Integer
     Public Property IsDeleted As Integer
-    Public Property IsSettled As Integer
+    ''' <summary>
+    ''' True once paid, complimentary, void or room service. The callers test it as a Boolean
+    ''' ("= True", "If ... Then") and write 1, 0, -1 or the SettlementStatusID values into it; the
+    ''' table stores it as 1 or 0.
+    ''' </summary>
+    Public Property IsSettled As Boolean
     Public Property SettlementTypeID As AppEnums.SettlementTypeID
     Public Property NetPaidAmount As Double
     Public Property PaidCashAmount As Double
@@ -67,6 +72,40 @@ Public Class Settlement30
             LiveLine20Functions.ShowError(Err)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The bills of the cash counter's list, by invoice date and number. SEARCH: the bills dated
+    ''' FromDate to ToDate whose number contains InvoiceNumber. LOAD: the bills dated FromDate to
+    ''' ToDate, and the ones before them still unsettled. Non-chargeable bills only when asked.
+    ''' InvoiceStatus is left blank for the screen to fill in.
+    ''' </summary>
+    Public Function LoadTransactions(ByVal Mode As SearchMode, ByVal IncludeNonChargeable As Boolean, ByVal InvoiceNumber As String, ByVal FromDate As Date, ByVal ToDate As Date) As DataTable
+        Dim MySQL As String = "SELECT s.SettlementAutoID, s.SettlementTypeID, s.IsSettled, c.SectionTitle, g.InvoiceGroupTitle, s.SalePointTitle," & _
+            " s.InvoiceNumber, s.InvoiceDate, s.NetPaidAmount, '' AS InvoiceStatus, s.GroupAutoID, s.SessionAutoID" & _
+            " FROM tblSettlement30 s LEFT JOIN tblSection c ON c.SectionAutoID=s.SectionAutoID" & _
+            " LEFT JOIN ST_InvoiceGroup g ON g.InvoiceGroupID=s.InvoiceGroupID" & _
+            " WHERE s.IsDeleted=0 AND (@p2=1 OR s.SettlementTypeID<>" & CInt(AppEnums.SettlementTypeID.NON_CHARGEABLE) & ")"
+        If Mode = SearchMode.SEARCH Then
+            MySQL &= " AND s.InvoiceDate>=@p0 AND s.InvoiceDate<@p1 AND s.InvoiceNumber LIKE @p3"
+        Else
+            MySQL &= " AND s.InvoiceDate<@p1 AND (s.InvoiceDate>=@p0 OR s.IsSettled=0)"
+        End If
+        MySQL &= " ORDER BY s.InvoiceDate, s.InvoiceNumber"
+        Dim MyTable As DataTable = DB.Query(MySQL, FromDate.Date, ToDate.Date.AddDays(1), If(IncludeNonChargeable, 1, 0), "%" & If(InvoiceNumber, "") & "%")
+        ' The screen writes the status letters into InvoiceStatus and compares IsSettled with 1.
+        Dim MyResult As DataTable = MyTable.Clone
+        MyResult.Columns("IsSettled").DataType = GetType(Integer)
+        MyResult.Columns("SettlementTypeID").DataType = GetType(Integer)
+        MyResult.Columns("InvoiceStatus").DataType = GetType(String)
+        For Each MyColumn As DataColumn In MyResult.Columns
+            MyColumn.ReadOnly = False
+            If MyColumn.DataType Is GetType(String) Then MyColumn.MaxLength = -1
+        Next
+        For Each MyRow As DataRow In MyTable.Rows
+            MyResult.ImportRow(MyRow)
+        Next
+        Return MyResult
+    End Function
 
     ''' <summary>Writes the row: an insert for a new settlement, else an update of every column.</summary>
     Public Sub Update()

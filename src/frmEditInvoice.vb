@@ -541,11 +541,11 @@ Public Class frmEditInvoice
 
     Private Sub ShowInvoiceAmount()
         Select Case _Invoice30.InvoiceAmountViewType
-            Case Invoice30.InvoiceAmountView.TAX_INCLUSIVE_INVOICE_AMOUNT
+            Case Invoice30.InvoiceAmountView.NET_AMOUNT_INCLUDING_TAXES
                 lblNetPay.Text = LiveLineD20.LiveLine20Functions.FormatText(_Invoice30.GetInvoiceTotalIncludingTaxes, LiveLineD20.LiveLine20Functions.FormatType.FTDecimal, 2)
                 lblNetPay.ForeColor = Color.DarkRed
                 ttPOS.SetToolTip(lblNetPay, "Invoice Amount Including Taxes and Other Charges")
-            Case Invoice30.InvoiceAmountView.INVOICE_MINUS_PAID_AMOUNT
+            Case Invoice30.InvoiceAmountView.NET_AMOUNT
                 lblNetPay.Text = LiveLineD20.LiveLine20Functions.FormatText(_Invoice30.GetInvoicesTotal, LiveLineD20.LiveLine20Functions.FormatType.FTDecimal, 2)
                 lblNetPay.ForeColor = Color.DarkRed
                 ttPOS.SetToolTip(lblNetPay, "Invoice Amount")
@@ -719,7 +719,7 @@ Public Class frmEditInvoice
                     Select Case OTStatusID
                         Case AppEnums.KOTStatusID.OPEN
                             _Invoice30.UpdateInvoiceRow(objInvoiceRowD.InvoiceAutoID, iNewQuantity, Invoice30.InvoiceRowUpdateType.UPDATE_QUANTITY, True, _NCEdit)
-                        Case AppEnums.KOTStatusID.NEW, AppEnums.KOTStatusID.COMPLETED
+                        Case AppEnums.KOTStatusID.ORDER_TICKET_PRINTED, AppEnums.KOTStatusID.BILLED
                             ' Tickets that are new or completed may only be reduced, and the
                             ' reduction is recorded as a cancelled ticket. Example: 5 to 3 records
                             ' 2. 5 to 7 gives -2 and is ignored.
@@ -757,7 +757,7 @@ Public Class frmEditInvoice
                     Select Case OTStatusID
                         ' Open, new and completed tickets accept a price change. Any other status
                         ' leaves the price alone.
-                        Case AppEnums.KOTStatusID.OPEN, AppEnums.KOTStatusID.NEW, AppEnums.KOTStatusID.COMPLETED
+                        Case AppEnums.KOTStatusID.OPEN, AppEnums.KOTStatusID.ORDER_TICKET_PRINTED, AppEnums.KOTStatusID.BILLED
                             _Invoice30.UpdateInvoiceRow(objInvoiceRowD.InvoiceAutoID, objMsgBox2.GetResults.ReturnValue, Invoice30.InvoiceRowUpdateType.UPDATE_UNIT_PRICE, True, _NCEdit)
                         Case Else
                             Exit Sub

@@ -100,12 +100,14 @@ Partial Public Class PaymentSettlement
         lblDiscountAmount.Text = "0"
         lblStatus.Text = Nothing
         chkComplementary.Checked = False
-        txtCreditCard.Text = "0"
-        txtCreditOnly.Text = "0"
-        txtCuppon.Text = "0"
-        txtMembershipCard.Text = "0"
-        txtOtherAmount.Text = "0"
-        txtTipAmount.Text = "0"
+        ' Emptied rather than zeroed, so the row's amounts written next change them and the cash
+        ' is worked out again from its net amount.
+        txtCreditCard.Text = Nothing
+        txtCreditOnly.Text = Nothing
+        txtCuppon.Text = Nothing
+        txtMembershipCard.Text = Nothing
+        txtOtherAmount.Text = Nothing
+        txtTipAmount.Text = Nothing
         txtNarration.Text = Nothing
         lblCashAmount.Text = "0.00"
         RemoveContactReference(lblRemoveContactReference, Nothing)

@@ -57,6 +57,7 @@ Public Class SettlementTests
         Dim GroupAutoID As String = AddBill("T-101")
         Using frm As PaymentSettlement = OpenCounter("T-101")
             Assert.Contains("Unsettled", CType(Member(frm, "lblResultFound"), Label).Text)
+            Assert.Equal("525.00", CType(Member(frm, "lblCashAmount"), Label).Text)
             CType(Member(frm, "txtCreditCard"), TextBox).Text = "200"
             Assert.Equal("325.00", CType(Member(frm, "lblCashAmount"), Label).Text)
             CType(Member(frm, "txtNarration"), TextBox).Text = "Part card"

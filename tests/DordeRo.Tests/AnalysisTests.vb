@@ -274,7 +274,7 @@ Public Class AnalysisTests
         End Using
         DefaultModule.objSetting.LocalSetting.StartUpID = Settings.StartUp.CASHIER
         Using frm As Form = DefaultModule.StartUpForm
-            Assert.IsType(Of ManageSettings)(frm)
+            Assert.IsType(Of PaymentSettlement)(frm)
         End Using
     End Sub
 

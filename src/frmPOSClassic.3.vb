@@ -265,7 +265,7 @@ Partial Public Class frmPOSClassic
         LoadSalePoint(SectionStatus.SalePoint)
         If b Then
             _ItemView.SetPriceList = SectionStatus.SectionDefaultPriceListID
-            ttBalloon.SetToolTip(lblPriceList, _ItemView.PriceList(SectionStatus.SectionDefaultPriceListID) & vbNewLine & "Change Price List [F8]")
+            ttBalloon.SetToolTip(lblPriceList, _ItemView.GetPriceListTitle(SectionStatus.SectionDefaultPriceListID) & vbNewLine & "Change Price List [F8]")
         End If
     End Sub
 
@@ -350,7 +350,7 @@ Partial Public Class frmPOSClassic
             ' Only a dialog that returns a parcel tag sets the guest name and opens the sale
             ' point. Closing the dialog without one changes nothing.
             If r.ParcelTagAutoID <> Nothing Then
-                _SalePointView.SetGuestDetails(_CurrentSalePoint.SessionAutoID, r.GuestName, "", POS2SalePointView.PhoneTypes.MobilePhone)
+                _SalePointView.SetGuestDetails(_CurrentSalePoint.SessionAutoID, r.GuestName, "", 1)
                 _SalePointView.OpenSalePoint(_CurrentSalePoint.SessionAutoID)
             End If
         Catch

@@ -63,9 +63,9 @@ Partial Public Class frmPOSClassic
                Select Case KOTStatusID
                   ' Price edits are allowed on open lines and on lines whose ticket was printed or
                   ' cancelled. Closed lines and any other status are left unchanged.
-                  Case AppEnums.KOTStatusID.OPEN, AppEnums.KOTStatusID.PRINT_ORDER_TICKET, AppEnums.KOTStatusID.PRINT_CANCEL_ORDER_TICKET
+                  Case AppEnums.KOTStatusID.OPEN, AppEnums.KOTStatusID.ORDER_TICKET_PRINTED, AppEnums.KOTStatusID.CANCELED
                      _Invoice30.UpdateInvoiceRow(POS2InvoiceRowD.InvoiceAutoID, ibNewPrice.GetResults.ReturnValue, POS2Invoice30.InvoiceRowUpdateType.UPDATE_UNIT_PRICE, True)
-                  Case AppEnums.KOTStatusID.CLOSE_KOTS
+                  Case AppEnums.KOTStatusID.BILLED
                      Exit Sub
                End Select
             Case 3 'Quantity
@@ -87,7 +87,7 @@ Partial Public Class frmPOSClassic
                Select Case KOTStatusID
                   Case AppEnums.KOTStatusID.OPEN
                      _Invoice30.UpdateInvoiceRow(POS2InvoiceRowD.InvoiceAutoID, NewQty, POS2Invoice30.InvoiceRowUpdateType.UPDATE_QUANTITY, True)
-                  Case AppEnums.KOTStatusID.PRINT_ORDER_TICKET, AppEnums.KOTStatusID.PRINT_CANCEL_ORDER_TICKET
+                  Case AppEnums.KOTStatusID.ORDER_TICKET_PRINTED, AppEnums.KOTStatusID.CANCELED
                      ' Once a ticket is printed, the quantity can only go down. For example, 5
                      ' reduced to 3 records 2 as deleted. An increase leaves the row unchanged.
                      Dim DeletedQty As Short = PrvQty - NewQty
@@ -402,7 +402,7 @@ Partial Public Class frmPOSClassic
             lblPercent.Tag = AppEnums.PrecentageAmountModeID.AMOUNT
          Else
             lblPercent.Text = "%"
-            lblPercent.Tag = AppEnums.PrecentageAmountModeID.PRECENTAGE
+            lblPercent.Tag = AppEnums.PrecentageAmountModeID.PERCENTAGE
          End If
       Catch ex As Exception
          ShowError(Err)
@@ -454,7 +454,7 @@ Partial Public Class frmPOSClassic
                   Mismach = 0
                Next
 
-            Case AppEnums.PrecentageAmountModeID.PRECENTAGE
+            Case AppEnums.PrecentageAmountModeID.PERCENTAGE
                'Validate Precentage
                If NewDiscountValue > 99 Then NewDiscountValue = 0
                For Each myrow As DataRow In _Invoice30.GetInvoiceDetails.Rows

@@ -47,7 +47,7 @@ Partial Public Class frmPOSClassic
             Dim osec As New Section(dr(0))
             If osec.SectionAutoID = Nothing Then Return
             '<=CheckParcel
-            If osec.SectionTypeID = SectionType.PARCEL Then
+            If osec.SectionTypeID = SectionType.HOME_DELIVERY Then
                 ' Delivery details are required once per parcel session. Apostrophes are doubled
                 ' for the SQL literal.
                 Dim myString As String = "SELECT * FROM tblParcelTag WHERE SessionAutoID='" & Replace(_CurrentSalePoint.SessionAutoID, "'", "''") & "' AND IsDeleted=0"
@@ -99,7 +99,7 @@ Partial Public Class frmPOSClassic
             If objReturn.ReturnType = InvoiceSummary.MyScreenReturnType.RETURN_CLOSE Then Return
 
             Select Case objReturn.ReturnType
-                Case InvoiceSummary.MyScreenReturnType.RETURN_PRINT
+                Case InvoiceSummary.MyScreenReturnType.PRINT_STANDARD
                     ' A permit chosen in the summary dialog takes precedence over looking one up.
                     If objReturn.PermitAutoID = Nothing Then
                         PermitAutoID = GetPermitInformationAutoID()
@@ -118,7 +118,7 @@ Partial Public Class frmPOSClassic
                         ob.ShowDialog()
                     End If
                 ' The complimentary result prints as NON_CHARGEABLE.
-                Case InvoiceSummary.MyScreenReturnType.RETURN_COMPLEMENTRY
+                Case InvoiceSummary.MyScreenReturnType.PRINT_NON_CHARGEABLE
                     If objReturn.PermitAutoID = Nothing Then
                         PermitAutoID = GetPermitInformationAutoID()
                     Else
@@ -137,7 +137,7 @@ Partial Public Class frmPOSClassic
                         _Invoice30.PrintInvoice(objReturn.InvoiceTable, _CurrentSalePoint, InvoiceTypeID.NON_CHARGEABLE, objReturn.SkipPrint, osec.AutoSettelmentTypeID, PermitAutoID, 0, objReturn.Narration)
                     End If
                 ' The remarks-logged result prints as COMPLEMENTRY.
-                Case InvoiceSummary.MyScreenReturnType.RETURN_REMARKS_LOGGED
+                Case InvoiceSummary.MyScreenReturnType.PRINT_COMPLEMENTARY
                     If objReturn.PermitAutoID = Nothing Then
                         PermitAutoID = GetPermitInformationAutoID()
                     Else
@@ -151,10 +151,10 @@ Partial Public Class frmPOSClassic
                     If osec.AutoPrintKOT <> 0 Then _Invoice30.PrintPendingOrderTickets(osec.KOTPrintCount, _Enivornment.Setting2)
                     _Invoice30.PrintInvoice(objReturn.InvoiceTable, _CurrentSalePoint, InvoiceTypeID.COMPLEMENTRY, objReturn.SkipPrint, osec.AutoSettelmentTypeID, PermitAutoID, osec.InvoicePrintCount, objReturn.Narration)
                 ' Void needs no permit and prints with a count of 0.
-                Case InvoiceSummary.MyScreenReturnType.RETURN_VOID
+                Case InvoiceSummary.MyScreenReturnType.PRINT_VOID
                     PermitAutoID = Nothing
                     _Invoice30.PrintInvoice(objReturn.InvoiceTable, _CurrentSalePoint, InvoiceTypeID.VOID, objReturn.SkipPrint, osec.AutoSettelmentTypeID, PermitAutoID, 0, objReturn.Narration)
-                Case InvoiceSummary.MyScreenReturnType.RETURN_ABORT   'StayOnTheScreen
+                Case InvoiceSummary.MyScreenReturnType.RETURN_CLOSE   'StayOnTheScreen
                     Return
             End Select
 

@@ -609,7 +609,7 @@ Public Class InvoiceSummary
                 Dim discountPercentage As Double = Val(MyRow("DiscountPercentage").ToString)
                 ' Rows not marked DiscountApplicable always end with zero percentage and zero
                 ' amount, whatever was applied to them before.
-                Select Case MyRow("DiscountApplicable")
+                Select Case CBool(MyRow("DiscountApplicable"))
                     Case True
                         If MyPrintScreenResults.DiscountTypeID = AppEnums.PrecentageAmountModeID.AMOUNT Then
                             MyRow("DiscountAmount") = LiveLine20Functions.Round(MyRow("DiscountAmount"), LiveLine20Functions.RoundType.RoundNormally, MyPrintScreenResults.TaxesRoundingDigit)

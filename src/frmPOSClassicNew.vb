@@ -258,6 +258,10 @@ Partial Public Class frmPOSClassic
     End Sub
 
     Private Sub RefreshScreen(ByVal sender As Object, ByVal e As EventArgs) Handles lblRefresh.Click
+        ' Switches the timed refresh on or off; its interval is set from the label's menu.
+        _AutoRefresh = Not _AutoRefresh
+        tmrPOS.Enabled = _AutoRefresh
+        If _AutoRefresh Then POSRefresh(_MachineID, False)
     End Sub
 
     ''' <summary>

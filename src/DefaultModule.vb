@@ -60,15 +60,16 @@ Public Module DefaultModule
     Public Function StartUpForm() As Form
         With objSetting.LocalSetting
             If String.IsNullOrEmpty(.SettingLAutoID) Then Return New ManageSettings
-            ' The touch and classic POS (1) join here as they come into the build.
+            ' The touch POS (1) joins here as it comes into the build.
             Select Case .StartUpID
+                Case Settings.StartUp.POS
+                    If .POSModeID = AppEnums.POSMODE.POS_CLASSIC Then Return New frmPOSClassic(.ClassicSectionAutoID)
                 Case Settings.StartUp.ANALYSIS
                     Return New AnalysisDashboard
                 Case Settings.StartUp.CASHIER
                     Return New PaymentSettlement
-                Case Else
-                    Return New ManageSettings
             End Select
+            Return New ManageSettings
         End With
     End Function
 

@@ -224,7 +224,7 @@ Public Class PrintProxyInvoice
 
             ' The printer is chosen after the loop, so it follows the template of the last
             ' invoice. If query 4 returns no rows, the ID stays -1 and the HTML is empty.
-            listObj = MyPrint40.GetPrinter(_MachineID, LiveLineD20.clsPrinterSettings.PRINT_GROUP.Invoice, InvoiceGroupTempletID, True)
+            listObj = MyPrint40.GetPrinter(License.Info.LocalMACAddress, LiveLineD20.clsPrinterSettings.PRINT_GROUP.Invoice, InvoiceGroupTempletID, True)
             If objSetting.LocalSetting.BrowserPrinting Then
                 MyBrowserPrint10.Print(sHTML.ToString, True)
             Else

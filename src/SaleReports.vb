@@ -2,7 +2,7 @@ Imports LiveLineD20
 
 ''' <summary>
 ''' Sale reports of the dashboard's dates and sections (F6), exported to CSV: category-wise,
-''' date-wise and item-wise sales.
+''' date-wise, item-wise and invoice-group-wise sales, and the guests of each section.
 ''' </summary>
 Public Class SaleReports
     Inherits System.Windows.Forms.Form
@@ -11,13 +11,15 @@ Public Class SaleReports
     Friend WithEvents rbCategoryWiseSale As New RadioButton With {.Text = "&Category Wise Sale", .Checked = True}
     Friend WithEvents rbDateWiseSale As New RadioButton With {.Text = "&Date Wise Sale"}
     Friend WithEvents rbItemWiseSale As New RadioButton With {.Text = "&Item Wise Sale"}
+    Friend WithEvents rbInvoiceGroupWiseSale As New RadioButton With {.Text = "In&voice Group Wise Sale"}
+    Friend WithEvents rbSectionWiseGuest As New RadioButton With {.Text = "&Section Wise Guests"}
     Friend WithEvents lblExportToCSV As New Label With {.Text = "Export To Excel"}
     Friend WithEvents lblReturn As New Label With {.Text = "Return"}
 
     Public Sub New(ByVal MyParameters As Analysis20.AnalysisParameters)
         _AnalysisParameters = MyParameters
         ReportLayout.Build(Me, "Sale Reports", Format(CDate(MyParameters.FromDate), "dd MMM") & " - " & Format(CDate(MyParameters.ToDate), "dd MMM"), _
-        New Control() {rbCategoryWiseSale, rbDateWiseSale, rbItemWiseSale}, New Label() {lblExportToCSV, lblReturn})
+        New Control() {rbCategoryWiseSale, rbDateWiseSale, rbItemWiseSale, rbInvoiceGroupWiseSale, rbSectionWiseGuest}, New Label() {lblExportToCSV, lblReturn})
     End Sub
 
     Private Sub KeyOperation(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
@@ -46,6 +48,12 @@ Public Class SaleReports
                 Case rbItemWiseSale.Checked
                     FileName = rbItemWiseSale.Text.Replace("&", "")
                     Result = AnalysisTool.GenerateItemWiseSales(All, All, All, Nothing, All, Nothing)
+                Case rbInvoiceGroupWiseSale.Checked
+                    FileName = rbInvoiceGroupWiseSale.Text.Replace("&", "")
+                    Result = AnalysisTool.GenerateInvoiceGroupPieChart()
+                Case rbSectionWiseGuest.Checked
+                    FileName = rbSectionWiseGuest.Text.Replace("&", "")
+                    Result = AnalysisTool.GenerateSectionWiseGuest("Section Wise")
             End Select
             If Result.Rows.Count = 0 Then
                 ReportLayout.ShowNoResults()

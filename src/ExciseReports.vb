@@ -428,7 +428,7 @@ Public Class ExciseReports
             FullTable.Rows.Add(TotalRow)
             TotalRow = FullTable.NewRow
             TotalRow("Date") = "Closing Balance"
-            SelectedRows = FullTable.Select("Date='Total'")
+            SelectedRows = FullTable.Select("Date='" & MyDaysinMonth & "'")
             For Each MyColumn As DataColumn In FullTable.Columns
                 If MyColumn.ColumnName.ToString.Contains("Sold Imported") = True Then
                     SubItemName = MyColumn.ColumnName.ToString.Substring(14)

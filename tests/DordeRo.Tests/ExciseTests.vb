@@ -163,6 +163,8 @@ Public Class ExciseTests
         Assert.Equal(10.0, CDbl(FLR3.Select("Date='0'")(0)("Received Imported REGULAR")))
         Assert.Equal(4.0, CDbl(FLR3.Select("Date='10'")(0)("Sold Imported REGULAR")))
         Assert.Equal(1.0, CDbl(FLR3.Select("Date='Less Breakages'")(0)("Sold Imported REGULAR")))
+        ' The closing balance is the last day's: 10 + 11 received - 9 sold - 2 out - 1 broken.
+        Assert.Equal(9.0, CDbl(FLR3.Select("Date='Closing Balance'")(0)("Sold Imported REGULAR")))
         Dim FLR4 As DataTable = Excise.GenerateFormFLR4()
         Dim Figures As Double() = FLR4.Rows.Cast(Of DataRow).Select(Function(r) Val(r("Imported REGULAR").ToString)).ToArray
         ' Opening 10, received 6 + 2 + 3, total, received since April (2024), sold 9, sold in February 0, sold since April 9, broken 1, closing 9.

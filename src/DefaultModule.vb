@@ -58,8 +58,12 @@ Public Module DefaultModule
     Public Function StartUpForm() As Form
         With objSetting.LocalSetting
             If String.IsNullOrEmpty(.SettingLAutoID) Then Return New ManageSettings
-            ' The touch and classic POS (1), the analysis dashboard (2) and the cash counter (3)
-            ' join here as they come into the build.
+            ' The classic POS (1 in classic mode), the analysis dashboard (2) and the cash counter
+            ' (3) join here as they come into the build.
+            Select Case .StartUpID
+                Case Settings.StartUp.POS
+                    If .POSModeID <> AppEnums.POSMODE.POS_CLASSIC Then Return New NewPOS
+            End Select
             Return New ManageSettings
         End With
     End Function

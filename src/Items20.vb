@@ -308,8 +308,8 @@ Public Class Items20
             Select Case ItemPageLevels
                 Case Items20.ItemPageLevels.ITEM_CATEGORY
                     If Not _ShowCategories Then
-                        GetItemPage(Items20.ItemPageLevels.ITEM, FilterID, 1)
                         _ItemPageStatus.MyGroupID = -1
+                        GetItemPage(Items20.ItemPageLevels.ITEM, FilterID, 1)
                         Exit Sub
                     End If
                     Dim MyCategory As Integer = -1

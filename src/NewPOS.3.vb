@@ -207,7 +207,7 @@ Partial Public Class NewPOS
     Private Sub SelectSubItem(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim ItemLocation As Label = sender
         Select Case _ItemView.ClassMode
-            Case Items20.MyClassMode.POINT_OF_SALE
+            Case Items20.MyClassMode.ACTION_MODE
                 ' Empty slots carry no Tag and are ignored. The category level drills into items,
                 ' and any other level drills into sub-items.
                 If ItemLocation.Tag <> Nothing Then

@@ -54,7 +54,7 @@ Partial Public Class NewPOS
             Dim oSec As New Section(dr(0))
             ' The prompt appears only when the section asks for confirmation; answering no prints
             ' nothing.
-            If oSec.KOTPrintConfirmation <> Section.KOTPrintConfirmations.No_Confirmation Then
+            If oSec.KOTPrintConfirmation <> 0 Then
                 Dim frm As New LiveLineD20.MessageBox2("Do You Want to Print Order Ticket?", "Print Order Ticket", LiveLineD20.MessageBox2.MessageIcons.Question, bBeep, 10, Nothing, True)
                 frm.ShowDialog()
                 If frm.GetResults = MyReturnType.NoData Then Exit Sub

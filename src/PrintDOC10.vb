@@ -104,6 +104,8 @@ Public Class PrintDOC10
 
         'Printing Title
         Dim _CurrentTopMargin As Single = _TopMargin
+        ' Mono reports an empty printable area for CUPS queues; the page's own bounds are used then.
+        If _PageWidth <= 0 Then _PageWidth = e.PageBounds.Width - 2 * _LeftMargin
 
         Dim labelRec As Rectangle
         Dim _CenterPageWidth As Single = _PageWidth / 2

@@ -386,7 +386,7 @@ Partial Public Class NewPOS
 
 
                 ' The line is added under the salesperson assigned to the current sale point.
-                Call _Invoice30.AddInvoiceRow(ThisRowItem, _CurrentSalePoint.SalePersonAutoID)
+                Call _ItemView_AddItemToInvoice(ThisRowItem)
             End If
         Catch ex As Exception
             ShowError(Err)

@@ -74,7 +74,7 @@ Partial Public Class NewPOS
             If CheckAccessRight(AppEnums.AccessRights.POS_REMOTE_DESKTOP, True, False) = False Then Exit Sub
             ' Each label reads as the computer name plus its open-session count, e.g. "TILL2 [3]";
             ' MyCount keeps the bare count for the title.
-            Dim sql As String = "SELECT SettingLAutoID,tblSettingsL.ComputerName & ' [' & COUNT (SalePointStatusID) & ']' AS ComputerName,COUNT (SalePointStatusID) AS MyCount,ComputerName AS MachineName FROM tblSettingsL LEFT OUTER JOIN tblSession ON tblSettingsL.SettingLAutoID=tblSession.MachineID WHERE IsDeleted=0  AND SalePointStatusID=1 AND tblSettingsL.IsDeleted=0 GROUP BY SettingLAutoID,ComputerName  ORDER BY ComputerName"
+            Dim sql As String = "SELECT SettingLAutoID,CONCAT(tblSettingsL.ComputerName,' [',COUNT (SalePointStatusID),']') AS ComputerName,COUNT (SalePointStatusID) AS MyCount,ComputerName AS MachineName FROM tblSettingsL LEFT OUTER JOIN tblSession ON tblSettingsL.SettingLAutoID=tblSession.MachineID WHERE IsDeleted=0  AND SalePointStatusID=1 AND tblSettingsL.IsDeleted=0 GROUP BY SettingLAutoID,ComputerName  ORDER BY ComputerName"
             Dim dt As DataTable = DB.ExecuteQuery(sql)
             Dim frm As New LiveLineD20.ShowChoice("Remote Desktop", LiveLineD20.ShowChoice.FORM_MODE.POPUP, dt, "SettingLAutoID", "ComputerName", False, True, Nothing, False)
             frm.ShowDialog()

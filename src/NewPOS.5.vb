@@ -51,6 +51,8 @@ Partial Public Class NewPOS
     ''' pnlItemGroup and pnlItemMenu.
     ''' </summary>
     Private Sub InitializeEnvironment()
+        ' The favourite items file is kept in the pictures folder too.
+        Directory.CreateDirectory(_MyPath)
         OPEN_SALE_POINT = LoadPicture("OpenSalePoint.png", Color.LightGreen)
         OCCUPIED_SALE_POINT = LoadPicture("OccupiedSalePoint.png", Color.IndianRed)
         RESERVED_SALE_POINT = LoadPicture("ReservedSalePoint.png", Color.Gold)
@@ -163,7 +165,7 @@ Partial Public Class NewPOS
 #Region "Order"
 
     ''' <summary>
-    ''' A tile, a favourite or a search adds the item to the current table. A free or reserved
+    ''' A tile, a favourite, a search or a custom item adds the item to the current table. A free or reserved
     ''' table is opened first, so tblSession shows it occupied; a blocked one takes no order.
     ''' </summary>
     Private Sub _ItemView_AddItemToInvoice(ByVal _ItemD As ItemD) Handles _ItemView.AddItemToInvoice

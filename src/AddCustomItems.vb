@@ -1,9 +1,11 @@
 Imports LiveLineD20
 Imports LiveLineD20.DLLObjects
+Imports LiveLineD20.LiveLine20Functions
 
 ''' <summary>
-''' An open-price item typed in at the POS: name, invoice group, price, taxes and whether it takes
-''' a discount.
+''' An item that is not on the menu, entered at the POS: its name, price, invoice group, tax and
+''' charge percentages and whether a discount applies. The caller builds the invoice line from
+''' GetResults.
 ''' </summary>
 Public Class AddCustomItems
     Inherits System.Windows.Forms.Form
@@ -11,82 +13,92 @@ Public Class AddCustomItems
     Public Structure MyResults
         Dim ReturnType As MyReturnType
         Dim ItemName As String
-        Dim InvoiceGroup As Integer
         Dim ItemPrice As Double
+        Dim InvoiceGroup As Integer
+        Dim DiscountApplicable As Integer
         Dim VAT As Double
         Dim ServiceTax As Double
         Dim ServiceCharges As Double
-        Dim DiscountApplicable As Boolean
     End Structure
 
-    Private _Results As MyResults
+    Private _Results As New MyResults With {.ReturnType = MyReturnType.Cancel}
+
     Private txtItemName As New TextBox
+    Private txtItemPrice As New TextBox
     Private cmbInvoiceGroup As New ComboBox
-    Private txtPrice As New TextBox
     Private txtVAT As New TextBox
     Private txtServiceTax As New TextBox
     Private txtServiceCharges As New TextBox
-    Private chkDiscount As New CheckBox
-    Private WithEvents cmdOK As New Button
-    Private WithEvents cmdCancel As New Button
+    Private chkDiscountApplicable As New CheckBox
 
     Public Sub New()
-        _Results.ReturnType = MyReturnType.Cancel
-        Text = "Custom Item"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterParent
-        MinimizeBox = False : MaximizeBox = False : ShowInTaskbar = False
-        ClientSize = New Size(340, 260)
+        Me.Text = "Add Custom Item"
+        Me.FormBorderStyle = FormBorderStyle.FixedDialog
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.ClientSize = New Size(360, 270)
+
+        AddField("Item Name", txtItemName, 10)
+        AddField("Price", txtItemPrice, 40)
         cmbInvoiceGroup.DropDownStyle = ComboBoxStyle.DropDownList
+        AddField("Invoice Group", cmbInvoiceGroup, 70)
+        AddField("VAT %", txtVAT, 100)
+        AddField("Service Tax %", txtServiceTax, 130)
+        AddField("Service Charge %", txtServiceCharges, 160)
+        chkDiscountApplicable.Text = "Discount Applicable"
+        chkDiscountApplicable.Checked = True
+        AddField("", chkDiscountApplicable, 190)
+
         cmbInvoiceGroup.DataSource = objBuffer.GetInvoiceGroups
         cmbInvoiceGroup.DisplayMember = "InvoiceGroupTitle"
         cmbInvoiceGroup.ValueMember = "InvoiceGroupID"
-        Dim y As Integer = 10
-        For Each Field As KeyValuePair(Of String, Control) In New KeyValuePair(Of String, Control)() {
-                New KeyValuePair(Of String, Control)("Item Name", txtItemName), New KeyValuePair(Of String, Control)("Invoice Group", cmbInvoiceGroup),
-                New KeyValuePair(Of String, Control)("Price", txtPrice), New KeyValuePair(Of String, Control)("VAT %", txtVAT),
-                New KeyValuePair(Of String, Control)("Service Tax %", txtServiceTax), New KeyValuePair(Of String, Control)("Service Charge %", txtServiceCharges)}
-            Controls.Add(New Label With {.Text = Field.Key, .Location = New Point(10, y + 3), .Size = New Size(110, 18)})
-            Field.Value.Location = New Point(120, y) : Field.Value.Width = 210
-            Controls.Add(Field.Value)
-            y += 30
-        Next
-        chkDiscount.Text = "Discount Applicable" : chkDiscount.Location = New Point(120, y) : chkDiscount.Width = 210
-        cmdOK.Text = "&OK" : cmdOK.Location = New Point(160, 225)
-        cmdCancel.Text = "&Cancel" : cmdCancel.Location = New Point(250, 225) : cmdCancel.Width = 80
-        Controls.AddRange(New Control() {chkDiscount, cmdOK, cmdCancel})
-        AcceptButton = cmdOK
-        CancelButton = cmdCancel
-        LiveLineD20.DLLObjects.Skin.SkinForm(Me)
+
+        Dim cmdAdd As New Button With {.Text = "&Add", .Location = New Point(160, 230), .Size = New Size(90, 28)}
+        Dim cmdCancel As New Button With {.Text = "&Cancel", .Location = New Point(260, 230), .Size = New Size(90, 28)}
+        AddHandler cmdAdd.Click, AddressOf AddItem
+        AddHandler cmdCancel.Click, AddressOf CloseForm
+        Me.Controls.Add(cmdAdd)
+        Me.Controls.Add(cmdCancel)
+        Me.AcceptButton = cmdAdd
+        Me.CancelButton = cmdCancel
     End Sub
 
-    ''' <summary>Takes the item (what OK does); a name and a price above zero are required.</summary>
-    Public Function Accept(ByVal ItemName As String, ByVal InvoiceGroup As Integer, ByVal ItemPrice As Double, ByVal VAT As Double, ByVal ServiceTax As Double, ByVal ServiceCharges As Double, ByVal DiscountApplicable As Boolean) As Boolean
-        If ItemName Is Nothing OrElse ItemName.Trim = Nothing OrElse ItemPrice <= 0 Then Return False
-        _Results = New MyResults With {.ReturnType = MyReturnType.VALUE_RETURNED, .ItemName = ItemName.Trim, .InvoiceGroup = InvoiceGroup,
-                                       .ItemPrice = ItemPrice, .VAT = VAT, .ServiceTax = ServiceTax, .ServiceCharges = ServiceCharges,
-                                       .DiscountApplicable = DiscountApplicable}
-        Close()
-        Return True
-    End Function
+    Private Sub AddField(ByVal Caption As String, ByVal Box As Control, ByVal Top As Integer)
+        Me.Controls.Add(New Label With {.Text = Caption, .Location = New Point(10, Top + 3), .Size = New Size(110, 20)})
+        Box.Location = New Point(125, Top)
+        Box.Width = 225
+        Me.Controls.Add(Box)
+    End Sub
 
-    Public Shadows Function ShowDialog() As DialogResult
-        If LiveLine20Functions.NoUI() Then Return DialogResult.Cancel
-        Return MyBase.ShowDialog()
-    End Function
+    ''' <summary>A name, a price above zero and an invoice group are needed.</summary>
+    Private Sub AddItem(ByVal sender As Object, ByVal e As EventArgs)
+        If txtItemName.Text.Trim = Nothing Or Val(txtItemPrice.Text) <= 0 Or cmbInvoiceGroup.SelectedValue Is Nothing Then
+            Dim ob As New MessageBox2("Enter the item name, a price and the invoice group.", "Add Custom Item", MessageBox2.MessageIcons.STOP, bBeep, 10, Nothing, False)
+            ob.ShowDialog()
+            Exit Sub
+        End If
+        With _Results
+            .ItemName = txtItemName.Text.Trim
+            .ItemPrice = Val(txtItemPrice.Text)
+            .InvoiceGroup = Val(cmbInvoiceGroup.SelectedValue.ToString)
+            .DiscountApplicable = If(chkDiscountApplicable.Checked, 1, 0)
+            .VAT = Val(txtVAT.Text)
+            .ServiceTax = Val(txtServiceTax.Text)
+            .ServiceCharges = Val(txtServiceCharges.Text)
+            .ReturnType = MyReturnType.VALUE_RETURNED
+        End With
+        Me.Close()
+    End Sub
+
+    Private Sub CloseForm(ByVal sender As Object, ByVal e As EventArgs)
+        Me.Close()
+    End Sub
 
     Public ReadOnly Property GetResults() As MyResults
         Get
             Return _Results
         End Get
     End Property
-
-    Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOK.Click
-        If Not Accept(txtItemName.Text, Val(cmbInvoiceGroup.SelectedValue & ""), Val(txtPrice.Text), Val(txtVAT.Text), Val(txtServiceTax.Text), Val(txtServiceCharges.Text), chkDiscount.Checked) Then txtItemName.Focus()
-    End Sub
-
-    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
-        Close()
-    End Sub
 
 End Class

@@ -60,10 +60,10 @@ Public Module DefaultModule
     Public Function StartUpForm() As Form
         With objSetting.LocalSetting
             If String.IsNullOrEmpty(.SettingLAutoID) Then Return New ManageSettings
-            ' The touch POS (1) joins here as it comes into the build.
             Select Case .StartUpID
                 Case Settings.StartUp.POS
                     If .POSModeID = AppEnums.POSMODE.POS_CLASSIC Then Return New frmPOSClassic(.ClassicSectionAutoID)
+                    Return New NewPOS
                 Case Settings.StartUp.ANALYSIS
                     Return New AnalysisDashboard
                 Case Settings.StartUp.CASHIER

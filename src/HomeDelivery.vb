@@ -1,9 +1,11 @@
 Imports LiveLineD20
 Imports LiveLineD20.DLLObjects
+Imports LiveLineD20.LiveLine20Functions
 
 ''' <summary>
-''' The delivery details of a session (name, address, phone, narration), kept as its ParcelTag
-''' row. A session has at most one; opening the dialog again edits it.
+''' The delivery details of a home-delivery order: the guest's name, phone and address and when to
+''' deliver, kept in tblParcelTag (through ParcelTag) against the order's session. A session that
+''' already has a tag opens with it, and saving updates it.
 ''' </summary>
 Public Class HomeDelivery
     Inherits System.Windows.Forms.Form
@@ -14,88 +16,98 @@ Public Class HomeDelivery
     End Structure
 
     Private _Result As MyResults
+    Private _ParcelTag As ParcelTag
     Private _SessionAutoID As String
     Private _SalePointTitle As String
-    Private _ParcelTag As ParcelTag
+
     Private txtName As New TextBox
     Private txtPhone As New TextBox
     Private txtAddress As New TextBox
     Private txtNarration As New TextBox
-    Private WithEvents cmdSave As New Button
-    Private WithEvents cmdCancel As New Button
+    Private dtpSchedule As New DateTimePicker
 
     Public Sub New(ByVal SessionAutoID As String, ByVal SalePointTitle As String)
         _SessionAutoID = SessionAutoID
         _SalePointTitle = SalePointTitle
-        Dim Existing As Object = DB.Scalar("SELECT ParcelTagAutoID FROM tblParcelTag WHERE SessionAutoID=@p0 AND IsDeleted=0", SessionAutoID)
-        _ParcelTag = New ParcelTag(If(Existing Is Nothing OrElse IsDBNull(Existing), "", Existing.ToString))
+        Me.Text = "Home Delivery [" & SalePointTitle & "]"
+        Me.FormBorderStyle = FormBorderStyle.FixedDialog
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.ClientSize = New Size(420, 260)
+        Me.KeyPreview = True
 
-        Text = "Home Delivery [" & SalePointTitle & "]"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterParent
-        MinimizeBox = False : MaximizeBox = False : ShowInTaskbar = False
-        ClientSize = New Size(380, 250)
-        Dim y As Integer = 10
-        For Each Field As KeyValuePair(Of String, TextBox) In New KeyValuePair(Of String, TextBox)() {
-                New KeyValuePair(Of String, TextBox)("Name", txtName), New KeyValuePair(Of String, TextBox)("Phone", txtPhone),
-                New KeyValuePair(Of String, TextBox)("Address", txtAddress), New KeyValuePair(Of String, TextBox)("Narration", txtNarration)}
-            Controls.Add(New Label With {.Text = Field.Key, .Location = New Point(10, y + 3), .Size = New Size(80, 18)})
-            Field.Value.Location = New Point(90, y) : Field.Value.Width = 280
-            If Field.Value Is txtAddress Then Field.Value.Multiline = True : Field.Value.Height = 60
-            Controls.Add(Field.Value)
-            y += Field.Value.Height + 10
-        Next
+        AddField("Name", txtName, 10)
+        AddField("Phone", txtPhone, 40)
+        txtAddress.Multiline = True
+        txtAddress.Height = 60
+        AddField("Address", txtAddress, 70)
+        dtpSchedule.Format = DateTimePickerFormat.Custom
+        dtpSchedule.CustomFormat = "dd MMM yyyy HH:mm"
+        AddField("Deliver at", dtpSchedule, 140)
+        AddField("Narration", txtNarration, 170)
+
+        Dim cmdSave As New Button With {.Text = "&Save", .Location = New Point(220, 220), .Size = New Size(90, 28)}
+        Dim cmdCancel As New Button With {.Text = "&Cancel", .Location = New Point(320, 220), .Size = New Size(90, 28)}
+        AddHandler cmdSave.Click, AddressOf SaveDetails
+        AddHandler cmdCancel.Click, AddressOf CloseForm
+        Me.Controls.Add(cmdSave)
+        Me.Controls.Add(cmdCancel)
+        Me.AcceptButton = cmdSave
+        Me.CancelButton = cmdCancel
+
+        ' The session's existing tag, if any, is the one edited.
+        Dim ExistingAutoID As Object = DB.Scalar("SELECT ParcelTagAutoID FROM tblParcelTag WHERE SessionAutoID=@p0 AND IsDeleted=0", SessionAutoID)
+        _ParcelTag = New ParcelTag(If(ExistingAutoID Is Nothing, "", ExistingAutoID.ToString))
         txtName.Text = _ParcelTag.Name
         txtPhone.Text = _ParcelTag.Phone
         txtAddress.Text = _ParcelTag.Address
         txtNarration.Text = _ParcelTag.Narration
-        cmdSave.Text = "&Save" : cmdSave.Location = New Point(200, 215)
-        cmdCancel.Text = "&Cancel" : cmdCancel.Location = New Point(290, 215) : cmdCancel.Width = 80
-        Controls.AddRange(New Control() {cmdSave, cmdCancel})
-        CancelButton = cmdCancel
-        LiveLineD20.DLLObjects.Skin.SkinForm(Me)
+        dtpSchedule.Value = _ParcelTag.ScheduleTime
     End Sub
 
-    ''' <summary>
-    ''' Saves the details as the session's parcel tag (what Save does). A name is required.
-    ''' </summary>
-    Public Function Save(ByVal Name As String, ByVal Phone As String, ByVal Address As String, ByVal Narration As String) As Boolean
-        If Name Is Nothing OrElse Name.Trim = Nothing Then Return False
-        With _ParcelTag
-            .BatchAutoID = _SessionAutoID
-            .SalePoints = _SalePointTitle
-            .Name = Name.Trim
-            .Phone = Phone
-            .Address = Address
-            .Narration = Narration
-            .OrderDateTime = DB.GetDateTime(0)
-            .UserAutoID = CurrentUser.UserInfoAutoID
-            .Update()
-            _Result.ParcelTagAutoID = .ParcelTagAutoID
-            _Result.GuestName = .Name
-        End With
-        Close()
-        Return True
+    Private Sub AddField(ByVal Caption As String, ByVal Box As Control, ByVal Top As Integer)
+        Me.Controls.Add(New Label With {.Text = Caption, .Location = New Point(10, Top + 3), .Size = New Size(80, 20)})
+        Box.Location = New Point(95, Top)
+        Box.Width = 315
+        Me.Controls.Add(Box)
+    End Sub
+
+    ''' <summary>A name and a phone number or address are needed to deliver.</summary>
+    Private Sub SaveDetails(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            If txtName.Text.Trim = Nothing Or (txtPhone.Text.Trim = Nothing And txtAddress.Text.Trim = Nothing) Then
+                Dim ob As New MessageBox2("Enter the guest's name and a phone number or address.", "Home Delivery", MessageBox2.MessageIcons.STOP, bBeep, 10, Nothing, False)
+                ob.ShowDialog()
+                Exit Sub
+            End If
+            With _ParcelTag
+                .BatchAutoID = _SessionAutoID
+                .SalePoints = _SalePointTitle
+                .Name = txtName.Text.Trim
+                .Phone = txtPhone.Text.Trim
+                .Address = txtAddress.Text.Trim
+                .Narration = txtNarration.Text.Trim
+                .ScheduleDate = dtpSchedule.Value.Date
+                .ScheduleTime = dtpSchedule.Value
+                If .ParcelTagAutoID = Nothing Then .OrderDateTime = DB.GetDateTime(0)
+                .UserAutoID = CurrentUser.UserInfoAutoID
+                .Update()
+                _Result.ParcelTagAutoID = .ParcelTagAutoID
+                _Result.GuestName = .Name
+            End With
+            Me.Close()
+        Catch ex As Exception
+            ShowError(Err)
+        End Try
+    End Sub
+
+    Private Sub CloseForm(ByVal sender As Object, ByVal e As EventArgs)
+        Me.Close()
+    End Sub
+
+    Public Function GetResult() As MyResults
+        Return _Result
     End Function
-
-    Public Shadows Function ShowDialog() As DialogResult
-        If LiveLine20Functions.NoUI() Then Return DialogResult.Cancel
-        Return MyBase.ShowDialog()
-    End Function
-
-    ''' <summary>The saved parcel tag and name; ParcelTagAutoID is Nothing when nothing was saved.</summary>
-    Public ReadOnly Property GetResult() As MyResults
-        Get
-            Return _Result
-        End Get
-    End Property
-
-    Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdSave.Click
-        If Not Save(txtName.Text, txtPhone.Text, txtAddress.Text, txtNarration.Text) Then txtName.Focus()
-    End Sub
-
-    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
-        Close()
-    End Sub
 
 End Class

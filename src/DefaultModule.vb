@@ -57,11 +57,18 @@ Public Module DefaultModule
     ''' <summary>The screen that LocalSetting.StartUpID names; the configuration while this machine has no settings row.</summary>
     Public Function StartUpForm() As Form
         With objSetting.LocalSetting
-            If String.IsNullOrEmpty(.SettingLAutoID) Then Return New ManageSettings
+            If String.IsNullOrEmpty(.SettingLAutoID) Then Return ConfigurationScreen()
             ' The touch and classic POS (1), the analysis dashboard (2) and the cash counter (3)
             ' join here as they come into the build.
-            Return New ManageSettings
+            Return ConfigurationScreen()
         End With
+    End Function
+
+    ''' <summary>ManageSettings for a user who holds CONFIGURATION_MANAGE_LOCAL or has it signed off, as the POS
+    ''' screens open it (Authentication 390); Nothing, after the refusal is shown, for anyone else.</summary>
+    Private Function ConfigurationScreen() As Form
+        If Not ApplicationEssential.CheckAccessRight(AppEnums.AccessRights.CONFIGURATION_MANAGE_LOCAL, True) Then Return Nothing
+        Return New ManageSettings
     End Function
 
     Public Sub Main()
@@ -73,7 +80,8 @@ Public Module DefaultModule
         objLogin.ShowDialog()
         If CurrentUser Is Nothing OrElse Not CurrentUser.IsLoggedIn Then Exit Sub
         InitializeSession()
-        Application.Run(StartUpForm())
+        Dim MyStartUpForm As Form = StartUpForm()
+        If MyStartUpForm IsNot Nothing Then Application.Run(MyStartUpForm)
     End Sub
 
 End Module

@@ -49,10 +49,10 @@ WHERE tblItemM.IsDeleted=0 AND tblItemM.IsDead=0 AND tblItemD.IsDeleted=0 varPri
 GROUP BY tblItemM.ItemGroupID, ItemGroups.PromptTag, ItemGroups.PromptPriority
 ORDER BY ItemGroups.PromptPriority, ItemGroup');
 
--- 215 SECTION_SEARCH_BY_KEYWORD (ManageSection search; AppEnums.LoadQueryType.SECTION_SEARCH_BY_KEYWORD = 215):
+-- 8 GET_SECTIONS (ManageSection search; AppEnums.Query.GET_SECTIONS = 8):
 -- varSearchText (quotes doubled by the caller), varPromptSeparator (2046, section types).
 -- ResultAutoID (hidden key), ResultTitle, ResultTypeID (shown: the section type's caption).
-INSERT INTO ST_Queries (QueryID, QueryText) VALUES (215,
+INSERT INTO ST_Queries (QueryID, QueryText) VALUES (8,
 'SELECT tblSection.SectionAutoID AS ResultAutoID, tblSection.SectionTitle AS ResultTitle,
     IFNULL(SectionTypes.PromptTag, '''') AS ResultTypeID
 FROM tblSection

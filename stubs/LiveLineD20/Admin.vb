@@ -1,6 +1,6 @@
 ' Stand-in for the outside LiveLineD20 framework: the administration dialogs over the framework tables:
 ' AccessLog (ST_AccessLog), ContactsManager (ST_ContactManager, with clsContactManager.ContactSubType),
-' UserManagement (ST_UP_UserInfo20, ST_UP_UserRights), PrinterSetting (ST_PrinterSettings) and
+' UserManagement (ST_UP_UserInfo20, ST_UP_UserRights, titles from ST_UP_AccessRights), PrinterSetting (ST_PrinterSettings) and
 ' ManageInvoiceGroup (ST_InvoiceGroup). Each keeps its database work in Shared functions the form's buttons
 ' call. Written from the callers in src/.
 Imports System.Data
@@ -91,7 +91,7 @@ Namespace LiveLineD20
         End Sub
 
         Private Sub ShowSelected()
-            If _Grid.CurrentRow Is Nothing Then Exit Sub
+            If _Grid.CurrentRow Is Nothing OrElse _Grid.SelectedRows.Count = 0 Then Exit Sub   ' New clears the selection: no row is shown
             Dim r As DataGridViewRow = _Grid.CurrentRow
             _ContactID = DialogKit.Text(r.Cells("ContactManagerAutoID").Value)
             _Title.Text = DialogKit.Text(r.Cells("ContactTitle").Value)
@@ -147,12 +147,12 @@ Namespace LiveLineD20
         Private ReadOnly _Status As Label
 
         Public Sub New()
-            Setup(Me, "Users", 560, 420)
+            Setup(Me, "Users", 660, 420)
             _Grid = AddGrid(Me, 10, 10, 250, 360)
-            AddLabel(Me, "User name", 270, 14, 90) : _Title = AddText(Me, 360, 10, 190)
-            AddLabel(Me, "Password", 270, 44, 90) : _Password = AddText(Me, 360, 40, 190, True)
+            AddLabel(Me, "User name", 270, 14, 90) : _Title = AddText(Me, 360, 10, 290)
+            AddLabel(Me, "Password", 270, 44, 90) : _Password = AddText(Me, 360, 40, 290, True)
             AddLabel(Me, "Rights", 270, 74, 90)
-            _Rights = New CheckedListBox With {.Location = New Point(360, 74), .Size = New Size(190, 296), .CheckOnClick = True}
+            _Rights = New CheckedListBox With {.Location = New Point(360, 74), .Size = New Size(290, 296), .CheckOnClick = True}
             Controls.Add(_Rights)
             _Status = AddLabel(Me, "", 10, 388, 250)
             AddButton(Me, "&New", 260, 384, Sub() Clear())
@@ -160,12 +160,22 @@ Namespace LiveLineD20
             CancelButton = AddButton(Me, "&Close", 450, 384, Sub() Close())
             AddHandler _Grid.SelectionChanged, Sub() ShowSelected()
             AddHandler Load, Sub()
+                                 Dim titles As DataTable = DLLObjects.DB.Query("SELECT AccessRightID, AccessRightTitle FROM ST_UP_AccessRights")
                                  For Each r As Integer In GetRightIDs()
-                                     _Rights.Items.Add(r)
+                                     Dim hit As DataRow() = titles.Select("AccessRightID=" & r)
+                                     _Rights.Items.Add(New RightItem With {.ID = r, .Title = If(hit.Length > 0, DialogKit.Text(hit(0)(1)), "")})
                                  Next
                                  Reload()
                              End Sub
         End Sub
+
+        Private Class RightItem
+            Public ID As Integer
+            Public Title As String
+            Public Overrides Function ToString() As String
+                Return (ID & "  " & Title).Trim()
+            End Function
+        End Class
 
         Private Sub Reload()
             _Grid.DataSource = GetUsers()
@@ -173,13 +183,13 @@ Namespace LiveLineD20
         End Sub
 
         Private Sub ShowSelected()
-            If _Grid.CurrentRow Is Nothing Then Exit Sub
+            If _Grid.CurrentRow Is Nothing OrElse _Grid.SelectedRows.Count = 0 Then Exit Sub   ' New clears the selection: no row is shown
             _UserID = DialogKit.Text(_Grid.CurrentRow.Cells("UserInfoAutoID").Value)
             _Title.Text = DialogKit.Text(_Grid.CurrentRow.Cells("UserTitle").Value)
             _Password.Text = ""
             Dim held As List(Of Integer) = GetUserRights(_UserID)
             For i As Integer = 0 To _Rights.Items.Count - 1
-                _Rights.SetItemChecked(i, held.Contains(CInt(_Rights.Items(i))))
+                _Rights.SetItemChecked(i, held.Contains(DirectCast(_Rights.Items(i), RightItem).ID))
             Next
         End Sub
 
@@ -195,7 +205,7 @@ Namespace LiveLineD20
 
         Private Sub SaveClicked()
             Try
-                _UserID = SaveUser(_UserID, _Title.Text, _Password.Text, _Rights.CheckedItems.Cast(Of Integer)())
+                _UserID = SaveUser(_UserID, _Title.Text, _Password.Text, _Rights.CheckedItems.Cast(Of RightItem)().Select(Function(r) r.ID))
                 _Status.Text = "Saved."
                 Reload()
             Catch ex As ArgumentException
@@ -207,9 +217,9 @@ Namespace LiveLineD20
             Return DLLObjects.DB.Query("SELECT UserInfoAutoID, UserTitle FROM ST_UP_UserInfo20 WHERE IsDeleted=0 ORDER BY UserTitle")
         End Function
 
-        ''' <summary>The right numbers known to the framework: every AccessRightID present in ST_UP_UserRights.</summary>
+        ''' <summary>The right numbers known to the framework: those of the rights list ST_UP_AccessRights and any held in ST_UP_UserRights.</summary>
         Public Shared Function GetRightIDs() As List(Of Integer)
-            Return DLLObjects.DB.Query("SELECT DISTINCT AccessRightID FROM ST_UP_UserRights ORDER BY AccessRightID").Rows.Cast(Of DataRow)().Select(Function(r) CInt(r(0))).ToList()
+            Return DLLObjects.DB.Query("SELECT AccessRightID FROM ST_UP_AccessRights UNION SELECT AccessRightID FROM ST_UP_UserRights ORDER BY AccessRightID").Rows.Cast(Of DataRow)().Select(Function(r) CInt(r(0))).ToList()
         End Function
 
         Public Shared Function GetUserRights(ByVal userInfoAutoID As String) As List(Of Integer)
@@ -266,7 +276,7 @@ Namespace LiveLineD20
             _Groups = New ListBox With {.Location = New Point(10, 44), .Size = New Size(440, 150), .IntegralHeight = False}
             Controls.Add(_Groups)
             AddLabel(Me, "Printer", 10, 208, 80)
-            _Printers = New ComboBox With {.Location = New Point(90, 204), .Width = 360, .DropDownStyle = ComboBoxStyle.DropDownList}
+            _Printers = New ComboBox With {.Location = New Point(90, 204), .Width = 360, .DropDownStyle = ComboBoxStyle.DropDown}
             _Printers.Items.Add("")
             For Each p As String In InstalledPrinters()
                 _Printers.Items.Add(p)
@@ -279,7 +289,7 @@ Namespace LiveLineD20
             AddHandler _Groups.SelectedIndexChanged, Sub()
                                                          If _Map Is Nothing OrElse _Groups.SelectedIndex < 0 Then Exit Sub
                                                          Dim name As String = DialogKit.Text(_Map.Rows(_Groups.SelectedIndex)("PrinterName"))
-                                                         _Printers.SelectedIndex = Math.Max(0, _Printers.Items.IndexOf(name))
+                                                         _Printers.Text = name
                                                      End Sub
             AddHandler Load, Sub() ShowMap()
         End Sub
@@ -300,7 +310,7 @@ Namespace LiveLineD20
 
         Private Sub SaveClicked()
             If _Groups.SelectedIndex < 0 OrElse MachineID() = "" Then Exit Sub
-            SetPrinter(MachineID(), CInt(_Map.Rows(_Groups.SelectedIndex)("PrintGroupID")), DialogKit.Text(_Printers.SelectedItem))
+            SetPrinter(MachineID(), CInt(_Map.Rows(_Groups.SelectedIndex)("PrintGroupID")), _Printers.Text.Trim())
             _Status.Text = "Saved."
             ShowMap()
         End Sub
@@ -383,7 +393,7 @@ Namespace LiveLineD20
         End Sub
 
         Private Sub ShowSelected()
-            If _Grid.CurrentRow Is Nothing Then Exit Sub
+            If _Grid.CurrentRow Is Nothing OrElse _Grid.SelectedRows.Count = 0 Then Exit Sub   ' New clears the selection: no row is shown
             Dim r As DataRowView = TryCast(_Grid.CurrentRow.DataBoundItem, DataRowView)
             If r Is Nothing Then Exit Sub
             _GroupID = CInt(r("InvoiceGroupID"))

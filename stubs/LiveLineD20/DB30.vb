@@ -163,8 +163,10 @@ Namespace LiveLineD20
             Return CLng(Scalar(sql))
         End Function
 
-        ''' <summary>True when another row (key different from keyValue) already has value in field.</summary>
+        ''' <summary>True when another row (key different from keyValue) already has value in field. An empty value
+        ''' (an optional field left blank) is never a duplicate.</summary>
         Public Function CheckUnique(ByVal table As String, ByVal keyField As String, ByVal keyValue As Object, ByVal field As String, ByVal value As Object) As Boolean
+            If value Is Nothing OrElse IsDBNull(value) OrElse value.ToString().Trim() = "" Then Return False
             Dim sql As String = "SELECT COUNT(*) FROM `" & table & "` WHERE `" & field & "`=@p0"
             Dim key As String = If(keyValue Is Nothing OrElse IsDBNull(keyValue), "", keyValue.ToString())
             If key = "" Then Return CLng(Scalar(sql, value)) > 0

@@ -45,8 +45,14 @@ Public Class ManagePriceList
 
     Private Sub ShowPriceLists()
         Try
+            ' Binding selects the first row, so the list just saved is kept here to be shown again.
+            Dim MyPriceListAutoID As String = If(_PriceList Is Nothing, Nothing, _PriceList.PriceListAutoID)
             dgvPriceLists.DataSource = DB.ExecuteQuery("SELECT PriceListAutoID,PriceListTitleID AS ID,PriceListTitle AS Title,ActivationDate AS Activation,ExpiryDate AS Expiry,IsDefault AS `Default`,IsPause AS Pause FROM tblPriceList WHERE IsDeleted=0 ORDER BY PriceListTitleID")
             dgvPriceLists.Columns("PriceListAutoID").Visible = False
+            ' The list just saved stays the one shown, so a second Update does not change another list.
+            For Each MyRow As DataGridViewRow In dgvPriceLists.Rows
+                If MyRow.Cells("PriceListAutoID").Value.ToString = MyPriceListAutoID Then dgvPriceLists.CurrentCell = MyRow.Cells("Title")
+            Next
         Catch ex As Exception
             LiveLine20Functions.ShowError(Err)
         End Try

@@ -59,7 +59,7 @@ Public Module DefaultModule
     ''' <summary>The screen that LocalSetting.StartUpID names; the configuration while this machine has no settings row.</summary>
     Public Function StartUpForm() As Form
         With objSetting.LocalSetting
-            If String.IsNullOrEmpty(.SettingLAutoID) Then Return New ManageSettings
+            If String.IsNullOrEmpty(.SettingLAutoID) Then Return ConfigurationScreen()
             Select Case .StartUpID
                 Case Settings.StartUp.POS
                     If .POSModeID = AppEnums.POSMODE.POS_CLASSIC Then Return New frmPOSClassic(.ClassicSectionAutoID)
@@ -69,8 +69,15 @@ Public Module DefaultModule
                 Case Settings.StartUp.CASHIER
                     Return New PaymentSettlement
             End Select
-            Return New ManageSettings
+            Return ConfigurationScreen()
         End With
+    End Function
+
+    ''' <summary>ManageSettings for a user who holds CONFIGURATION_MANAGE_LOCAL or has it signed off, as the POS
+    ''' screens open it (Authentication 390); Nothing, after the refusal is shown, for anyone else.</summary>
+    Private Function ConfigurationScreen() As Form
+        If Not ApplicationEssential.CheckAccessRight(AppEnums.AccessRights.CONFIGURATION_MANAGE_LOCAL, True) Then Return Nothing
+        Return New ManageSettings
     End Function
 
     Public Sub Main()
@@ -82,7 +89,8 @@ Public Module DefaultModule
         objLogin.ShowDialog()
         If CurrentUser Is Nothing OrElse Not CurrentUser.IsLoggedIn Then Exit Sub
         InitializeSession()
-        Application.Run(StartUpForm())
+        Dim MyStartUpForm As Form = StartUpForm()
+        If MyStartUpForm IsNot Nothing Then Application.Run(MyStartUpForm)
     End Sub
 
 End Module

@@ -471,9 +471,9 @@ Partial Public Class NewPOS
     End Sub
 
     ''' <summary>
-    ''' Bills the current table through Invoice30 (the billing issue's path, without the pre-bill
-    ''' review): cash drawer unless environment setting 6 is on, delivery details for a home
-    ''' delivery section, the permit where the items need one, pending tickets first.
+    ''' Bills the current table through Invoice30 (the billing issue's path; the pre-bill review
+    ''' InvoiceSummary unless quick print): cash drawer unless environment setting 6 is on, delivery
+    ''' details for a home delivery section, the permit where the items need one, pending tickets first.
     ''' </summary>
     Private Sub PrintInvoice(ByVal sender As Object, ByVal e As EventArgs) Handles lblPrint.Click
         Try
@@ -494,15 +494,42 @@ Partial Public Class NewPOS
                     _SalePointView.SetGuestDetails(_CurrentSalePoint.SessionAutoID, objHomeDelivery.GuestName, "", 1)
                 End If
             End If
-            Dim PermitAutoID As String = GetPermitInformationAutoID()
-            If objSetting.GlobalSetting.CheckPermit And _Invoice30.IsPermitRequired(objSetting.GlobalSetting.PermitRequiredGroupID) = True And PermitAutoID = Nothing Then
-                Dim objMessageBox As New MessageBox2("Permit Information Not Available!", "Permit Required", MessageBox2.MessageIcons.FAIL, bBeep, 10, Nothing, False)
-                objMessageBox.ShowDialog()
-                Return
+            ' As in frmPOSClassicNew: quick print only with QuickPrint and a sender (lblPrint, Ctrl+P);
+            ' otherwise (Ctrl+B) the pre-bill review, where discount, guest and the bill type are set.
+            Dim InvoiceTable As DataTable = _Invoice30.GetInvoiceDetails, BillType As InvoiceTypeID = InvoiceTypeID.STANDARD
+            Dim SkipPrint As Boolean = False, Copies As Int16 = osec.InvoicePrintCount, Narration As String = "", PermitAutoID As String = Nothing
+            If (objSetting.LocalSetting.QuickPrint And CBool(Not sender Is Nothing)) = 0 Then
+                Dim objInvoiceSummary As New InvoiceSummary(InvoiceTable, _Invoice30.ApplyVATOnDiscountedAmount, _Invoice30.ApplyServiceTaxOnDiscountedAmount, _Invoice30.ApplyServiceChargeOnDiscountedAmount, _CurrentSalePoint.GuestReferenceAutoID, _CurrentSalePoint.GuestName, _CurrentSalePoint.GuestCount, objSetting.GlobalSetting.NetAmountRoundTypeID, objSetting.GlobalSetting.NetAmountRoundingDigits, objSetting.GlobalSetting.TaxAmountRoundingDigits, osec.SkipServiceCharge)
+                objInvoiceSummary.ShowDialog()
+                Application.DoEvents()
+                Dim objReturn As InvoiceSummary.PrintScreenResults = objInvoiceSummary.GetResults
+                _SalePointView.SetGuestDetails(_CurrentSalePoint.SessionAutoID, objReturn.GuestName, objReturn.GuestReferenceAutoID, objReturn.GuestCount)
+                Select Case objReturn.ReturnType
+                    Case InvoiceSummary.MyScreenReturnType.PRINT_STANDARD
+                    Case InvoiceSummary.MyScreenReturnType.PRINT_NON_CHARGEABLE
+                        BillType = InvoiceTypeID.NON_CHARGEABLE
+                        If Not objSetting.GlobalSetting.PrintNCOrderTicket Then Copies = 0
+                    Case InvoiceSummary.MyScreenReturnType.PRINT_COMPLEMENTARY
+                        BillType = InvoiceTypeID.COMPLEMENTRY
+                    Case InvoiceSummary.MyScreenReturnType.PRINT_VOID
+                        BillType = InvoiceTypeID.VOID
+                        Copies = 0
+                    Case Else
+                        Return
+                End Select
+                InvoiceTable = objReturn.InvoiceTable : SkipPrint = objReturn.SkipPrint : Narration = objReturn.Narration : PermitAutoID = objReturn.PermitAutoID
             End If
-            If osec.AutoPrintKOT <> 0 Then _Invoice30.PrintPendingOrderTickets(osec.KOTPrintCount, _Enivornment.Setting2)
-            Dim dblAmount As Double = _Invoice30.PrintInvoice(_Invoice30.GetInvoiceDetails, _CurrentSalePoint, InvoiceTypeID.STANDARD, False, osec.AutoSettelmentTypeID, PermitAutoID, osec.InvoicePrintCount, "")
-            If osec.AutoSettelmentTypeID = AutoSettlementType.CASH And _Enivornment.Setting6 = False Then
+            If BillType <> InvoiceTypeID.VOID Then
+                If PermitAutoID = Nothing Then PermitAutoID = GetPermitInformationAutoID()
+                If objSetting.GlobalSetting.CheckPermit And _Invoice30.IsPermitRequired(objSetting.GlobalSetting.PermitRequiredGroupID) = True And PermitAutoID = Nothing Then
+                    Dim objMessageBox As New MessageBox2("Permit Information Not Available!", "Permit Required", MessageBox2.MessageIcons.FAIL, bBeep, 10, Nothing, False)
+                    objMessageBox.ShowDialog()
+                    Return
+                End If
+                If osec.AutoPrintKOT <> 0 Then _Invoice30.PrintPendingOrderTickets(osec.KOTPrintCount, _Enivornment.Setting2)
+            End If
+            Dim dblAmount As Double = _Invoice30.PrintInvoice(InvoiceTable, _CurrentSalePoint, BillType, SkipPrint, osec.AutoSettelmentTypeID, PermitAutoID, Copies, Narration)
+            If BillType = InvoiceTypeID.STANDARD And osec.AutoSettelmentTypeID = AutoSettlementType.CASH And _Enivornment.Setting6 = False Then
                 Dim ob As New CashDrawer(dblAmount)
                 ob.ShowDialog()
             End If

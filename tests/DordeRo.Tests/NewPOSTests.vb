@@ -155,4 +155,40 @@ Public Class NewPOSTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CtrlBBillsTheTableThroughThePreBillReviewWithItsDiscount()
+        Using frm As NewPOS = OpenPOS()
+            Dim Session As String = SelectTable(frm, "T6")
+            Order(frm, 1, "IM-1")
+            Order(frm, 2, "IM-5")
+            Dim Saved As Boolean = _Enivornment.Setting6
+            _Enivornment.Setting6 = True
+            If objSetting.GlobalSetting.FooterNote Is Nothing Then objSetting.GlobalSetting.FooterNote = ""
+            ' The review shows inside PrintInvoice's modal loop: 10% on the group, printed standard.
+            Using tmr As New Timer With {.Interval = 100}
+                AddHandler tmr.Tick, Sub()
+                                         Dim Summary As InvoiceSummary = Application.OpenForms.OfType(Of InvoiceSummary).FirstOrDefault(Function(f) f.Visible)
+                                         If Summary Is Nothing Then Exit Sub
+                                         tmr.Stop()
+                                         Dim Grid As DataGridView = Member(Summary, "dgvPrint")
+                                         Grid.CurrentCell = Grid.Item("DiscountPercentage", 0)
+                                         Grid.CurrentCell.Value = 10
+                                         Invoke(Summary, "ApplyDiscount", Nothing, Nothing)
+                                         Invoke(Summary, "DoInvoiceCalculation")
+                                         Invoke(Summary, "SettleInvoices", Member(Summary, "lblStandardPrinting"), Nothing)
+                                     End Sub
+                tmr.Start()
+                Try
+                    Invoke(frm, "KeyOperations", frm, New KeyEventArgs(Keys.Control Or Keys.B))
+                Finally
+                    _Enivornment.Setting6 = Saved
+                End Try
+            End Using
+            ' 340 less 10%: the lines are billed with the discount and the table is free.
+            Assert.Equal(34.0, CDbl(DB.Scalar("SELECT SUM(DiscountAmount) FROM tblInvoice30 WHERE SessionAutoID=@p0 AND InvoiceStatusID=1", Session)))
+            Assert.Equal(1, CInt(DB.Scalar("SELECT COUNT(*) FROM tblSettlement30 WHERE SessionAutoID=@p0", Session)))
+            Assert.Equal(CInt(SalePointView.SalePointStatus.FREE), TableStatus("T6"))
+        End Using
+    End Sub
+
 End Class

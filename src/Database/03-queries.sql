@@ -11,6 +11,14 @@ FROM tblPriceList
 WHERE IsDeleted=0
 ORDER BY PriceListTitleID');
 
+-- 67 PERMITINFORMATION_GET_PERMIT_INFORMATION (ManagePermitInformation.SetDataToGrid): the live permits whose
+-- holder name or number contains varSearch. PermitInformationAutoID, PermitHolderName, PermitNumber, ExpiryDate.
+INSERT INTO ST_Queries (QueryID, QueryText) VALUES (67,
+'SELECT PermitInformationAutoID, PermitHolderName, PermitNumber, ExpiryDate
+FROM tblPermitInformation
+WHERE IsDeleted=0 AND (PermitHolderName LIKE ''%varSearch%'' OR PermitNumber LIKE ''%varSearch%'')
+ORDER BY PermitHolderName');
+
 -- 86 Get_Item20_Content (Items20.Load, POS2Items20.Load): one row per item detail and price list,
 -- with everything ItemD / POS2ItemD carry. No placeholders.
 INSERT INTO ST_Queries (QueryID, QueryText) VALUES (86,

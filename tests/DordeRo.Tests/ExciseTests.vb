@@ -198,6 +198,17 @@ Public Class ExciseTests
     End Sub
 
     <Fact>
+    Public Sub ThePermitSearchFindsTheHolder()
+        WriteMarch()
+        Using frm As New ManagePermitInformation
+            CType(Member(frm, "txtSearch"), TextBox).Text = "PN-7"
+            Invoke(frm, "SetDataToGrid", Nothing, Nothing)
+            Dim Found As DataTable = CType(Member(frm, "dgvSearchResult"), DataGridView).DataSource
+            Assert.Equal("Mr Permit", Found.Rows(0)("PermitHolderName"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BatchReprintPrintsEveryBilledInvoiceOfTheDates()
         WriteMarch()
         ' A saved outlet setting has a footer note (text, never Nothing).

@@ -48,12 +48,13 @@ INSERT INTO ST_Prompts (PromptSeparator, PromptValue, PromptTag, PromptPriority,
 (2013, 0, 'Do not settle', 1, 0),
 (2013, 1, 'Cash', 2, 0),
 (2013, 4, 'Coupon', 3, 0),
--- 2015 time slabs: exactly five, ending at tblSettingsG.TimeUptoID1..5 (7, 10, 13, 20, 24 h)
-(2015, 1, 'Early Morning', 1, 0),
-(2015, 2, 'Morning', 2, 0),
-(2015, 3, 'Afternoon', 3, 0),
-(2015, 4, 'Evening', 4, 0),
-(2015, 5, 'Night', 5, 0),
+-- 2015 time slabs: exactly five, ending at tblSettingsG.TimeUptoID1..5 (7, 10, 13, 20, 24 h); the values are the
+-- TimeSlabID that Invoice30/POS2Invoice30.GetTimeSlabID give each slab (4 before 7 h, then 0, 1, 2, 3)
+(2015, 4, 'Early Morning', 1, 0),
+(2015, 0, 'Morning', 2, 0),
+(2015, 1, 'Afternoon', 3, 0),
+(2015, 2, 'Evening', 4, 0),
+(2015, 3, 'Night', 5, 0),
 -- 2021 order-ticket counters (tblItemD.CounterID)
 (2021, 1, 'KITCHEN', 1, 0),
 (2021, 2, 'BAR', 2, 0),

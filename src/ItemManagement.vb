@@ -116,7 +116,10 @@ Public Class ItemManagement
             If Master.Rows.Count = 0 Then
                 _ItemMAutoID = Nothing
                 txtItemName.Text = Nothing
-                cmbGroup.Text = Nothing : cmbCategory.Text = Nothing : cmbSubGroup.Text = Nothing : cmbCounter.Text = Nothing
+                ' Twice: under Mono the first clear of a bound list falls back to its first row.
+                For i As Integer = 1 To 2
+                    cmbGroup.Text = Nothing : cmbCategory.Text = Nothing : cmbSubGroup.Text = Nothing : cmbCounter.Text = Nothing
+                Next
                 If cmbInvoiceGroup.Items.Count > 0 Then cmbInvoiceGroup.SelectedIndex = 0
                 txtVAT.Text = "0" : txtServiceTax.Text = "0" : txtServiceCharge.Text = "0"
                 chkDiscount.Checked = True

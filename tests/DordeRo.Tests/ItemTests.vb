@@ -61,6 +61,18 @@ Public Class ItemTests
     End Sub
 
     <Fact>
+    Public Sub NewAfterAnItemShownLeavesTheLookUpsBlank()
+        TestDatabase.SignInAsAdministrator()
+        Using frm As New ItemManagement(AppEnums.ITEMPOSMODE.DORDERO)
+            frm.Show()
+            Invoke(frm, "SetItem", DB.Scalar("SELECT ItemMAutoID FROM tblItemM WHERE IsDeleted=0 ORDER BY ItemGroupID DESC LIMIT 1").ToString)
+            Invoke(frm, "SetItem", New Object() {Nothing})
+            Assert.Equal("", CType(Member(frm, "cmbGroup"), ComboBox).Text)
+            Assert.Equal("", CType(Member(frm, "cmbCounter"), ComboBox).Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ItemListFindsAnItemByCodeAndByPartOfItsNameWithItsTaxesAndNotOnAnotherList()
         TestDatabase.SignInAsAdministrator()
         AddItem("Mango Lassi", "BEVERAGES", "401", 12.5, 10, 1, 200)

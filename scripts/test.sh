@@ -12,4 +12,4 @@ out=tests/DordeRo.Tests/bin/Debug/net48
 # A server on another port (DB_PORT) is named in the settings file the program reads at start.
 rm -f "$out/Database.SETTINGS"
 [ -z "${DB_PORT:-}" ] || echo "Server=127.0.0.1;Port=$DB_PORT;Database=DordeRo;User ID=dordero;Password=dordero" > "$out/Database.SETTINGS"
-xvfb-run -a mono "$runner" "$out/DordeRo.Tests.dll" -parallel none -noshadow "$@"
+timeout 1200 xvfb-run -a mono "$runner" "$out/DordeRo.Tests.dll" -parallel none -noshadow "$@"

@@ -12,6 +12,8 @@ Public Module TestDatabase
 
     Public Sub SignInAsAdministrator()
         If Not _Connected Then
+            ' A fault inside a handler fails the test instead of waiting on an error window.
+            Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
             DB = New DB30(DefaultModule.ConnectionString())
             DB.Connect()
             _Connected = True

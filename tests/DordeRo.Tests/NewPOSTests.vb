@@ -169,13 +169,18 @@ Public Class NewPOSTests
                 AddHandler tmr.Tick, Sub()
                                          Dim Summary As InvoiceSummary = Application.OpenForms.OfType(Of InvoiceSummary).FirstOrDefault(Function(f) f.Visible)
                                          If Summary Is Nothing Then Exit Sub
-                                         tmr.Stop()
                                          Dim Grid As DataGridView = Member(Summary, "dgvPrint")
-                                         Grid.CurrentCell = Grid.Item("DiscountPercentage", 0)
-                                         Grid.CurrentCell.Value = 10
-                                         Invoke(Summary, "ApplyDiscount", Nothing, Nothing)
-                                         Invoke(Summary, "DoInvoiceCalculation")
-                                         Invoke(Summary, "SettleInvoices", Member(Summary, "lblStandardPrinting"), Nothing)
+                                         If Grid.Rows.Count = 0 Then Exit Sub
+                                         tmr.Stop()
+                                         Try
+                                             Grid.CurrentCell = Grid.Item("DiscountPercentage", 0)
+                                             Grid.CurrentCell.Value = 10
+                                             Invoke(Summary, "ApplyDiscount", Nothing, Nothing)
+                                             Invoke(Summary, "DoInvoiceCalculation")
+                                             Invoke(Summary, "SettleInvoices", Member(Summary, "lblStandardPrinting"), Nothing)
+                                         Finally
+                                             If Summary.Visible Then Summary.Close()
+                                         End Try
                                      End Sub
                 tmr.Start()
                 Try

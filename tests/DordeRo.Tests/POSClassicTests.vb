@@ -22,11 +22,21 @@ Public Class POSClassicTests
     ''' T that shows to OnDialog (which closes it).
     ''' </summary>
     Private Sub WhileDialogsOf(Of T As Form)(ByVal OnDialog As Action(Of T), ByVal Action As Action)
-        Dim Seen As New List(Of Form)
+        Dim Seen As New List(Of Form), Shown As New List(Of Form)
         Using tmr As New Timer With {.Interval = 100}
             AddHandler tmr.Tick, Sub()
                                      For Each f As Form In Application.OpenForms
-                                         If TypeOf f Is T AndAlso f.Visible AndAlso Not Seen.Contains(f) Then Seen.Add(f) : OnDialog(CType(f, T)) : Exit For
+                                         If TypeOf f Is T AndAlso f.Visible AndAlso Not Seen.Contains(f) Then
+                                             ' A dialog is handled on the tick after it shows, once its Load has run.
+                                             If Not Shown.Contains(f) Then Shown.Add(f) : Exit For
+                                             Seen.Add(f)
+                                             Try
+                                                 OnDialog(CType(f, T))
+                                             Finally
+                                                 If f.Visible Then f.Close()
+                                             End Try
+                                             Exit For
+                                         End If
                                      Next
                                  End Sub
             tmr.Start()

@@ -1,4 +1,3 @@
-Imports System.IO
 Imports LiveLineD20
 Imports LiveLineD20.DLLObjects
 Imports LiveLineD20.LiveLine20Functions

@@ -3,7 +3,6 @@
 ' and unsettling the bill deletes the voucher again by its control reference (the SettlementAutoID).
 ' The vouchers are rows of this library's own table AL_Voucher in the DordeRo database
 ' (src/Database/04-settlement.sql), reached through the framework's DB.
-Imports System.Data
 Imports LiveLineD20.DLLObjects
 
 Public Class AccountsLib

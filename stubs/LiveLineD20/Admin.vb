@@ -3,11 +3,6 @@
 ' UserManagement (ST_UP_UserInfo20, ST_UP_UserRights, titles from ST_UP_AccessRights), PrinterSetting (ST_PrinterSettings) and
 ' ManageInvoiceGroup (ST_InvoiceGroup). Each keeps its database work in Shared functions the form's buttons
 ' call. Written from the callers in src/.
-Imports System.Data
-Imports System.Drawing
-Imports System.Globalization
-Imports System.Linq
-Imports System.Windows.Forms
 
 Namespace LiveLineD20
 

@@ -1,14 +1,6 @@
 ' Stand-in for the outside LiveLineD20 framework: class DB30, the framework's database object (DLLObjects.DB
 ' and the second MIS database in frmPublish). It reaches MariaDB through MySqlConnector, and every command
 ' text passes through DB30.ToMariaDB, which turns the Access/SQL Server text the callers write into MariaDB text.
-Imports System.Data
-Imports System.Data.Common
-Imports System.Globalization
-Imports System.IO
-Imports System.Text
-Imports System.Text.RegularExpressions
-Imports System.Windows.Forms
-Imports MySqlConnector
 
 Namespace LiveLineD20
 

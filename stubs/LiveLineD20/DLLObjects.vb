@@ -1,11 +1,6 @@
 ' Stand-in for the outside LiveLineD20 framework: the module DLLObjects (the shared DB object, the
 ' signed-in user, machine identity, stored queries, prompts, skin and the MyReturnType outcome enum).
 ' Written from the callers in src/.
-Imports System.Data
-Imports System.IO
-Imports System.Linq
-Imports System.Net.NetworkInformation
-Imports System.Windows.Forms
 
 Namespace LiveLineD20
 

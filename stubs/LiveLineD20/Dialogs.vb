@@ -2,10 +2,6 @@
 ' NumericInputBox, SingleLineInput, ShowSearch, CashDrawer, About, LiveLineFrameWorkManagementStudio), built in
 ' code. With DORDERO_NO_UI=1 (or no interactive session) ShowDialog shows nothing and returns Cancel
 ' (MessageBox2: see HeadlessAnswer). Written from the callers in src/.
-Imports System.Data
-Imports System.Drawing
-Imports System.Globalization
-Imports System.Windows.Forms
 
 Namespace LiveLineD20
 

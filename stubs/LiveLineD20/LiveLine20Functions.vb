@@ -1,12 +1,6 @@
 ' Stand-in for the outside LiveLineD20 framework: the module LiveLine20Functions (error display, text
 ' formatting, rounding, small file helpers, status/validation helpers, wait window, access log,
 ' super-admin check, and the Encrypt/Decrypt pair used for settings files). Written from the callers in src/.
-Imports System.IO
-Imports System.Drawing
-Imports System.Globalization
-Imports System.Security.Cryptography
-Imports System.Text
-Imports System.Windows.Forms
 
 Namespace LiveLineD20
 

@@ -2,10 +2,6 @@
 ' ST_PrinterSettings; "printing" writes the document to a file under the program's Printed folder),
 ' clsPrinterSettings (print groups), BrowserPrint10 (HTML to a file in the same folder) and Report10
 ' (report templates from ST_Reports filled with data and placeholders). Written from the callers in src/.
-Imports System.Data
-Imports System.Globalization
-Imports System.IO
-Imports System.Text.RegularExpressions
 
 Namespace LiveLineD20
 

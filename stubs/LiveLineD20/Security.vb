@@ -1,8 +1,6 @@
 ' Stand-in for the outside LiveLineD20 framework: the Login and Authentication dialogs. Both check a user
 ' name (UserTitle) and password against ST_UP_UserInfo20 (SHA-256 hex); Authentication also needs the right in
 ' ST_UP_UserRights. There is no built-in user or password. Written from the callers in src/.
-Imports System.Drawing
-Imports System.Windows.Forms
 
 Namespace LiveLineD20
 

@@ -1,7 +1,5 @@
 ' Stand-in for the outside LiveLineD20 framework: Skin20 (DLLObjects.Skin), the colour theme the forms apply,
 ' with fixed plain colours. Written from the callers in src/.
-Imports System.Drawing
-Imports System.Windows.Forms
 
 Namespace LiveLineD20
 

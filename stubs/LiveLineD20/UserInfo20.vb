@@ -1,8 +1,5 @@
 ' Stand-in for the outside LiveLineD20 framework: UserInfo20, the signed-in user (DLLObjects.CurrentUser),
 ' with its sign-in details and the rights check over ST_UP_UserRights. Written from the callers in src/.
-Imports System.Data
-Imports System.Security.Cryptography
-Imports System.Text
 
 Namespace LiveLineD20
 

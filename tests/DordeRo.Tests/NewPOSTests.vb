@@ -1,5 +1,3 @@
-Imports System.Linq
-Imports System.IO
 Imports LiveLineD20
 Imports LiveLineD20.DLLObjects
 

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports LiveLineD20
 Imports LiveLineD20.DLLObjects
 

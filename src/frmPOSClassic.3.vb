@@ -113,17 +113,17 @@ Partial Public Class frmPOSClassic
                 Case (e.Modifiers = Keys.Control And Keys.D8), (e.Modifiers = Keys.Control And Keys.NumPad8)
                 Case (e.Modifiers = Keys.Control And Keys.D9), (e.Modifiers = Keys.Control And Keys.NumPad9)
                 Case (e.Modifiers = Keys.Alt And Keys.A) To (e.Modifiers = Keys.Alt And Keys.O)
-                Case (e.Modifiers = Keys.Control) And Keys.N 'AddCustomItem
+                Case (e.Modifiers = Keys.Control And Keys.N) 'AddCustomItem
                     AddCustomItem()
-                Case (e.Modifiers = Keys.Control) And Keys.F ' Find Menu Items
+                Case (e.Modifiers = Keys.Control And Keys.F) ' Find Menu Items
                     FindItems(Nothing)
-                Case (e.Modifiers = Keys.Control) And Keys.F2
+                Case (e.Modifiers = Keys.Control And Keys.F2)
                     SelectGuest(Nothing, Nothing)
-                Case (e.Modifiers = Keys.Control) And Keys.A
+                Case (e.Modifiers = Keys.Control And Keys.A)
                     ItemWiseSorting(Nothing, Nothing)
-                Case (e.Modifiers = Keys.Control) And Keys.S ' Open Cash Out Payment Mode
+                Case (e.Modifiers = Keys.Control And Keys.S) ' Open Cash Out Payment Mode
                     PaymentSettelment(Nothing, Nothing)
-                Case (e.Modifiers = Keys.Control) And Keys.Enter 'Save Customer Details
+                Case (e.Modifiers = Keys.Control And Keys.Enter) 'Save Customer Details
                     cmdSaveDetails_Click(Nothing, Nothing)
                 Case (bCTRL_SHIFT And Keys.D)
                     If dgvInvoiceDetails.RowCount = 0 Then Exit Sub
@@ -133,13 +133,13 @@ Partial Public Class frmPOSClassic
                     txtItemCode.Focus()
                 Case Keys.Scroll
                     InvoiceAmountDetails(Nothing, Nothing)
-                Case (e.Modifiers = Keys.Control) And Keys.I
+                Case (e.Modifiers = Keys.Control And Keys.I)
                     LoadSubMenu(lblItemManegment, Nothing)
-                Case (e.Modifiers = Keys.Control) And Keys.Insert
+                Case (e.Modifiers = Keys.Control And Keys.Insert)
                     ' lblAddSalePoint is enabled only while the section uses dynamic sale points,
                     ' so this shortcut follows the same rule as the on-screen control.
                     If lblAddSalePoint.Enabled Then AddSalePoint(Nothing, Nothing)
-                Case (e.Modifiers = Keys.Alt) And Keys.PageDown
+                Case (e.Modifiers = Keys.Alt And Keys.PageDown)
                     RemoteDesktop()
                 Case Keys.PageUp 'Show Next Sale Point Page
                     NextSalePointPage(Nothing, Nothing)

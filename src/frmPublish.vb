@@ -6,8 +6,7 @@ Imports System.IO
 Public Class frmPublish
     Dim DBPublish As DB30
     Dim sMySQL As String = Nothing
-    ' Mono 6.8 ignores MONO_IOMAP, so a "\" inside the path would name a file, not the Environment folder.
-    Private _ApplicationPath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Environment", "OnePOSMISConnectionString.SETTINGS")
+    Private _ApplicationPath As String = AppDomain.CurrentDomain.BaseDirectory + "Environment\OnePOSMISConnectionString.SETTINGS"
     Dim LastPublishDateTime As Date = "01 Jan 1800 00:00"
     Dim MyConnectionString As String = Nothing
     Dim bUpdating As Boolean = False
@@ -55,12 +54,12 @@ Public Class frmPublish
 
     Private Sub KeyOperations(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
-            Select Case e.KeyData
+            Select Case e.KeyCode
                 Case Keys.Escape
                     Close()
-                Case Keys.Control Or Keys.D1, Keys.Control Or Keys.NumPad1
+                Case e.Modifiers = Keys.Control And Keys.D1, e.Modifiers = Keys.Control And Keys.NumPad1
                     ShowModifyDate(lblToDate, Nothing)
-                Case Keys.Control Or Keys.Enter
+                Case e.Modifiers = Keys.Control And Keys.Enter
                     PublishData(Nothing, Nothing)
             End Select
         Catch ex As Exception

@@ -11,9 +11,9 @@ Public Class PublishTests
     ''' </summary>
     Private Function PrepareDay() As Date
         TestDatabase.SignInAsAdministrator()
-        Dim Folder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Environment")
-        IO.Directory.CreateDirectory(Folder)
-        IO.File.WriteAllText(IO.Path.Combine(Folder, "OnePOSMISConnectionString.SETTINGS"), LiveLine20Functions.Encrypt(DefaultModule.ConnectionString("DordeRoMIS"), "YOUR_SETTINGS_KEY"))
+        ' Where frmPublish looks: the program's folder joined with Environment\, as it writes it.
+        IO.Directory.CreateDirectory(AppDomain.CurrentDomain.BaseDirectory & "Environment")
+        IO.File.WriteAllText(AppDomain.CurrentDomain.BaseDirectory & "Environment\OnePOSMISConnectionString.SETTINGS", LiveLine20Functions.Encrypt(DefaultModule.ConnectionString("DordeRoMIS"), "YOUR_SETTINGS_KEY"))
         Dim Day As Date = DB.GetDateTime.Date.AddDays(-3)
         DB.Run("DELETE FROM tblInvoice30 WHERE GroupAutoID IN (SELECT GroupAutoID FROM tblSettlement30 WHERE InvoiceDate BETWEEN @p0 AND @p1)", Day, Day.AddDays(1))
         DB.Run("DELETE FROM tblSettlement30 WHERE InvoiceDate BETWEEN @p0 AND @p1", Day, Day.AddDays(1))

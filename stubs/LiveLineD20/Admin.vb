@@ -7,7 +7,7 @@
 Namespace LiveLineD20
 
     Public Class AccessLog
-        Inherits Form
+        Inherits HeadlessDialog
 
         Public Sub New(ByVal recordID As String)
             Setup(Me, "Access Log", 560, 340)
@@ -23,10 +23,6 @@ Namespace LiveLineD20
                 "FROM ST_AccessLog l LEFT JOIN ST_UP_UserInfo20 u ON u.UserInfoAutoID=l.UserInfoAutoID WHERE l.RecordID=@p0 ORDER BY l.LogDateTime DESC, l.AccessLogAutoID DESC", If(recordID, ""))
         End Function
 
-        Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
-            Return MyBase.ShowDialog()
-        End Function
     End Class
 
     Public Class clsContactManager
@@ -39,7 +35,7 @@ Namespace LiveLineD20
     End Class
 
     Public Class ContactsManager
-        Inherits Form
+        Inherits HeadlessDialog
 
         Private _SubType As Integer
         Private _ContactID As String
@@ -125,14 +121,10 @@ Namespace LiveLineD20
             Return contactID
         End Function
 
-        Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
-            Return MyBase.ShowDialog()
-        End Function
     End Class
 
     Public Class UserManagement
-        Inherits Form
+        Inherits HeadlessDialog
 
         Private _UserID As String
         Private ReadOnly _Grid As DataGridView
@@ -242,14 +234,10 @@ Namespace LiveLineD20
             Return userInfoAutoID
         End Function
 
-        Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
-            Return MyBase.ShowDialog()
-        End Function
     End Class
 
     Public Class PrinterSetting
-        Inherits Form
+        Inherits HeadlessDialog
 
         Private ReadOnly _Machines As ComboBox
         Private ReadOnly _Groups As ListBox
@@ -343,14 +331,10 @@ Namespace LiveLineD20
             End If
         End Sub
 
-        Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
-            Return MyBase.ShowDialog()
-        End Function
     End Class
 
     Public Class ManageInvoiceGroup
-        Inherits Form
+        Inherits HeadlessDialog
 
         Private _GroupID As Integer
         Private ReadOnly _Grid As DataGridView
@@ -437,10 +421,6 @@ Namespace LiveLineD20
             Return groupID
         End Function
 
-        Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
-            Return MyBase.ShowDialog()
-        End Function
     End Class
 
 End Namespace

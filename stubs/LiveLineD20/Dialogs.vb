@@ -51,6 +51,16 @@ Namespace LiveLineD20
         End Function
     End Module
 
+    ''' <summary>A dialog that shows nothing and answers Cancel when no window may be shown (NoUI).</summary>
+    Public Class HeadlessDialog
+        Inherits Form
+
+        Public Shadows Function ShowDialog() As DialogResult
+            If NoUI() Then Return DialogResult.Cancel
+            Return MyBase.ShowDialog()
+        End Function
+    End Class
+
     Public Class MessageBox2
         Inherits Form
 
@@ -132,7 +142,7 @@ Namespace LiveLineD20
     End Class
 
     Public Class ShowChoice
-        Inherits Form
+        Inherits HeadlessDialog
 
         Public Enum FORM_MODE
             SINGLE_SELECTION = 0
@@ -200,11 +210,6 @@ Namespace LiveLineD20
             Close()
         End Sub
 
-        Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
-            Return MyBase.ShowDialog()
-        End Function
-
         Public ReadOnly Property GetResults As MyResults
             Get
                 Return _Results
@@ -213,7 +218,7 @@ Namespace LiveLineD20
     End Class
 
     Public Class NumericInputBox
-        Inherits Form
+        Inherits HeadlessDialog
 
         Public Structure MyResults
             Public ReturnType As MyReturnType
@@ -243,11 +248,6 @@ Namespace LiveLineD20
             Close()
         End Sub
 
-        Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
-            Return MyBase.ShowDialog()
-        End Function
-
         Public ReadOnly Property GetResults As MyResults
             Get
                 Return _Results
@@ -256,7 +256,7 @@ Namespace LiveLineD20
     End Class
 
     Public Class SingleLineInput
-        Inherits Form
+        Inherits HeadlessDialog
 
         Private _Result As String = Nothing
         Private ReadOnly _Box As TextBox
@@ -277,11 +277,6 @@ Namespace LiveLineD20
             Close()
         End Sub
 
-        Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
-            Return MyBase.ShowDialog()
-        End Function
-
         ''' <summary>The text entered, or Nothing when cancelled.</summary>
         Public ReadOnly Property GetResult As String
             Get
@@ -291,7 +286,7 @@ Namespace LiveLineD20
     End Class
 
     Public Class ShowSearch
-        Inherits Form
+        Inherits HeadlessDialog
 
         Public Structure MyResults
             Public ReturnType As MyReturnType
@@ -345,11 +340,6 @@ Namespace LiveLineD20
             Close()
         End Sub
 
-        Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
-            Return MyBase.ShowDialog()
-        End Function
-
         Public ReadOnly Property GetResults As MyResults
             Get
                 Return _Results
@@ -359,7 +349,7 @@ Namespace LiveLineD20
 
     ''' <summary>Shows the amount to collect, takes the cash tendered and shows the change. Opens no drawer.</summary>
     Public Class CashDrawer
-        Inherits Form
+        Inherits HeadlessDialog
 
         Public Structure MyResults
             Public ReturnType As MyReturnType
@@ -391,11 +381,6 @@ Namespace LiveLineD20
             Close()
         End Sub
 
-        Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
-            Return MyBase.ShowDialog()
-        End Function
-
         Public ReadOnly Property GetResults As MyResults
             Get
                 Return _Results
@@ -404,7 +389,7 @@ Namespace LiveLineD20
     End Class
 
     Public Class About
-        Inherits Form
+        Inherits HeadlessDialog
 
         Public Sub New()
             Setup(Me, "About", 360, 120)
@@ -414,15 +399,11 @@ Namespace LiveLineD20
             CancelButton = AcceptButton
         End Sub
 
-        Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
-            Return MyBase.ShowDialog()
-        End Function
     End Class
 
     ''' <summary>The framework's own administration screen; in this stand-in a plain window.</summary>
     Public Class LiveLineFrameWorkManagementStudio
-        Inherits Form
+        Inherits HeadlessDialog
 
         Public Sub New()
             Setup(Me, "LiveLine Framework Management Studio", 420, 120)
@@ -431,10 +412,6 @@ Namespace LiveLineD20
             CancelButton = AcceptButton
         End Sub
 
-        Public Shadows Function ShowDialog() As DialogResult
-            If NoUI() Then Return DialogResult.Cancel
-            Return MyBase.ShowDialog()
-        End Function
     End Class
 
 End Namespace

@@ -431,8 +431,7 @@ Public Class POS2Invoice30
                     If Val(MyValue) = 0 Then Exit Sub
                     noRow(0)("ItemQuantity") = Val(MyValue)
                     ' Quantity and unit price changes recalculate VAT, service tax and service
-                    ' charge on the gross ItemAmount. ItemNetAmount here is their sum without the
-                    ' discount.
+                    ' charge on the gross ItemAmount; a row that carries a discount keeps it (below).
                     noRow(0)("ItemAmount") = noRow(0)("ItemPrice") * noRow(0)("ItemQuantity")
                     noRow(0)("VATAmount") = LiveLineD20.LiveLine20Functions.Round(noRow(0)("ItemAmount") * Val(noRow(0)("VATPercentage").ToString) * 0.01, LiveLineD20.LiveLine20Functions.RoundType.RoundToNearestHundred, Me._TaxRoundingDigit)
                     noRow(0)("ServiceTaxAmount") = LiveLineD20.LiveLine20Functions.Round(noRow(0)("ItemAmount") * Val(noRow(0)("ServiceTaxPercentage").ToString) * 0.01, LiveLineD20.LiveLine20Functions.RoundType.RoundToNearestHundred, Me._TaxRoundingDigit)
@@ -504,6 +503,12 @@ Public Class POS2Invoice30
                                          + Val(noRow(0).Item("ServiceChargeAmount").ToString) _
                                          - Val(noRow(0).Item("DiscountAmount").ToString)
             End Select
+            If (UpdateType = InvoiceRowUpdateType.UPDATE_QUANTITY Or UpdateType = InvoiceRowUpdateType.UPDATE_UNIT_PRICE) AndAlso Val(noRow(0)("DiscountAmount").ToString) <> 0 Then
+                ' The discount is applied again to the new amount: a percentage is worked out anew.
+                Dim Percentage As Double = Val(noRow(0)("DiscountPercentage").ToString)
+                UpdateInvoiceRow(InvoiceAutoID, IIf(Percentage > 0, Percentage, noRow(0)("DiscountAmount")), InvoiceRowUpdateType.UPDATE_DISCOUNT, Update, IIf(Percentage > 0, AppEnums.PrecentageAmountModeID.PERCENTAGE, AppEnums.PrecentageAmountModeID.AMOUNT))
+                Exit Sub
+            End If
             ' Every update type refreshes UpdateDateTime, including tag and sale person changes.
             noRow(0)("UpdateDateTime") = DB.GetDateTime
 

@@ -423,7 +423,7 @@ Public Class POS2SalePointView
             ' Dynamic, non-default slots are deleted rather than reset. Default slots are reset
             ' like fixed ones.
             If drSessionRow(0)("SalePointTypeID") = SalePointType.DYNAMICE_SALE_POINT Then 'WE DELETE IT
-                If Not drSessionRow(0)("DefaultSection") Then
+                If Not CBool(drSessionRow(0)("DefaultSection")) Then
                     Me.RemoveSession(SessionAutoID)
                     _SalePointView.Rows.Remove(drSessionRow(0))
                     ' FreeSalePoints passes False, since it runs before paging is possible.

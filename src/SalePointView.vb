@@ -433,7 +433,7 @@ Public Class SalePointView
             If ValidOperation = False Then Exit Sub
 
             If drSalePointRow(0).Item("SalePointTypeID") = SalePointType.DYNAMICE_SALE_POINT Then
-                If Not drSalePointRow(0).Item("DefaultSection") Then
+                If Not CBool(drSalePointRow(0).Item("DefaultSection")) Then
                     RemoveSession(SessionAutoID)
                     _SalePointView.Rows.Remove(drSalePointRow(0))
                     If AutoRefresh Then GetPage(PageType.SAME_PAGE)

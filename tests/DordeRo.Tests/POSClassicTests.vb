@@ -129,6 +129,60 @@ Public Class POSClassicTests
     End Sub
 
     <Fact>
+    Public Sub ADiscountedLineKeepsItsDiscountWhenItsQuantityGrowsAndTheBillIsTheLinesSum()
+        Using frm As frmPOSClassic = OpenClassicPOS()
+            ' Dal Makhani (220) with 10%, then keypad + makes it two.
+            Invoke(frm, "LoadItems", "103")
+            CType(Member(frm, "txtDiscount"), TextBox).Text = "10"
+            Invoke(frm, "AddItemToInvoiceManually", New Object() {Nothing})
+            Invoke(frm, "QuantityChange", Member(frm, "lblIncreaseQuantity"), Nothing)
+            ' Quick print (where line discounts are given) bills the lines as they stand.
+            Dim Saved() As Object = {_Enivornment.Setting6, objSetting.LocalSetting.QuickPrint}
+            _Enivornment.Setting6 = True
+            objSetting.LocalSetting.QuickPrint = 1
+            Try
+                Invoke(frm, "PrintInvoice", Member(frm, "lblPrint"), Nothing)
+            Finally
+                _Enivornment.Setting6 = Saved(0)
+                objSetting.LocalSetting.QuickPrint = Saved(1)
+            End Try
+        End Using
+        Dim Line As DataRow = DB.Query("SELECT ItemQuantity, DiscountAmount, VATAmount, ItemNetAmount FROM tblInvoice30 WHERE InvoiceStatusID=1").Rows(0)
+        Assert.Equal(2.0, CDbl(Line("ItemQuantity")))
+        Assert.Equal(44.0, CDbl(Line("DiscountAmount")))
+        ' The bill is the line's net, rounded to the rupee as the settings say.
+        Assert.InRange(CDbl(Scalar("SELECT NetPaidAmount FROM tblSettlement30")), CDbl(Line("ItemNetAmount")) - 1, CDbl(Line("ItemNetAmount")) + 1)
+        Assert.Equal(440 - 44 + CDbl(Line("VATAmount")), CDbl(Line("ItemNetAmount")), 2)
+    End Sub
+
+    <Fact>
+    Public Sub ATakeAwaySectionKeepsItsDefaultTableOnceBilled()
+        TestDatabase.SignInAsAdministrator()
+        DB.Run("DELETE FROM tblSession") : DB.Run("DELETE FROM tblInvoice30") : DB.Run("DELETE FROM tblSettlement30")
+        DB.Run("INSERT INTO tblSection (SectionAutoID, SectionTitle, SectionTypeID, SectionOrder, SectionCharacter, InvoicePrintCount) VALUES ('S-TA', 'Take Away', ?, 2, 'W', 1)", CInt(AppEnums.SectionType.TAKE_AWAY))
+        objBuffer.Refresh()
+        Dim Saved() As Object = {_Enivornment.Setting6, objSetting.LocalSetting.QuickPrint}
+        _Enivornment.Setting6 = True
+        objSetting.LocalSetting.QuickPrint = 1
+        Try
+            Using frm As New frmPOSClassic("S-TA")
+                frm.Show()
+                Assert.Equal("W1", CType(Member(frm, "_CurrentSalePoint"), POS2SalePoint).SalePointTitle)
+                Invoke(frm, "AddItemToInvoiceManually", "ID-1")
+                Invoke(frm, "PrintInvoice", Member(frm, "lblPrint"), Nothing)
+            End Using
+            Assert.Equal("1", Scalar("SELECT COUNT(*) FROM tblInvoice30 WHERE InvoiceStatusID=1"))
+            Assert.Equal("1", Scalar("SELECT COUNT(*) FROM tblSession WHERE SectionAutoID='S-TA' AND SalePointTitle='W1' AND SalePointStatusID=0"))
+        Finally
+            _Enivornment.Setting6 = Saved(0)
+            objSetting.LocalSetting.QuickPrint = Saved(1)
+            DB.Run("DELETE FROM tblSection WHERE SectionAutoID='S-TA'")
+            DB.Run("DELETE FROM tblSession WHERE SectionAutoID='S-TA'")
+            objBuffer.Refresh()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ANonChargeableBillNeedsANarration()
         Using frm As frmPOSClassic = OpenClassicPOS()
             Invoke(frm, "AddItemToInvoiceManually", "ID-1")

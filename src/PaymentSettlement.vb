@@ -312,6 +312,8 @@ Partial Public Class PaymentSettlement
     ''' </summary>
     Private Sub SettlePaymentDetails(ByVal sAllianceAutoID As String, ByVal iCashAmount As Double, ByVal iCreditCardAmount As Double, ByVal iCreditOnlyAmount As Double, ByVal iCupponAmount As Double, ByVal iMembershipCardAmount As Double, ByVal iOtherAmount As Double, ByVal iTipAmount As Double, ByVal sNarration As String, ByVal _Settle As Integer, ByVal SettlementDateTime As Date, Optional ByVal _IsComplementary As Boolean = False, Optional ByVal _IsVoid As Boolean = False)
         Try
+            ' The reload after a settle moves objPaymentSettlement to another row; the log names this one.
+            Dim SettledAutoID As String = objPaymentSettlement.SettlementAutoID
             objPaymentSettlement.IsSettled = _Settle
             objPaymentSettlement.Narration = sNarration
             objPaymentSettlement.PaidCashAmount = iCashAmount
@@ -380,7 +382,7 @@ Partial Public Class PaymentSettlement
                 SetDataToControls(Nothing, Nothing)
             End If
             ' This is reached on both the settle and the unsettle path.
-            UpdateAccessLog(objPaymentSettlement.SettlementAutoID, CurrentUser.UserInfoAutoID, CurrentUser.LoginInfo.AuthenticationSignature)
+            UpdateAccessLog(SettledAutoID, CurrentUser.UserInfoAutoID, CurrentUser.LoginInfo.AuthenticationSignature)
         Catch ex As Exception
             ShowError(Err)
         End Try

@@ -219,15 +219,6 @@ CREATE TABLE tblSession (
     BookingAutoID VARCHAR(50) NULL
 ) ENGINE=InnoDB;
 
--- Hotel room bookings (read only when a room-service section 'RS' exists).
-CREATE TABLE DwellBooking (
-    BookingAutoID VARCHAR(50) NOT NULL PRIMARY KEY,
-    BookingMAutoID VARCHAR(50) NULL,
-    RoomTitle VARCHAR(100) NULL,
-    BookingName VARCHAR(255) NULL,
-    BookingDetails VARCHAR(1000) NULL
-) ENGINE=InnoDB;
-
 CREATE TABLE tblPriceList (
     PriceListAutoID VARCHAR(50) NOT NULL PRIMARY KEY,
     PriceListTitleID INT NOT NULL AUTO_INCREMENT UNIQUE,
@@ -526,6 +517,18 @@ CREATE TABLE tblClubPurchase (
 -- Hotel database (named by tblSettingsG.DwellInnDatabase)
 -- ---------------------------------------------------------------------------------------------
 USE `DwellInn`;
+
+-- Checked-in room bookings; the POS reads them as DordeRo.DwellBooking (the view below), the touch POS only
+-- when a room-service section 'RS' exists.
+CREATE TABLE DwellBooking (
+    BookingAutoID VARCHAR(50) NOT NULL PRIMARY KEY,
+    BookingMAutoID VARCHAR(50) NULL,
+    RoomTitle VARCHAR(100) NULL,
+    BookingName VARCHAR(255) NULL,
+    BookingDetails VARCHAR(1000) NULL
+) ENGINE=InnoDB;
+
+CREATE VIEW `DordeRo`.DwellBooking AS SELECT * FROM DwellBooking;
 
 CREATE TABLE SL_BillingDetails (
     BillingDetailsAutoID VARCHAR(50) NOT NULL PRIMARY KEY,

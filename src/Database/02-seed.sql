@@ -1,10 +1,16 @@
 -- DordeRo first-run rows: the administrator, the look-up lists the screens read, one invoice group,
 -- one section with six tables, one price list and a few items in two groups.
--- No tblSettingsG / tblSettingsL rows: with none, GlobalSettings and LocalSettings load their defaults,
--- the program opens ManageSettings, and saving there inserts both rows (their Update inserts when the
--- loaded key is empty).
+-- The outlet's settings (tblSettingsG) hold GlobalSettings' defaults and name the stand-in hotel database;
+-- no tblSettingsL row: with none, LocalSettings loads its defaults, the program opens ManageSettings, and
+-- saving there inserts this machine's row (its Update inserts when the loaded key is empty).
 
 USE `DordeRo`;
+
+INSERT INTO tblSettingsG (SettingGAutoID, OutletID, DwellInnDatabase, InvoiceNumberStrategyID, NetAmountRoundTypeID,
+    NetAmountRoundingDigits, TaxAmountRoundingDigits, PermitRequiredGroupID, VATOnDiscountedAmount,
+    ServiceTaxOnDiscountedAmount, ServiceChargeOnDiscountedAmount, StopClockAtMidnight, TimeUptoID1, TimeUptoID2,
+    TimeUptoID3, TimeUptoID4, TimeUptoID5, IconSize, PrintNCOrderTicket, CancelBatchOrderTicket, AddItemOnEnter)
+VALUES ('SG-1', '1', 'DwellInn', 1, 2, 0, 2, '999', -1, -1, -1, -1, 7, 10, 13, 20, 24, 36, -1, -1, -1);
 
 -- Administrator: sign in as admin / admin123.
 INSERT INTO ST_UP_UserInfo20 (UserInfoAutoID, UserTitle, UserPassword, OrganizationID, LocationID, IsDeleted)
@@ -120,3 +126,12 @@ INSERT INTO tblItemD (ItemDAutoID, ItemMAutoID, SubItemID, PriceListTitleID, Ite
 ('ID-4', 'IM-4', 0, 1, '104', 'Butter Naan',      60, 5, 0, 0, 1, 1, 1, 0, 0, 0),
 ('ID-5', 'IM-5', 0, 1, '201', 'Fresh Lime Soda',  90, 5, 0, 0, 1, 1, 2, 0, 0, 0),
 ('ID-6', 'IM-6', 0, 1, '202', 'Masala Chai',      40, 5, 0, 0, 1, 1, 2, 0, 0, 0);
+
+-- The stand-in hotel's checked-in bookings and the stand-in club's members.
+INSERT INTO `DwellInn`.DwellBooking (BookingAutoID, BookingMAutoID, RoomTitle, BookingName, BookingDetails) VALUES
+('BD-1', 'BM-1', 'Room 101', 'A. Sharma', 'Room 101 - A. Sharma'),
+('BD-2', 'BM-2', 'Room 204', 'R. Mehta', 'Room 204 - R. Mehta');
+
+INSERT INTO `DordeRoClub`.tblClubMembers (ClubMemberAutoID, MemberName, MembershipNumber) VALUES
+('CM-1', 'K. Iyer', '1021'),
+('CM-2', 'S. Rao', '57');

@@ -55,6 +55,7 @@ Public Class SettlementTests
     Public Sub TodaysBillIsListedAndSettledPartCashPartCard()
         TestDatabase.SignInAsAdministrator()
         Dim GroupAutoID As String = AddBill("T-101")
+        AddBill("T-102")
         Using frm As PaymentSettlement = OpenCounter("T-101")
             Assert.Contains("Unsettled", CType(Member(frm, "lblResultFound"), Label).Text)
             Assert.Equal("525.00", CType(Member(frm, "lblCashAmount"), Label).Text)
@@ -68,6 +69,8 @@ Public Class SettlementTests
         Assert.Equal(325.0, CDbl(dr("PaidCashAmount")))
         Assert.Equal(200.0, CDbl(dr("PaidCreditCard")))
         Assert.Equal("ADMIN", dr("UserAutoID").ToString)
+        ' The access log names the bill settled, not the row the reloaded list moves to.
+        Assert.Equal("SET-" & GroupAutoID, DB.Scalar("SELECT RecordID FROM ST_AccessLog ORDER BY AccessLogAutoID DESC LIMIT 1").ToString)
     End Sub
 
     <Fact>

@@ -133,7 +133,9 @@ Namespace LiveLineD20
 
         ''' <summary>The file's text split on the separator; Nothing when the file is missing.</summary>
         Public Function ReadFile(ByVal path As String, Optional ByVal separator As String = vbNewLine) As String()
-            If path Is Nothing OrElse Not File.Exists(path) Then Return Nothing
+            If path Is Nothing Then Return Nothing
+            path = BesideProgram(path)
+            If Not File.Exists(path) Then Return Nothing
             Dim text As String = File.ReadAllText(path)
             If String.IsNullOrEmpty(separator) Then separator = vbNewLine
             If text.EndsWith(separator) Then text = text.Substring(0, text.Length - separator.Length)
@@ -141,8 +143,15 @@ Namespace LiveLineD20
             Return text.Split(New String() {separator}, StringSplitOptions.None)
         End Function
 
+        ''' <summary>A name without a folder is taken from the program's folder, its working folder under Windows.</summary>
+        Private Function BesideProgram(ByVal path As String) As String
+            If IO.Path.GetFileName(path) <> path Then Return path
+            Return IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, path)
+        End Function
+
         ''' <summary>Writes the text, creating the folder; overwrite False appends.</summary>
         Public Sub WriteFile(ByVal path As String, ByVal text As String, Optional ByVal overwrite As Boolean = True)
+            path = BesideProgram(path)
             Dim folder As String = IO.Path.GetDirectoryName(IO.Path.GetFullPath(path))
             If Not String.IsNullOrEmpty(folder) Then Directory.CreateDirectory(folder)
             If overwrite Then File.WriteAllText(path, text) Else File.AppendAllText(path, text)

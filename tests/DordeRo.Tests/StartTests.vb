@@ -34,6 +34,8 @@ Public Class StartTests
     <Fact>
     Public Sub EnvironmentSettingsAreWrittenAndReadBack()
         TestDatabase.SignInAsAdministrator()
+        Dim SettingsFile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Environment.Setting")
+        File.Delete(SettingsFile)
         Using frm As New frmEnvironmentSettings
             frm.Show()
             CType(Member(frm, "chkSetting6"), CheckBox).Checked = True
@@ -43,6 +45,8 @@ Public Class StartTests
         Dim objEnvironment As New DordeRoEnvironment
         Assert.True(objEnvironment.Setting6)
         Assert.False(objEnvironment.Setting10)
+        ' The flags are kept beside the program, whatever folder it is started from.
+        Assert.True(File.Exists(SettingsFile))
     End Sub
 
 End Class

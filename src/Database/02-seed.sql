@@ -55,7 +55,8 @@ INSERT INTO ST_Prompts (PromptSeparator, PromptValue, PromptTag, PromptPriority,
 (2015, 1, 'Afternoon', 3, 0),
 (2015, 2, 'Evening', 4, 0),
 (2015, 3, 'Night', 5, 0),
--- 2021 order-ticket counters (tblItemD.CounterID)
+-- 2021 order-ticket counters (tblItemD.CounterID); 0 takes custom items and items saved without a counter
+(2021, 0, 'OTHERS', 3, 0),
 (2021, 1, 'KITCHEN', 1, 0),
 (2021, 2, 'BAR', 2, 0),
 -- 2031 invoice number reset types (AppEnums.INVOICE_RESET_POLICY)

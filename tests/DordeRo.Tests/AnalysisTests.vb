@@ -65,19 +65,6 @@ Public Class AnalysisTests
         Return Parameters
     End Function
 
-    ''' <summary>The error output (ShowError, message boxes) of an action.</summary>
-    Private Function Messages(ByVal Action As Action) As String
-        Dim Saved As TextWriter = Console.Error
-        Dim Writer As New StringWriter
-        Console.SetError(Writer)
-        Try
-            Action()
-        Finally
-            Console.SetError(Saved)
-        End Try
-        Return Writer.ToString
-    End Function
-
     Private Function LastRow(ByVal Table As DataTable, ByVal Column As String) As Double
         Return Math.Round(CDbl(Table.Rows(Table.Rows.Count - 1)(Column)), 2)
     End Function

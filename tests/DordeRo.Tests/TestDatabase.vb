@@ -29,6 +29,19 @@ Public Module TestDatabase
         Return Target.GetType.GetField(Name, Flags Or BindingFlags.IgnoreCase).GetValue(Target)
     End Function
 
+    ''' <summary>The error output (ShowError, message boxes) of an action.</summary>
+    Public Function Messages(ByVal Action As Action) As String
+        Dim Saved As TextWriter = Console.Error
+        Dim Writer As New StringWriter
+        Console.SetError(Writer)
+        Try
+            Action()
+        Finally
+            Console.SetError(Saved)
+        End Try
+        Return Writer.ToString
+    End Function
+
     ''' <summary>Runs a form's method, such as an event handler, by name.</summary>
     Public Function Invoke(ByVal Target As Object, ByVal Name As String, ParamArray Arguments() As Object) As Object
         Return Target.GetType.GetMethod(Name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(Target, Arguments)

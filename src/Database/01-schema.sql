@@ -40,8 +40,9 @@ CREATE TABLE ST_AccessLog (
 CREATE TABLE ST_PrinterSettings (
     MachineID VARCHAR(50) NOT NULL,
     PrintGroupID INT NOT NULL,
+    ReportID INT NOT NULL DEFAULT -1,                       -- -1 the group's own printer; else a report of the group (2021: a counter, ST_Prompts 2021)
     PrinterName VARCHAR(255) NULL,
-    PRIMARY KEY (MachineID, PrintGroupID)
+    PRIMARY KEY (MachineID, PrintGroupID, ReportID)
 ) ENGINE=InnoDB;
 
 CREATE TABLE ST_Queries (

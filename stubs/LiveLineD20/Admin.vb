@@ -293,7 +293,7 @@ Namespace LiveLineD20
 
         Private Sub SaveClicked()
             If _Groups.SelectedIndex < 0 OrElse MachineID() = "" Then Exit Sub
-            SetPrinter(MachineID(), CInt(_Map.Rows(_Groups.SelectedIndex)("PrintGroupID")), _Printers.Text.Trim())
+            SetPrinter(MachineID(), CInt(_Map.Rows(_Groups.SelectedIndex)("PrintGroupID")), _Printers.Text.Trim(), CInt(_Map.Rows(_Groups.SelectedIndex)("ReportID")))
             _Status.Text = "Saved."
             ShowMap()
         End Sub
@@ -310,24 +310,31 @@ Namespace LiveLineD20
             Return list
         End Function
 
-        ''' <summary>Each print group with the printer mapped for the machine ("" when none).</summary>
+        ''' <summary>Each print group (ReportID -1), then each order-ticket counter (ST_Prompts 2021, ReportID the counter),
+        ''' with the printer mapped for the machine ("" when none).</summary>
         Public Shared Function GetMap(ByVal machineID As String) As DataTable
             Dim dt As DataTable = clsPrinterSettings.Groups()
+            dt.Columns.Add(New DataColumn("ReportID", GetType(Integer)) With {.DefaultValue = -1})
+            Dim ticket As Integer = clsPrinterSettings.PRINT_GROUP.PRNGROUP_ORDER_TICKET
+            For Each c As DataRow In DLLObjects.DB.Query("SELECT PromptValue, PromptTag FROM ST_Prompts WHERE PromptSeparator=@p0 AND IsDeleted=0 ORDER BY PromptPriority", ticket).Rows
+                dt.Rows.Add(ticket, "Kitchen Order Ticket: " & c("PromptTag").ToString(), c("PromptValue"))
+            Next
             dt.Columns.Add("PrinterName", GetType(String))
-            Dim mapped As DataTable = DLLObjects.DB.Query("SELECT PrintGroupID, PrinterName FROM ST_PrinterSettings WHERE MachineID=@p0", If(machineID, ""))
+            Dim mapped As DataTable = DLLObjects.DB.Query("SELECT PrintGroupID, ReportID, PrinterName FROM ST_PrinterSettings WHERE MachineID=@p0", If(machineID, ""))
             For Each r As DataRow In dt.Rows
-                Dim hit As DataRow() = mapped.Select("PrintGroupID=" & CInt(r("PrintGroupID")))
+                Dim hit As DataRow() = mapped.Select("PrintGroupID=" & CInt(r("PrintGroupID")) & " AND ReportID=" & CInt(r("ReportID")))
                 r("PrinterName") = If(hit.Length > 0, DialogKit.Text(hit(0)("PrinterName")), "")
             Next
             Return dt
         End Function
 
-        ''' <summary>Maps the machine's print group to the printer; an empty name removes the mapping.</summary>
-        Public Shared Sub SetPrinter(ByVal machineID As String, ByVal printGroupID As Integer, ByVal printerName As String)
+        ''' <summary>Maps the machine's print group (reportID -1) or a report of it (an order-ticket counter) to the printer;
+        ''' an empty name removes the mapping.</summary>
+        Public Shared Sub SetPrinter(ByVal machineID As String, ByVal printGroupID As Integer, ByVal printerName As String, Optional ByVal reportID As Integer = -1)
             If String.IsNullOrEmpty(printerName) Then
-                DLLObjects.DB.Run("DELETE FROM ST_PrinterSettings WHERE MachineID=@p0 AND PrintGroupID=@p1", machineID, printGroupID)
+                DLLObjects.DB.Run("DELETE FROM ST_PrinterSettings WHERE MachineID=@p0 AND PrintGroupID=@p1 AND ReportID=@p2", machineID, printGroupID, reportID)
             Else
-                DLLObjects.DB.Run("INSERT INTO ST_PrinterSettings(MachineID,PrintGroupID,PrinterName) VALUES(@p0,@p1,@p2) ON DUPLICATE KEY UPDATE PrinterName=VALUES(PrinterName)", machineID, printGroupID, printerName)
+                DLLObjects.DB.Run("INSERT INTO ST_PrinterSettings(MachineID,PrintGroupID,PrinterName,ReportID) VALUES(@p0,@p1,@p2,@p3) ON DUPLICATE KEY UPDATE PrinterName=VALUES(PrinterName)", machineID, printGroupID, printerName, reportID)
             End If
         End Sub
 

@@ -41,7 +41,7 @@ Namespace LiveLineD20
     Public Class Print40
 
         Public Class PrinterDetails
-            ''' <summary>The installed printer mapped to this machine and group; "" when none is mapped.</summary>
+            ''' <summary>The installed printer mapped to this machine, group and report; "" when none is mapped.</summary>
             Public Property PrinterName As String = ""
             Public Property MachineID As String
             Public Property PrintGroupID As Integer
@@ -58,9 +58,11 @@ Namespace LiveLineD20
         ''' <summary>The file the last Print call wrote.</summary>
         Public Property LastPrintedFile As String
 
+        ''' <summary>The printer mapped for the report (for order tickets: the counter) within the group, else the group's own (ReportID -1).</summary>
         Public Function GetPrinter(ByVal machineID As String, ByVal printGroup As Integer, Optional ByVal reportID As Object = 0, Optional ByVal flag As Object = False) As PrinterDetails
-            Dim name As Object = DLLObjects.DB.Scalar("SELECT PrinterName FROM ST_PrinterSettings WHERE MachineID=@p0 AND PrintGroupID=@p1", If(machineID, ""), printGroup)
-            Return New PrinterDetails With {.PrinterName = If(name Is Nothing, "", name.ToString()), .MachineID = machineID, .PrintGroupID = printGroup, .ReportID = CInt(Val(If(reportID, 0)))}
+            Dim report As Integer = CInt(Val(If(reportID, 0)))
+            Dim name As Object = DLLObjects.DB.Scalar("SELECT PrinterName FROM ST_PrinterSettings WHERE MachineID=@p0 AND PrintGroupID=@p1 AND ReportID IN (@p2,-1) ORDER BY ReportID DESC LIMIT 1", If(machineID, ""), printGroup, report)
+            Return New PrinterDetails With {.PrinterName = If(name Is Nothing, "", name.ToString()), .MachineID = machineID, .PrintGroupID = printGroup, .ReportID = report}
         End Function
 
         ''' <summary>Writes the document to Printed\yyyyMMdd-HHmmss-fff_G&lt;group&gt;_&lt;printer&gt;.html (.txt when it is not HTML).

@@ -127,6 +127,25 @@ Public Class NewPOSTests
     End Sub
 
     <Fact>
+    Public Sub ACounterMappedToAPrinterPrintsThereAndTheOthersOnTheGroupsPrinter()
+        Using frm As NewPOS = OpenPOS()
+            Dim MAC As String = License.Info.LocalMACAddress
+            PrinterSetting.SetPrinter(MAC, clsPrinterSettings.PRINT_GROUP.PRNGROUP_ORDER_TICKET, "BAR-PRINTER", 2)
+            Try
+                SelectTable(frm, "T5")
+                ' The kitchen ticket goes to the group's "$DO_NOT_PRINT$"; the bar ticket to BAR's printer, which is
+                ' not installed, so printing it fails.
+                Order(frm, 1, "IM-2")
+                Assert.Equal("", Messages(Sub() Invoke(frm, "OrderTicket", Nothing, Nothing)))
+                Order(frm, 2, "IM-6")
+                Assert.StartsWith("Error", Messages(Sub() Invoke(frm, "OrderTicket", Nothing, Nothing)))
+            Finally
+                PrinterSetting.SetPrinter(MAC, clsPrinterSettings.PRINT_GROUP.PRNGROUP_ORDER_TICKET, "", 2)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub QuantityStaysAboveZeroAndAPrintedLineIsOnlyReducedWithTheCutRecorded()
         Using frm As NewPOS = OpenPOS()
             Dim Session As String = SelectTable(frm, "T4")

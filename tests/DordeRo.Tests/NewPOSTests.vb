@@ -103,6 +103,49 @@ Public Class NewPOSTests
     End Sub
 
     <Fact>
+    Public Sub ACustomItemPrintsOnAnOrderTicketOfItsOwn()
+        Using frm As NewPOS = OpenPOS()
+            Dim Session As String = SelectTable(frm, "T5")
+            Order(frm, 1, "IM-1")
+            ' Ctrl+N: the custom item dialog is filled inside its modal loop.
+            Using tmr As New Timer With {.Interval = 100}
+                AddHandler tmr.Tick, Sub()
+                                         Dim Custom As AddCustomItems = Application.OpenForms.OfType(Of AddCustomItems).FirstOrDefault(Function(f) f.Visible)
+                                         If Custom Is Nothing Then Exit Sub
+                                         tmr.Stop()
+                                         CType(Member(Custom, "txtItemName"), TextBox).Text = "Aloo Tikki"
+                                         CType(Member(Custom, "txtItemPrice"), TextBox).Text = "75"
+                                         Invoke(Custom, "AddItem", Nothing, Nothing)
+                                     End Sub
+                tmr.Start()
+                Invoke(frm, "KeyOperations", frm, New KeyEventArgs(Keys.Control Or Keys.N))
+            End Using
+            Assert.Equal("", Messages(Sub() Invoke(frm, "OrderTicket", Nothing, Nothing)))
+            Dim dt As DataTable = Lines(Session)
+            Assert.NotEqual(dt.Select("FullItemName='Aloo Tikki'")(0)("OTNumber"), dt.Select("FullItemName='Paneer Tikka'")(0)("OTNumber"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ACounterMappedToAPrinterPrintsThereAndTheOthersOnTheGroupsPrinter()
+        Using frm As NewPOS = OpenPOS()
+            Dim MAC As String = License.Info.LocalMACAddress
+            PrinterSetting.SetPrinter(MAC, clsPrinterSettings.PRINT_GROUP.PRNGROUP_ORDER_TICKET, "BAR-PRINTER", 2)
+            Try
+                SelectTable(frm, "T5")
+                ' The kitchen ticket goes to the group's "$DO_NOT_PRINT$"; the bar ticket to BAR's printer, which is
+                ' not installed, so printing it fails.
+                Order(frm, 1, "IM-2")
+                Assert.Equal("", Messages(Sub() Invoke(frm, "OrderTicket", Nothing, Nothing)))
+                Order(frm, 2, "IM-6")
+                Assert.StartsWith("Error", Messages(Sub() Invoke(frm, "OrderTicket", Nothing, Nothing)))
+            Finally
+                PrinterSetting.SetPrinter(MAC, clsPrinterSettings.PRINT_GROUP.PRNGROUP_ORDER_TICKET, "", 2)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub QuantityStaysAboveZeroAndAPrintedLineIsOnlyReducedWithTheCutRecorded()
         Using frm As NewPOS = OpenPOS()
             Dim Session As String = SelectTable(frm, "T4")

@@ -404,11 +404,11 @@ WHERE tblInvoice30.IsDeleted=0 AND tblInvoice30.InvoiceStatusID=1 AND tblInvoice
 GROUP BY tblInvoice30.varVATPercentage
 ORDER BY tblInvoice30.varVATPercentage');
 
--- 129 GET_VAT_AND_SERVICE_TAX_EFFECTIVE_AMOUNT (Analysis20.GenerateGroupCollectionReport): the taxed sale per section and varGroupID.
+-- 129 GET_VAT_AND_SERVICE_TAX_EFFECTIVE_AMOUNT (Analysis20.GenerateGroupCollectionReport): the taxed sale (net of the lines' discount) per section and varGroupID.
 INSERT INTO ST_Queries (QueryID, QueryText) VALUES (129,
 'SELECT tblInvoice30.SectionAutoID, tblInvoice30.varGroupID,
-    SUM(IF(tblInvoice30.VATAmount<>0,tblInvoice30.ItemAmount,0)) AS `VAT Effective Amount`,
-    SUM(IF(tblInvoice30.ServiceTaxAmount<>0,tblInvoice30.ItemAmount,0)) AS `Service Tax Effective Amount`
+    SUM(IF(tblInvoice30.VATAmount<>0,tblInvoice30.ItemAmount-tblInvoice30.DiscountAmount,0)) AS `VAT Effective Amount`,
+    SUM(IF(tblInvoice30.ServiceTaxAmount<>0,tblInvoice30.ItemAmount-tblInvoice30.DiscountAmount,0)) AS `Service Tax Effective Amount`
 FROM tblInvoice30
 WHERE tblInvoice30.IsDeleted=0 AND tblInvoice30.InvoiceStatusID=1 AND tblInvoice30.InvoiceTypeID NOT IN (1,99) AND tblInvoice30.CheckInDateTime BETWEEN ''varFromDate'' AND ''varToDate'' AND tblInvoice30.SectionAutoID IN (''varSectionAutoID'')
 GROUP BY tblInvoice30.SectionAutoID, tblInvoice30.varGroupID');
@@ -416,8 +416,8 @@ GROUP BY tblInvoice30.SectionAutoID, tblInvoice30.varGroupID');
 -- 130 GET_VAT_AND_SERVICE_TAX_EFFECTIVE_AMOUNT_DAY_WISE (Analysis20.GenerateGroupCollectionReport): per section, day and varGroupID.
 INSERT INTO ST_Queries (QueryID, QueryText) VALUES (130,
 'SELECT tblInvoice30.SectionAutoID, DATE_FORMAT(MIN(tblInvoice30.CheckInDateTime),''%d %b %Y'') AS `Date`, tblInvoice30.varGroupID,
-    SUM(IF(tblInvoice30.VATAmount<>0,tblInvoice30.ItemAmount,0)) AS `VAT Effective Amount`,
-    SUM(IF(tblInvoice30.ServiceTaxAmount<>0,tblInvoice30.ItemAmount,0)) AS `Service Tax Effective Amount`
+    SUM(IF(tblInvoice30.VATAmount<>0,tblInvoice30.ItemAmount-tblInvoice30.DiscountAmount,0)) AS `VAT Effective Amount`,
+    SUM(IF(tblInvoice30.ServiceTaxAmount<>0,tblInvoice30.ItemAmount-tblInvoice30.DiscountAmount,0)) AS `Service Tax Effective Amount`
 FROM tblInvoice30
 WHERE tblInvoice30.IsDeleted=0 AND tblInvoice30.InvoiceStatusID=1 AND tblInvoice30.InvoiceTypeID NOT IN (1,99) AND tblInvoice30.CheckInDateTime BETWEEN ''varFromDate'' AND ''varToDate'' AND tblInvoice30.SectionAutoID IN (''varSectionAutoID'')
 GROUP BY tblInvoice30.SectionAutoID, DATE(tblInvoice30.CheckInDateTime), tblInvoice30.varGroupID');
@@ -425,8 +425,8 @@ GROUP BY tblInvoice30.SectionAutoID, DATE(tblInvoice30.CheckInDateTime), tblInvo
 -- 131 GET_VAT_AND_SERVICE_TAX_EFFECTIVE_AMOUNT_MERGE_SECTION (Analysis20.GenerateGroupCollectionReport): per varGroupID.
 INSERT INTO ST_Queries (QueryID, QueryText) VALUES (131,
 'SELECT tblInvoice30.varGroupID,
-    SUM(IF(tblInvoice30.VATAmount<>0,tblInvoice30.ItemAmount,0)) AS `VAT Effective Amount`,
-    SUM(IF(tblInvoice30.ServiceTaxAmount<>0,tblInvoice30.ItemAmount,0)) AS `Service Tax Effective Amount`
+    SUM(IF(tblInvoice30.VATAmount<>0,tblInvoice30.ItemAmount-tblInvoice30.DiscountAmount,0)) AS `VAT Effective Amount`,
+    SUM(IF(tblInvoice30.ServiceTaxAmount<>0,tblInvoice30.ItemAmount-tblInvoice30.DiscountAmount,0)) AS `Service Tax Effective Amount`
 FROM tblInvoice30
 WHERE tblInvoice30.IsDeleted=0 AND tblInvoice30.InvoiceStatusID=1 AND tblInvoice30.InvoiceTypeID NOT IN (1,99) AND tblInvoice30.CheckInDateTime BETWEEN ''varFromDate'' AND ''varToDate'' AND tblInvoice30.SectionAutoID IN (''varSectionAutoID'')
 GROUP BY tblInvoice30.varGroupID');
@@ -434,8 +434,8 @@ GROUP BY tblInvoice30.varGroupID');
 -- 132 GET_ALL_VAT_AND_SERVICE_TAX_EFFECTIVE_AMOUNT (Analysis20.GenerateGroupCollectionReport): per day and varGroupID.
 INSERT INTO ST_Queries (QueryID, QueryText) VALUES (132,
 'SELECT DATE_FORMAT(MIN(tblInvoice30.CheckInDateTime),''%d %b %Y'') AS `Date`, tblInvoice30.varGroupID,
-    SUM(IF(tblInvoice30.VATAmount<>0,tblInvoice30.ItemAmount,0)) AS `VAT Effective Amount`,
-    SUM(IF(tblInvoice30.ServiceTaxAmount<>0,tblInvoice30.ItemAmount,0)) AS `Service Tax Effective Amount`
+    SUM(IF(tblInvoice30.VATAmount<>0,tblInvoice30.ItemAmount-tblInvoice30.DiscountAmount,0)) AS `VAT Effective Amount`,
+    SUM(IF(tblInvoice30.ServiceTaxAmount<>0,tblInvoice30.ItemAmount-tblInvoice30.DiscountAmount,0)) AS `Service Tax Effective Amount`
 FROM tblInvoice30
 WHERE tblInvoice30.IsDeleted=0 AND tblInvoice30.InvoiceStatusID=1 AND tblInvoice30.InvoiceTypeID NOT IN (1,99) AND tblInvoice30.CheckInDateTime BETWEEN ''varFromDate'' AND ''varToDate'' AND tblInvoice30.SectionAutoID IN (''varSectionAutoID'')
 GROUP BY DATE(tblInvoice30.CheckInDateTime), tblInvoice30.varGroupID');

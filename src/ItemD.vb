@@ -56,7 +56,6 @@ Public Class ItemD
         CounterID = Val(MyRow("CounterID").ToString)
         PriceListTitleID = Val(MyRow("PriceListTitleID").ToString)
         ItemTypeID = Val(MyRow("ItemTypeID").ToString)
-        MEID = Val(MyRow("MEID").ToString)
         IsFavorite = Val(MyRow("IsFavorite").ToString)
         DiscountApplicable = Val(MyRow("DiscountApplicable").ToString)
         AllowPriceEditing = Val(MyRow("AllowPriceEditing").ToString)

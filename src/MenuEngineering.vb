@@ -1,8 +1,8 @@
 Imports LiveLineD20
 
 ''' <summary>
-''' Menu engineering (Ctrl+M on the dashboard): the items with their menu-engineering class
-''' (tblItemM.MEID, AppEnums.MEID) and what they sold this month, exported to CSV.
+''' Menu engineering (Ctrl+M on the dashboard): the items with what they sold this month and the
+''' menu-engineering class (AppEnums.MEID) that their popularity and contribution give, exported to CSV.
 ''' </summary>
 Public Class MenuEngineering
     Inherits System.Windows.Forms.Form
@@ -31,22 +31,30 @@ Public Class MenuEngineering
 
     Private Sub ExportToCSV(ByVal sender As Object, ByVal e As EventArgs) Handles lblExportToCSV.Click
         Try
-            ' Sold quantities and amounts of billed, chargeable invoices (not non-chargeable or void).
-            Dim Result As DataTable = DLLObjects.DB.Query("SELECT tblItemM.ItemName AS `Item Name`, tblItemM.MEID, " & _
-            "IFNULL(SUM(tblInvoice30.ItemQuantity),0) AS `Item Quantity`, IFNULL(SUM(tblInvoice30.ItemAmount),0) AS `Item Amount` " & _
+            ' Sold quantities, amounts and contributions (amount less the price row's FoodCost per unit) of billed,
+            ' chargeable invoices (not non-chargeable or void).
+            Dim Result As DataTable = DLLObjects.DB.Query("SELECT tblItemM.ItemName AS `Item Name`, " & _
+            "IFNULL(SUM(tblInvoice30.ItemQuantity),0) AS `Item Quantity`, IFNULL(SUM(tblInvoice30.ItemAmount),0) AS `Item Amount`, " & _
+            "IFNULL(SUM(tblInvoice30.ItemAmount-tblInvoice30.ItemQuantity*tblItemD.FoodCost),0) AS Contribution " & _
             "FROM tblItemM LEFT JOIN tblInvoice30 ON tblInvoice30.ItemAutoID=tblItemM.ItemMAutoID AND tblInvoice30.IsDeleted=0 " & _
             "AND tblInvoice30.InvoiceStatusID=@p0 AND tblInvoice30.InvoiceTypeID NOT IN (@p1,@p2) AND tblInvoice30.CheckInDateTime BETWEEN @p3 AND @p4 " & _
-            "WHERE tblItemM.IsDeleted=0 GROUP BY tblItemM.ItemMAutoID, tblItemM.ItemName, tblItemM.MEID ORDER BY tblItemM.MEID, tblItemM.ItemName", _
+            "LEFT JOIN tblItemD ON tblItemD.ItemDAutoID=tblInvoice30.ItemDAutoID " & _
+            "WHERE tblItemM.IsDeleted=0 GROUP BY tblItemM.ItemMAutoID, tblItemM.ItemName ORDER BY tblItemM.ItemName", _
             CInt(AppEnums.InvoiceStatusID.BILLED), CInt(AppEnums.InvoiceTypeID.NON_CHARGEABLE), CInt(AppEnums.InvoiceTypeID.VOID), _FromDate, _ToDate.AddDays(1).AddSeconds(-1))
             If Result.Rows.Count = 0 Then
                 ReportLayout.ShowNoResults()
                 Exit Sub
             End If
+            ' Popular: sold at least the average quantity of the items listed; profitable: at least their average contribution.
+            Dim AverageQuantity As Double = Result.Compute("AVG([Item Quantity])", "")
+            Dim AverageContribution As Double = Result.Compute("AVG(Contribution)", "")
             Result.Columns.Add("Class")
             For Each Row As DataRow In Result.Rows
-                Row("Class") = CType(CInt(Val(Row("MEID").ToString)), AppEnums.MEID).ToString
+                Dim Popular As Boolean = Row("Item Quantity") >= AverageQuantity
+                Dim Profitable As Boolean = Row("Contribution") >= AverageContribution
+                Row("Class") = If(Row("Item Quantity") = 0, AppEnums.MEID.UN, If(Popular, If(Profitable, AppEnums.MEID.Q1, AppEnums.MEID.Q3), If(Profitable, AppEnums.MEID.Q2, AppEnums.MEID.Q4))).ToString
             Next
-            Result.Columns.Remove("MEID")
+            Result.Columns.Remove("Contribution")
             DLLObjects.DB.ExportCSV(Result, "Menu Engineering.CSV", _MyOrganizationTitle & vbCrLf & "Menu Engineering", _
             "Between " & Format(_FromDate, "dd MMM yyyy") & " to " & Format(_ToDate, "dd MMM yyyy") & vbCrLf, True, True, True)
         Catch ex As Exception

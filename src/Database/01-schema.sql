@@ -258,7 +258,6 @@ CREATE TABLE tblItemM (
     ItemTypeID INT NOT NULL DEFAULT 0,                      -- ItemType.POS_ITEM etc.
     AllowPriceEditing TINYINT NOT NULL DEFAULT 0,
     FlavorTitles VARCHAR(1000) NULL,
-    MEID INT NOT NULL DEFAULT 0,                            -- AppEnums.MEID
     IsFavorite TINYINT NOT NULL DEFAULT 0,
     ShelfLife DOUBLE NOT NULL DEFAULT 0,
     IsDead TINYINT NOT NULL DEFAULT 0,

@@ -102,13 +102,13 @@ VALUES ('S-1', 'Restaurant', '1,2,3,4,5,6', 0, 1, 'T',
 
 -- Items: ItemTypeID 0 is the sellable type (ItemType.POS_ITEM must be 0).
 INSERT INTO tblItemM (ItemMAutoID, ItemName, ItemCategoryID, ItemGroupID, ItemSubGroupID, ItemTypeID,
-    AllowPriceEditing, FlavorTitles, MEID, IsFavorite, ShelfLife, IsDead, IsDeleted) VALUES
-('IM-1', 'Paneer Tikka',    1, 1, 1, 0, 0, NULL, 0, 0, 0, 0, 0),
-('IM-2', 'Veg Spring Roll', 1, 1, 1, 0, 0, NULL, 0, 0, 0, 0, 0),
-('IM-3', 'Dal Makhani',     2, 1, 1, 0, 0, NULL, 0, 0, 0, 0, 0),
-('IM-4', 'Butter Naan',     2, 1, 1, 0, 0, NULL, 0, 0, 0, 0, 0),
-('IM-5', 'Fresh Lime Soda', 3, 2, 2, 0, 0, NULL, 0, 0, 0, 0, 0),
-('IM-6', 'Masala Chai',     3, 2, 2, 0, 0, NULL, 0, 0, 0, 0, 0);
+    AllowPriceEditing, FlavorTitles, IsFavorite, ShelfLife, IsDead, IsDeleted) VALUES
+('IM-1', 'Paneer Tikka',    1, 1, 1, 0, 0, NULL, 0, 0, 0, 0),
+('IM-2', 'Veg Spring Roll', 1, 1, 1, 0, 0, NULL, 0, 0, 0, 0),
+('IM-3', 'Dal Makhani',     2, 1, 1, 0, 0, NULL, 0, 0, 0, 0),
+('IM-4', 'Butter Naan',     2, 1, 1, 0, 0, NULL, 0, 0, 0, 0),
+('IM-5', 'Fresh Lime Soda', 3, 2, 2, 0, 0, NULL, 0, 0, 0, 0),
+('IM-6', 'Masala Chai',     3, 2, 2, 0, 0, NULL, 0, 0, 0, 0);
 
 -- Their prices in price list 1 (sub item 0, REGULAR); food to the kitchen, drinks to the bar.
 INSERT INTO tblItemD (ItemDAutoID, ItemMAutoID, SubItemID, PriceListTitleID, ItemCode, FullItemName, Amount,

@@ -28,7 +28,7 @@ INSERT INTO ST_Queries (QueryID, QueryText) VALUES (86,
     tblItemD.PriceListTitleID, tblItemM.ItemTypeID, tblItemM.ItemCategoryID, tblItemM.ItemGroupID, tblItemM.ItemSubGroupID,
     tblItemD.InvoiceGroupID, tblItemD.DiscountApplicable, tblItemD.CounterID,
     tblItemM.AllowPriceEditing, tblItemM.FlavorTitles, tblItemD.FoodCost, tblItemD.ApplicablePurchaseUnitPrice,
-    tblItemM.MEID, tblItemM.IsFavorite
+    tblItemM.IsFavorite
 FROM tblItemD
     INNER JOIN tblItemM ON tblItemM.ItemMAutoID=tblItemD.ItemMAutoID
     LEFT JOIN ST_Prompts AS SubItems ON SubItems.PromptSeparator=2005 AND SubItems.PromptValue=tblItemD.SubItemID AND SubItems.IsDeleted=0

@@ -101,8 +101,9 @@ Public Class ExciseTests
         Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Exported", Title & ".CSV")
     End Function
 
-    ''' <summary>The whisky item leaves the menu again after each test.</summary>
+    ''' <summary>The whisky item leaves the menu and the food costs are 0 again after each test.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        DB.Run("UPDATE tblItemD SET FoodCost=0")
         DB.Run("DELETE FROM tblItemM WHERE ItemMAutoID='IM-W'")
         DB.Run("DELETE FROM tblItemD WHERE ItemDAutoID='ID-W'")
     End Sub
@@ -188,11 +189,20 @@ Public Class ExciseTests
     End Sub
 
     <Fact>
-    Public Sub MenuEngineeringShowsTheMonthsItemSales()
+    Public Sub MenuEngineeringClassesTheMonthsItemsByQuantityAndContribution()
         WriteMarch()
-        AddLine("G-T", "F3", DB.GetDateTime.Date.AddHours(1), "Paneer Tikka", 3, 250)
+        ' Item, quantity, price, food cost. Over the 7 items listed the average quantity is 23 / 7 and the
+        ' average contribution (1500 + 360 + 200 + 10) / 7 = 295.71.
+        For Each Line As Object() In {New Object() {"1", 10, 250, 100}, New Object() {"2", 2, 180, 0}, New Object() {"3", 10, 220, 200}, New Object() {"4", 1, 60, 50}}
+            DB.Run("UPDATE tblItemD SET FoodCost=@p0 WHERE ItemDAutoID=@p1", Line(3), "ID-" & Line(0))
+            DB.Run("INSERT INTO tblInvoice30 (InvoiceAutoID,CheckInDateTime,InvoiceStatusID,ItemAutoID,ItemDAutoID,ItemQuantity,ItemAmount) VALUES (@p0,@p1,1,@p2,@p3,@p4,@p5)",
+                   Guid.NewGuid.ToString, DB.GetDateTime.Date.AddHours(1), "IM-" & Line(0), "ID-" & Line(0), Line(1), Line(1) * Line(2))
+        Next
         Dim Lines() As String = Export(New MenuEngineering, "rbMenuEngineering", Exported("Menu Engineering"))
-        Assert.Contains("Paneer Tikka,3,750,UN", Lines)
+        Assert.Contains("Paneer Tikka,10,2500,Q1", Lines)
+        Assert.Contains("Veg Spring Roll,2,360,Q2", Lines)
+        Assert.Contains("Dal Makhani,10,2200,Q3", Lines)
+        Assert.Contains("Butter Naan,1,60,Q4", Lines)
         Assert.Contains("Whisky,0,0,UN", Lines)
     End Sub
 

@@ -34,12 +34,10 @@ Public Module ApplicationEssential
     ''' <summary>Asks for a date and writes the chosen one back into the label as dd MMM yyyy.</summary>
     Public Sub ModifyDate(ByVal MyLabel As Label)
         Try
-            Dim frm As New Form With {.Text = "Select Date", .FormBorderStyle = FormBorderStyle.FixedDialog, .StartPosition = FormStartPosition.CenterParent, .ClientSize = New Size(250, 210), .MaximizeBox = False, .MinimizeBox = False}
-            Dim objCalendar As New MonthCalendar With {.MaxSelectionCount = 1, .Location = New Point(12, 12)}
-            If IsDate(MyLabel.Text) Then objCalendar.SetDate(CDate(MyLabel.Text))
-            AddHandler objCalendar.DateSelected, Sub() frm.DialogResult = DialogResult.OK
-            frm.Controls.Add(objCalendar)
-            If frm.ShowDialog() = DialogResult.OK Then MyLabel.Text = Format(objCalendar.SelectionStart, "dd MMM yyyy")
+            Dim frm As New SelectMyDate
+            frm.MyDateString = MyLabel.Text
+            frm.ShowDialog()
+            If frm.GetResults = MyReturnType.Okay Then MyLabel.Text = frm.MyDateString
         Catch ex As Exception
             LiveLine20Functions.ShowError(Err)
         End Try

@@ -108,18 +108,13 @@ Public Class NewPOSTests
             Dim Session As String = SelectTable(frm, "T5")
             Order(frm, 1, "IM-1")
             ' Ctrl+N: the custom item dialog is filled inside its modal loop.
-            Using tmr As New Timer With {.Interval = 100}
-                AddHandler tmr.Tick, Sub()
-                                         Dim Custom As AddCustomItems = Application.OpenForms.OfType(Of AddCustomItems).FirstOrDefault(Function(f) f.Visible)
-                                         If Custom Is Nothing Then Exit Sub
-                                         tmr.Stop()
-                                         CType(Member(Custom, "txtItemName"), TextBox).Text = "Aloo Tikki"
-                                         CType(Member(Custom, "txtItemPrice"), TextBox).Text = "75"
-                                         Invoke(Custom, "AddItem", Nothing, Nothing)
-                                     End Sub
-                tmr.Start()
-                Invoke(frm, "KeyOperations", frm, New KeyEventArgs(Keys.Control Or Keys.N))
-            End Using
+            WhileDialogsOf(Of AddCustomItems)(
+                Sub(Custom)
+                    CType(Member(Custom, "txtItemName"), TextBox).Text = "Aloo Tikki"
+                    CType(Member(Custom, "txtItemPrice"), TextBox).Text = "75"
+                    Invoke(Custom, "AddItem", Nothing, Nothing)
+                End Sub,
+                Sub() Invoke(frm, "KeyOperations", frm, New KeyEventArgs(Keys.Control Or Keys.N)))
             Assert.Equal("", Messages(Sub() Invoke(frm, "OrderTicket", Nothing, Nothing)))
             Dim dt As DataTable = Lines(Session)
             Assert.NotEqual(dt.Select("FullItemName='Aloo Tikki'")(0)("OTNumber"), dt.Select("FullItemName='Paneer Tikka'")(0)("OTNumber"))

@@ -17,31 +17,17 @@ Public Class POSClassicTests
         Return frm
     End Function
 
-    ''' <summary>
-    ''' Runs Action while a timer, ticking inside any modal loop it opens, hands each form of type
-    ''' T that shows to OnDialog (which closes it).
-    ''' </summary>
-    Private Sub WhileDialogsOf(Of T As Form)(ByVal OnDialog As Action(Of T), ByVal Action As Action)
-        Dim Seen As New List(Of Form), Shown As New List(Of Form)
-        Using tmr As New Timer With {.Interval = 100}
-            AddHandler tmr.Tick, Sub()
-                                     For Each f As Form In Application.OpenForms
-                                         If TypeOf f Is T AndAlso f.Visible AndAlso Not Seen.Contains(f) Then
-                                             ' A dialog is handled on the tick after it shows, once its Load has run.
-                                             If Not Shown.Contains(f) Then Shown.Add(f) : Exit For
-                                             Seen.Add(f)
-                                             Try
-                                                 OnDialog(CType(f, T))
-                                             Finally
-                                                 If f.Visible Then f.Close()
-                                             End Try
-                                             Exit For
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
+    ''' <summary>Runs Action with the cash drawer form off and quick print as given, then puts both back.</summary>
+    Private Sub WithQuickPrint(ByVal QuickPrint As Integer, ByVal Action As Action)
+        Dim Saved() As Object = {_Enivornment.Setting6, objSetting.LocalSetting.QuickPrint}
+        _Enivornment.Setting6 = True
+        objSetting.LocalSetting.QuickPrint = QuickPrint
+        Try
             Action()
-        End Using
+        Finally
+            _Enivornment.Setting6 = Saved(0)
+            objSetting.LocalSetting.QuickPrint = Saved(1)
+        End Try
     End Sub
 
     Private Function Scalar(ByVal SQL As String, ParamArray Values() As Object) As String
@@ -95,26 +81,18 @@ Public Class POSClassicTests
         Using frm As frmPOSClassic = OpenClassicPOS()
             Invoke(frm, "AddItemToInvoiceManually", "ID-1")
             Invoke(frm, "AddItemToInvoiceManually", "ID-5")
-            Dim Saved() As Object = {_Enivornment.Setting6, objSetting.LocalSetting.QuickPrint}
-            _Enivornment.Setting6 = True
-            objSetting.LocalSetting.QuickPrint = 0
             If objSetting.GlobalSetting.FooterNote Is Nothing Then objSetting.GlobalSetting.FooterNote = ""
-            Try
-                ' The cashier gives 10% on the group and prints it as a standard bill.
-                WhileDialogsOf(Of InvoiceSummary)(
-                    Sub(Summary)
-                        Dim Grid As DataGridView = Member(Summary, "dgvPrint")
-                        Grid.CurrentCell = Grid.Item("DiscountPercentage", 0)
-                        Grid.CurrentCell.Value = 10
-                        Invoke(Summary, "ApplyDiscount", Nothing, Nothing)
-                        Invoke(Summary, "DoInvoiceCalculation")
-                        Invoke(Summary, "SettleInvoices", Member(Summary, "lblStandardPrinting"), Nothing)
-                    End Sub,
-                    Sub() Invoke(frm, "PrintInvoice", Member(frm, "lblPrint"), Nothing))
-            Finally
-                _Enivornment.Setting6 = Saved(0)
-                objSetting.LocalSetting.QuickPrint = Saved(1)
-            End Try
+            ' The cashier gives 10% on the group and prints it as a standard bill.
+            WithQuickPrint(0, Sub() WhileDialogsOf(Of InvoiceSummary)(
+                Sub(Summary)
+                    Dim Grid As DataGridView = Member(Summary, "dgvPrint")
+                    Grid.CurrentCell = Grid.Item("DiscountPercentage", 0)
+                    Grid.CurrentCell.Value = 10
+                    Invoke(Summary, "ApplyDiscount", Nothing, Nothing)
+                    Invoke(Summary, "DoInvoiceCalculation")
+                    Invoke(Summary, "SettleInvoices", Member(Summary, "lblStandardPrinting"), Nothing)
+                End Sub,
+                Sub() Invoke(frm, "PrintInvoice", Member(frm, "lblPrint"), Nothing)))
         End Using
         ' 340 less 10% (34); the settlement is the lines' net rounded to the rupee.
         Dim Invoice As DataTable = DB.Query("SELECT InvoiceNumber, SUM(ItemNetAmount) AS Net, SUM(DiscountAmount) AS Discount FROM tblInvoice30 WHERE InvoiceStatusID=1 GROUP BY InvoiceNumber")
@@ -137,15 +115,7 @@ Public Class POSClassicTests
             Invoke(frm, "AddItemToInvoiceManually", New Object() {Nothing})
             Invoke(frm, "QuantityChange", Member(frm, "lblIncreaseQuantity"), Nothing)
             ' Quick print (where line discounts are given) bills the lines as they stand.
-            Dim Saved() As Object = {_Enivornment.Setting6, objSetting.LocalSetting.QuickPrint}
-            _Enivornment.Setting6 = True
-            objSetting.LocalSetting.QuickPrint = 1
-            Try
-                Invoke(frm, "PrintInvoice", Member(frm, "lblPrint"), Nothing)
-            Finally
-                _Enivornment.Setting6 = Saved(0)
-                objSetting.LocalSetting.QuickPrint = Saved(1)
-            End Try
+            WithQuickPrint(1, Sub() Invoke(frm, "PrintInvoice", Member(frm, "lblPrint"), Nothing))
         End Using
         Dim Line As DataRow = DB.Query("SELECT ItemQuantity, DiscountAmount, VATAmount, ItemNetAmount FROM tblInvoice30 WHERE InvoiceStatusID=1").Rows(0)
         Assert.Equal(2.0, CDbl(Line("ItemQuantity")))
@@ -159,23 +129,18 @@ Public Class POSClassicTests
     Public Sub ATakeAwaySectionKeepsItsDefaultTableOnceBilled()
         TestDatabase.SignInAsAdministrator()
         DB.Run("DELETE FROM tblSession") : DB.Run("DELETE FROM tblInvoice30") : DB.Run("DELETE FROM tblSettlement30")
-        DB.Run("INSERT INTO tblSection (SectionAutoID, SectionTitle, SectionTypeID, SectionOrder, SectionCharacter, InvoicePrintCount) VALUES ('S-TA', 'Take Away', ?, 2, 'W', 1)", CInt(AppEnums.SectionType.TAKE_AWAY))
+        DB.Run("INSERT INTO tblSection (SectionAutoID, SectionTitle, SectionTypeID, SectionOrder, SectionCharacter, InvoicePrintCount) VALUES ('S-TA', 'Take Away', @p0, 2, 'W', 1)", CInt(AppEnums.SectionType.TAKE_AWAY))
         objBuffer.Refresh()
-        Dim Saved() As Object = {_Enivornment.Setting6, objSetting.LocalSetting.QuickPrint}
-        _Enivornment.Setting6 = True
-        objSetting.LocalSetting.QuickPrint = 1
         Try
             Using frm As New frmPOSClassic("S-TA")
                 frm.Show()
                 Assert.Equal("W1", CType(Member(frm, "_CurrentSalePoint"), POS2SalePoint).SalePointTitle)
                 Invoke(frm, "AddItemToInvoiceManually", "ID-1")
-                Invoke(frm, "PrintInvoice", Member(frm, "lblPrint"), Nothing)
+                WithQuickPrint(1, Sub() Invoke(frm, "PrintInvoice", Member(frm, "lblPrint"), Nothing))
             End Using
             Assert.Equal("1", Scalar("SELECT COUNT(*) FROM tblInvoice30 WHERE InvoiceStatusID=1"))
             Assert.Equal("1", Scalar("SELECT COUNT(*) FROM tblSession WHERE SectionAutoID='S-TA' AND SalePointTitle='W1' AND SalePointStatusID=0"))
         Finally
-            _Enivornment.Setting6 = Saved(0)
-            objSetting.LocalSetting.QuickPrint = Saved(1)
             DB.Run("DELETE FROM tblSection WHERE SectionAutoID='S-TA'")
             DB.Run("DELETE FROM tblSession WHERE SectionAutoID='S-TA'")
             objBuffer.Refresh()
@@ -210,20 +175,16 @@ Public Class POSClassicTests
     Public Sub APermitControlledItemNeedsAPermit()
         Using frm As frmPOSClassic = OpenClassicPOS()
             Invoke(frm, "AddItemToInvoiceManually", "ID-1")
-            Dim Saved() As Object = {objSetting.GlobalSetting.CheckPermit, objSetting.GlobalSetting.PermitRequiredGroupID, objSetting.LocalSetting.QuickPrint, _Enivornment.Setting6}
+            Dim Saved() As Object = {objSetting.GlobalSetting.CheckPermit, objSetting.GlobalSetting.PermitRequiredGroupID}
             objSetting.GlobalSetting.CheckPermit = 1
             objSetting.GlobalSetting.PermitRequiredGroupID = "1"
-            objSetting.LocalSetting.QuickPrint = 1
-            _Enivornment.Setting6 = True
             Try
                 ' The permit dialog is closed without a permit: the bill is refused.
-                WhileDialogsOf(Of ManagePermitInformation)(Sub(Permit) Permit.Close(),
-                                                          Sub() Invoke(frm, "PrintInvoice", Member(frm, "lblPrint"), Nothing))
+                WithQuickPrint(1, Sub() WhileDialogsOf(Of ManagePermitInformation)(Sub(Permit) Permit.Close(),
+                                                                                  Sub() Invoke(frm, "PrintInvoice", Member(frm, "lblPrint"), Nothing)))
             Finally
                 objSetting.GlobalSetting.CheckPermit = Saved(0)
                 objSetting.GlobalSetting.PermitRequiredGroupID = Saved(1)
-                objSetting.LocalSetting.QuickPrint = Saved(2)
-                _Enivornment.Setting6 = Saved(3)
             End Try
         End Using
         Assert.Equal("0", Scalar("SELECT COUNT(*) FROM tblSettlement30"))

@@ -29,6 +29,33 @@ Public Module TestDatabase
         Return Target.GetType.GetField(Name, Flags Or BindingFlags.IgnoreCase).GetValue(Target)
     End Function
 
+    ''' <summary>
+    ''' Runs Action while a timer, ticking inside any modal loop it opens, hands each form of type
+    ''' T that shows to OnDialog (which closes it).
+    ''' </summary>
+    Public Sub WhileDialogsOf(Of T As Form)(ByVal OnDialog As Action(Of T), ByVal Action As Action)
+        Dim Seen As New List(Of Form), Shown As New List(Of Form)
+        Using tmr As New Timer With {.Interval = 100}
+            AddHandler tmr.Tick, Sub()
+                                     For Each f As Form In Application.OpenForms
+                                         If TypeOf f Is T AndAlso f.Visible AndAlso Not Seen.Contains(f) Then
+                                             ' A dialog is handled on the tick after it shows, once its Load has run.
+                                             If Not Shown.Contains(f) Then Shown.Add(f) : Exit For
+                                             Seen.Add(f)
+                                             Try
+                                                 OnDialog(CType(f, T))
+                                             Finally
+                                                 If f.Visible Then f.Close()
+                                             End Try
+                                             Exit For
+                                         End If
+                                     Next
+                                 End Sub
+            tmr.Start()
+            Action()
+        End Using
+    End Sub
+
     ''' <summary>The error output (ShowError, message boxes) of an action.</summary>
     Public Function Messages(ByVal Action As Action) As String
         Dim Saved As TextWriter = Console.Error

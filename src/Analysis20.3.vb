@@ -71,7 +71,7 @@ Partial Public Class Analysis20
                     End If
                     .Item("Net Amount") = dt.Compute("SUM([Net Amount])", "")
                     .Item("Rounding Diff") = dt.Compute("SUM([Rounding Diff])", "")
-                    If .Item("Rounding Diff") = 0 Then
+                    If IsDBNull(.Item("Rounding Diff")) OrElse .Item("Rounding Diff") = 0 Then
                         dt.Columns.Remove("Rounding Diff")
                     End If
                 End With

@@ -108,6 +108,12 @@ Partial Public Class Analysis20
                 Next
             End If
 
+            If dtSubGroupItemList.Rows.Count = 0 Then
+                If dtSubGroupItemList.Columns.Contains("SectionAutoID") = True Then dtSubGroupItemList.Columns.Remove("SectionAutoID")
+                If dtSubGroupItemList.Columns.Contains("ItemSubGroupID") = True Then dtSubGroupItemList.Columns.Remove("ItemSubGroupID")
+                Return dtSubGroupItemList
+            End If
+
             ' Section-wise mode returns here with a single unlabelled grand total row and no
             ' section subtotals.
             If bShowDayWiseSectionSubGroup = True Then
@@ -166,9 +172,9 @@ Partial Public Class Analysis20
             End If
 
             dtSubGroupItemList.DefaultView.Sort = "[Section Title]"
-            ' The current section is seeded from the first stored row before the sorted walk
+            ' The current section is seeded from the first sorted row before the sorted walk
             ' starts.
-            Dim sSectionAutoID As String = dtSubGroupItemList.Rows(0)("SectionAutoID").ToString
+            Dim sSectionAutoID As String = dtSubGroupItemList.Select("", "[Section Title]")(0)("SectionAutoID").ToString
             Dim sSectionTitle As String = Nothing
             Dim dTotalItemAmount As Double = 0
 
@@ -277,6 +283,11 @@ Partial Public Class Analysis20
             _MySQL = ReplaceVariable(_MySQL)
             dtTaxCollection = LiveLineD20.DLLObjects.DB.ExecuteQuery(_MySQL)
 
+            ' Setting the sort alone leaves Rows unordered. ToTable makes the sorted order part of
+            ' the returned table, so the total row added below lands after the rate rows.
+            dtTaxCollection.DefaultView.Sort = "Tax Title,Tax Percentage"
+            dtTaxCollection = dtTaxCollection.DefaultView.ToTable
+
             ' A single row is already its own total, so no total row is added.
             If dtTaxCollection.Rows.Count > 1 Then
                 Dim drTotal As DataRow = dtTaxCollection.NewRow
@@ -290,10 +301,6 @@ Partial Public Class Analysis20
                 dtTaxCollection.Rows.Add(drTotal)
             End If
 
-            ' Setting the sort alone leaves Rows unordered. ToTable makes the sorted order part of
-            ' the returned table, including where the total row lands.
-            dtTaxCollection.DefaultView.Sort = "Tax Title,Tax Percentage"
-            dtTaxCollection = dtTaxCollection.DefaultView.ToTable
         Catch exp As Exception
             LiveLineD20.LiveLine20Functions.ShowError(Err)
         End Try

@@ -318,6 +318,7 @@ Partial Public Class Analysis20
                 MyReport.ReplaceString("varVAT", "0.00")
                 MyReport.ReplaceString("varSt", "0.00")
                 MyReport.ReplaceString("varSc", "0.00")
+                MyReport.ReplaceString("varNetAmount", "0.00")
             End If
             MyReport.ReplaceString("varReceivedAmt", Format(TotalPaidAmt, "##,##,##,##0.00"))
 
@@ -343,7 +344,11 @@ Partial Public Class Analysis20
 
             ' Average per invoice is net over invoice count rounded to two places, for example
             ' 12,345.50 over 25 invoices gives 493.82.
-            MyReport.ReplaceString("avgInv", Format(Math.Round(TotalNetAmount / InvoiceTotal, 2), "##,##,##,##0.00"))
+            If InvoiceTotal > 0 Then
+                MyReport.ReplaceString("avgInv", Format(Math.Round(TotalNetAmount / InvoiceTotal, 2), "##,##,##,##0.00"))
+            Else
+                MyReport.ReplaceString("avgInv", "0.00")
+            End If
             MyReport.ReplaceString("varTodaysStat", SaleVariation)
             MyReport.ReplaceString("varMonthAvg", Format(AvgMonthSale, "##,##,##,##0.00"))
             ' The subtitle uses the logged-in user's title whenever any UserAutoID is passed.

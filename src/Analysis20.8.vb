@@ -298,7 +298,7 @@ Partial Public Class Analysis20
                 MyReport.ReplaceString("varMonthAvg", FormatText(AvgSalePerDay, FormatType.Amount, 2))
                 MyReport.ReplaceString("varPax", PAX)
                 MyReport.ReplaceString("varTodaysStat", SaleVariation)
-                MyReport.ReplaceString("varApc", FormatText(Math.Round(Val(dtApc.Compute("SUM(ClubAmount)", "").ToString) / PAX, 2), FormatType.Amount, 2))
+                MyReport.ReplaceString("varApc", FormatText(If(PAX = 0, 0.0, Math.Round(Val(dtApc.Compute("SUM(ClubAmount)", "").ToString) / PAX, 2)), FormatType.Amount, 2))
                 MyReport.ReplaceString("varSubTitle", "All Cashiers")
             Else
                 MyReport.ReplaceString("varSubTitle", CurrentUser.UserTitle.ToString)

@@ -112,7 +112,7 @@ Partial Public Class Analysis20
 
             For Each dcColumn As DataColumn In dt.Columns
                 If dcColumn.ColumnName <> "GroupAutoID" And dcColumn.ColumnName <> "Serial No." And dcColumn.ColumnName <> "Credit Memo Number" And dcColumn.ColumnName <> "Date" Then
-                    Dim dataQuery() As DataRow = dtFinalData.Select("FullItemName='" & dcColumn.ColumnName.ToString & "'")
+                    Dim dataQuery() As DataRow = dtFinalData.Select("FullItemName='" & dcColumn.ColumnName.ToString.Replace("'", "''") & "'")
                     If dataQuery.Length > 0 Then
                         For Each drColumn As DataRow In dataQuery
                             Dim drTotal() As DataRow = dt.Select("GroupAutoID='" & drColumn("GroupAutoID") & "'")

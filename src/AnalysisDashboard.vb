@@ -58,9 +58,9 @@ Public Class AnalysisDashboard
 
             'update auto refresh
             If _Enivornment.AnalysisRefreshMode = True Then
-                ' Inside this branch AnalysisRefreshMode is True, so _AutoRefresh is set to False
+                ' Inside this branch AnalysisRefreshMode is True, so _AutoRefresh is set to True
                 ' here. SetRefreshTimer returns at once while _AutoRefresh is False.
-                _AutoRefresh = Not _Enivornment.AnalysisRefreshMode
+                _AutoRefresh = _Enivornment.AnalysisRefreshMode
                 RefreshAnalysis(Nothing, Nothing)
 
             End If
@@ -140,7 +140,7 @@ Public Class AnalysisDashboard
                 chklSection.SetItemChecked(i, True)
             Next
             ' The flag is set only after binding and checking are done. Until then,
-            ' chklSection_SelectedValueChanged returns early, so filling the list does not start a
+            ' chklSection_ItemCheck returns early, so filling the list does not start a
             ' reload for each change.
             bLoadSection = True
 
@@ -289,7 +289,7 @@ Public Class AnalysisDashboard
                             If _DataGridView.Columns.Count < 5 Then
                                 iColumnIndex = iIndex - 5
                             Else
-                                iColumnIndex = iIndex - _DataGridView.Columns.Count
+                                iColumnIndex = iIndex - 5
                             End If
                         End If
                         sColumnName = _DataTable.Columns(iIndex).ColumnName
@@ -605,12 +605,13 @@ Public Class AnalysisDashboard
 
 
     ''' <summary>
-    ''' Any change in the section list reloads the whole analysis once loading has finished.
+    ''' Any check or uncheck in the section list reloads the whole analysis, after the new state is
+    ''' set, once loading has finished.
     ''' </summary>
-    Private Sub chklSection_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chklSection.SelectedValueChanged
+    Private Sub chklSection_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles chklSection.ItemCheck
         Try
             If bLoadSection = False Then Exit Sub
-            ShowAnalysis()
+            Me.BeginInvoke(New MethodInvoker(AddressOf ShowAnalysis))
         Catch ex As Exception
             ShowError(Err)
         End Try

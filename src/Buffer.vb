@@ -224,7 +224,7 @@ Public Class Buffer
             If IsID = True Then
                 RowCondition = KeyColume & "=" & KeyValue
             Else
-                RowCondition = KeyColume & "='" & KeyValue & "'"
+                RowCondition = KeyColume & "='" & Replace(KeyValue, "'", "''") & "'"
             End If
             Dim _NewRows As DataRow() = MyDataTable.Select(RowCondition)
             If _NewRows.Length = 0 Then Return Nothing

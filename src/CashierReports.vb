@@ -107,7 +107,7 @@ Public Class CashierReports
     ''' Runs on both check and uncheck, so Print and Export always end up opposite each other.
     ''' </summary>
     Private Sub rbCashier_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbCashier.CheckedChanged
-        cmbUsers.Enabled = True
+        cmbUsers.Enabled = rbCashier.Checked
         lblPrint.Enabled = Not rbCashier.Checked
         lblExportToCSV.Enabled = rbCashier.Checked
     End Sub
@@ -255,6 +255,9 @@ Public Class CashierReports
                         rbTodaysBusiness.Enabled = False
                         Exit Sub
                     End If
+
+                Case Else
+                    Exit Sub
 
             End Select
 

@@ -493,6 +493,8 @@ Public Class GlobalSettings
 
     Public Sub Update()
 
+        Dim blnInsert As Boolean = False
+
         Try
 
             Dim strSQL As String
@@ -516,16 +518,17 @@ Public Class GlobalSettings
 
             ' An ID that is Nothing or empty compares equal to Nothing here, so either one inserts
             ' a new row rather than updating. The new GUID is stored in the field first, so a
-            ' second Update on this object takes the UPDATE branch.
+            ' second Update on this object takes the UPDATE branch once the INSERT succeeds.
             If _SettingGAutoID = Nothing Then
 
+                blnInsert = True
                 _SettingGAutoID = CStr(Guid.NewGuid.ToString)
 
                 strSQL = "INSERT INTO [tblSettingsG]" & _
                 "(SettingGAutoID,OutletID,OutletTitle,OutletAddress,FooterNote,LicenseInfo,DwellInnDatabase," & _
                 "InvoiceNumberStrategyID,NetAmountRoundTypeID,NetAmountRoundingDigits,TaxAmountRoundingDigits,CheckPermit,PermitRequiredGroupID,AutoPermit,VATOnDiscountedAmount,ServiceTaxOnDiscountedAmount,ServiceChargeOnDiscountedAmount,PrintTotallingSlip,StopClockAtMidnight," & _
                 "TimeUptoID1,TimeUptoID2,TimeUptoID3,TimeUptoID4,TimeUptoID5,IconSize," & _
-                "ReportToEmailAddress,ReportToMobileNumber,ReportToServer,PrintNCOrderTicket,AddItemOnEnter,IsDeleted) VALUES(" & _
+                "ReportToEmailAddress,ReportToMobileNumber,ReportToServer,PrintNCOrderTicket,CancelBatchOrderTicket,AddItemOnEnter,IsDeleted) VALUES(" & _
                 "'" & _SettingGAutoID & "'," & _
                 "'" & _OutletID & "'," & _
                 "'" & _OutletTitle & "'," & _
@@ -550,11 +553,12 @@ Public Class GlobalSettings
                 _TimeUptoID3 & "," & _
                 _TimeUptoID4 & "," & _
                 _TimeUptoID5 & "," & _
-                _IconSize & ",'" & _
+                _IconSize.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",'" & _
                 _ReportToEmailAddress & "','" & _
                 _ReportToMobileNumber & "','" & _
                 _ReportToServer & "','" & _
                 _PrintNCOrderTicket & "','" & _
+                _CancelBatchOrderTicket & "','" & _
                 _AddItemOnEnter & "'," & _
                 _IsDeleted & ")"
 
@@ -589,11 +593,12 @@ Public Class GlobalSettings
                 "TimeUptoID3=" & _TimeUptoID3 & "," & _
                 "TimeUptoID4=" & _TimeUptoID4 & "," & _
                 "TimeUptoID5=" & _TimeUptoID5 & "," & _
-                "IconSize=" & _IconSize & "," & _
+                "IconSize=" & _IconSize.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & _
                 "ReportToEmailAddress='" & _ReportToEmailAddress & "'," & _
                 "ReportToMobileNumber='" & _ReportToMobileNumber & "'," & _
                 "ReportToServer='" & _ReportToServer & "'," & _
                 "PrintNCOrderTicket='" & _PrintNCOrderTicket & "'," & _
+                "CancelBatchOrderTicket='" & _CancelBatchOrderTicket & "'," & _
                 "AddItemOnEnter='" & _AddItemOnEnter & "'," & _
                 "IsDeleted=" & _IsDeleted & _
                 " WHERE SettingGAutoID = '" & _SettingGAutoID & "'"
@@ -601,12 +606,13 @@ Public Class GlobalSettings
 
             End If
 
-            ' One statement runs per call. Errors from it are shown to the user and not passed to
-            ' the caller.
+            ' One statement runs per call. Errors from it are passed to the caller, which shows
+            ' them.
             DLLObjects.DB.Execute(strSQL)
 
         Catch ex As Exception
-            LiveLine20Functions.ShowError(Err)
+            If blnInsert Then _SettingGAutoID = Nothing
+            Throw
         End Try
 
     End Sub

@@ -911,7 +911,7 @@ Public Class Invoice30
             drs = _Invoice30.Select("IsDeleted=0", OrderBy)
             Dim d As DataRow
             For Each d In drs
-                Group = _InvoiceView.Select("FullItemName='" & d.Item("FullItemName").ToString() & "'")
+                Group = _InvoiceView.Select("FullItemName='" & SqlText(d.Item("FullItemName")) & "'")
                 If Group.Length = 0 Then
                     dr = _InvoiceView.NewRow()
                     dr.Item("InvoiceAutoID") = d.Item("InvoiceAutoID")
@@ -1464,14 +1464,14 @@ Public Class Invoice30
 
             MyReport.ReplaceString("varGuestAddress", "")
 
-            If dtTaxData.Rows(0).Item("DiscountAmount") = 0 Then
+            If Val(dtTaxData.Compute("SUM(DiscountAmount)", "").ToString()) = 0 Then
                 MyReport.ReplaceString("varXDiscountTitle", "")
                 MyReport.ReplaceString("varDiscount", "")
             Else
-                If dtTaxData.Rows(0).Item("DiscountPercentage") = 0 Then
+                If Val(dtTaxData.Compute("MAX(DiscountPercentage)", "").ToString()) = 0 Then
                     MyReport.ReplaceString("varXDiscountTitle", "(-) Discount")
                 Else
-                    MyReport.ReplaceString("varXDiscountTitle", "(-) Discount " & dtTaxData.Rows(0).Item("DiscountPercentage").ToString() & "*")
+                    MyReport.ReplaceString("varXDiscountTitle", "(-) Discount " & dtTaxData.Compute("MAX(DiscountPercentage)", "").ToString() & "*")
                 End If
                 MyReport.ReplaceString("varDiscount", Format(Val(dtTaxData.Compute("SUM(DiscountAmount)".ToString, "")), "##,##,##,##0.00"))
             End If
@@ -1621,7 +1621,7 @@ Public Class Invoice30
 
             Dim dtData As New DataTable
             dtData.Columns.Add("FullItemName")
-            dtData.Columns.Add("ItemQuantity", Type.GetType("System.Int32"))
+            dtData.Columns.Add("ItemQuantity", Type.GetType("System.Double"))
             dtData.Columns.Add("OTTag")
 
             Dim i As String
@@ -1634,7 +1634,7 @@ Public Class Invoice30
 
                 Dim lCounterID As Integer = dr(0).Item("CounterID")
                 For Each s50 As DataRow In dr
-                    Dim drx() As DataRow = dtData.Select("FullItemName='" & s50("FullItemName").ToString() & "' AND OTTag='" & s50("OTTag").ToString() & "'")
+                    Dim drx() As DataRow = dtData.Select("FullItemName='" & SqlText(s50("FullItemName")) & "' AND OTTag='" & SqlText(s50("OTTag")) & "'")
                     If drx.Length > 0 Then
                         drx(0).Item("ItemQuantity") = Val(s50("ItemQuantity").ToString()) + Val(drx(0).Item("ItemQuantity").ToString())
                     Else
@@ -1789,7 +1789,7 @@ Public Class Invoice30
             Case Is < CInt(Val(objSetting.GlobalSetting.TimeUptoID5))
                 Return 3
             Case Else
-
+                Return 4
         End Select
     End Function
 
@@ -1860,6 +1860,9 @@ Public Class Invoice30
                 End If
 
 
+                MyAmount = d.Item("ItemAmount")
+                If _ApplyServiceTaxOnDiscountedAmount Then MyAmount = MyAmount - d.Item("DiscountAmount")
+
                 If SkipServiceTAX Then
                     d.Item("ServiceTaxAmount") = 0
                 Else
@@ -1867,6 +1870,8 @@ Public Class Invoice30
                 End If
 
                 d.Item("ServiceChargesPercentage") = ServiceChargePercentage
+                MyAmount = d.Item("ItemAmount")
+                If _ApplyServiceChargeOnDiscountedAmount Then MyAmount = MyAmount - d.Item("DiscountAmount")
                 d.Item("ServiceChargeAmount") = Round(MyAmount * Val(d.Item("ServiceChargesPercentage").ToString()) * 0.01, RoundType.DollarRoundOff, _TaxRoundingDigit)
 
                 d.Item("ItemNetAmount") = Val(d.Item("ItemAmount").ToString()) + Val(d.Item("VATAmount").ToString()) + Val(d.Item("ServiceTaxAmount").ToString()) + Val(d.Item("ServiceChargeAmount").ToString()) - Val(d.Item("DiscountAmount").ToString())

@@ -23,7 +23,7 @@ Public Class BillingTests
             .InvoiceNumberStrategyID = AppEnums.InvoiceStrategies.SECTIONWISE
             .NetAmountRoundTypeID = RoundTypeID : .NetAmountRoundingDigits = RoundingDigits : .VATOnDiscountedAmount = VATOnDiscountedAmount
             .OutletTitle = "Test Outlet" : .OutletAddress = "1 Main Road" : .FooterNote = "Thank you" : .LicenseInfo = "VAT 123"
-            _Invoice30 = New Invoice30(DefaultModule.objSetting.LocalSetting.DefaultItemQuantity, .VATOnDiscountedAmount, .ServiceTaxOnDiscountedAmount, .ServiceTaxOnDiscountedAmount, Invoice30.SortItemViewBy.INSERTION_DATE_TIME, .TaxAmountRoundingDigits, .NetAmountRoundingDigits, .NetAmountRoundTypeID, .InvoiceNumberStrategyID)
+            _Invoice30 = New Invoice30(DefaultModule.objSetting.LocalSetting.DefaultItemQuantity, .VATOnDiscountedAmount, .ServiceTaxOnDiscountedAmount, .ServiceChargeOnDiscountedAmount, Invoice30.SortItemViewBy.INSERTION_DATE_TIME, .TaxAmountRoundingDigits, .NetAmountRoundingDigits, .NetAmountRoundTypeID, .InvoiceNumberStrategyID)
         End With
         DefaultModule.objSetting.LocalSetting.BrowserPrinting = 0
         _Enivornment.Setting7 = False : _Enivornment.Setting8 = False : _Enivornment.Setting10 = False
@@ -130,9 +130,9 @@ Public Class BillingTests
             _Invoice30.AddInvoiceRow(Item, Nothing, 1, False)
             _Invoice30.RecalculateInvoice(20, AppEnums.PrecentageAmountModeID.PERCENTAGE, 0, False, False)
             Dim Row As DataRow = _Invoice30.GetInvoiceDetails.Rows(0)
-            ' 250 less 20% is 200.
+            ' 250 less 20% is 200. Service tax follows its own setting, which stays on.
             Assert.Equal(If(OnDiscounted <> 0, 10.0, 12.5), CDbl(Row("VATAmount")))
-            Assert.Equal(If(OnDiscounted <> 0, 20.0, 25.0), CDbl(Row("ServiceTaxAmount")))
+            Assert.Equal(20.0, CDbl(Row("ServiceTaxAmount")))
         Next
     End Sub
 

@@ -330,10 +330,12 @@ Public Class InvoiceSummary
                         Exit Sub
                     Else
                         Dim MyRow As DataRow
-                        ' The member discount is written to every row as a percentage. Rows that
-                        ' are not DiscountApplicable are zeroed again by the recalculation.
+                        ' The member discount is written to every row as a percentage and as the
+                        ' matching amount. Rows that are not DiscountApplicable are zeroed again by
+                        ' the recalculation.
                         For Each MyRow In MyPrintScreenResults.InvoiceTable.Select
                             MyRow("DiscountPercentage") = MyDiscountValue
+                            MyRow("DiscountAmount") = (MyDiscountValue * 0.01) * MyRow("ItemAmount")
                         Next
 
                         'Calculate
@@ -453,9 +455,13 @@ Public Class InvoiceSummary
             Select Case MyPrintScreenResults.DiscountTypeID
                 Case AppEnums.PrecentageAmountModeID.AMOUNT
                     discountAmount = Val(dgvPrint.Item("DiscountAmount", dgvPrint.CurrentRow.Index).Value.ToString)
-                    ' An amount larger than the group's ItemAmount shown in the grid is discarded,
-                    ' and the group gets no discount.
-                    If discountAmount > Val(dgvPrint.Item("ItemAmount", dgvPrint.CurrentRow.Index).Value.ToString) Then
+                    ' An amount larger than the ItemAmount of the group's discountable rows is
+                    ' discarded, and the group gets no discount.
+                    Dim discountableAmount As Double = 0
+                    For Each DiscRow As DataRow In rowView
+                        discountableAmount += Val(DiscRow("ItemAmount").ToString)
+                    Next
+                    If discountAmount > discountableAmount Then
                         dgvPrint.Item("DiscountAmount", dgvPrint.CurrentRow.Index).Value = 0
                         discountAmount = 0
                     End If
@@ -735,7 +741,7 @@ Public Class InvoiceSummary
             If Not frmInput.GetResult = Nothing Then
                 LiveLine20Functions.ShowWait(objWaiting, True, "Please Wait ...")
                 Dim MembershipNumber As String = frmInput.GetResult
-                If MembershipNumber < 10 Then
+                If MembershipNumber.Trim = Nothing Then
                     LiveLine20Functions.ShowWait(objWaiting, False, "Please Wait ...")
                     Exit Sub
                 End If

@@ -93,7 +93,7 @@ Public Class ItemList
 
                 ' This is only a starting value. ShowItemPrices overwrites MyAmount for every row
                 ' it shows.
-                itemRow("MyAmount") = iRows("Amount").ToString()
+                itemRow("MyAmount") = Val(iRows("Amount").ToString())
 
                 ' Val gives 0 for blank or non-numeric text, so a missing rate adds nothing to the
                 ' price.
@@ -172,7 +172,7 @@ Public Class ItemList
                 dtClone.ImportRow(collRows(0))
             Else
                 ' This is a substring match on the name, anywhere in the text.
-                collRows = _FinalTable.Select("FullItemName LIKE '%" & txtSearch.Text.Trim.ToString().Replace("'", "''") & "%'")
+                collRows = _FinalTable.Select("FullItemName LIKE '%" & EscapeLikeText(txtSearch.Text.Trim.ToString()).Replace("'", "''") & "%'")
                 Dim collRow As DataRow
                 For Each collRow In collRows
                     dtClone.ImportRow(collRow)
@@ -272,6 +272,21 @@ Public Class ItemList
         ' The table is returned even if a row failed partway, so some prices may be left
         ' uncalculated.
         Return ItemFilterTable
+    End Function
+
+    ''' <summary>
+    ''' Wraps the characters that LIKE treats specially in brackets so they match literally
+    ''' </summary>
+    Private Function EscapeLikeText(ByVal text As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        For Each ch As Char In text
+            If ch = "["c OrElse ch = "]"c OrElse ch = "*"c OrElse ch = "%"c Then
+                sb.Append("[").Append(ch).Append("]")
+            Else
+                sb.Append(ch)
+            End If
+        Next
+        Return sb.ToString()
     End Function
 #End Region
 

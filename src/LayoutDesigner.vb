@@ -325,9 +325,15 @@ Public Class LayoutDesigner
     Private Sub Navigate(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblPrevious.Click, lblNext.Click
         Try
             Dim MyLabel As Label = DirectCast(sender, Label)
+            Dim MySections As DataTable = DLLObjects.DB.FilterDataTable(objBuffer.GetSections, "SectionTypeID=" & 0 & "", "SectionTitle")
+            For i As Integer = 0 To MySections.Rows.Count - 1
+                If MySections.Rows(i).Item("SectionAutoID").ToString() = _SectionAutoID Then
+                    MyCount = i
+                    Exit For
+                End If
+            Next
             ' Tag holds "-1" or "1" from the designer. It is converted to Integer here.
             MyCount += MyLabel.Tag
-            Dim MySections As DataTable = DLLObjects.DB.FilterDataTable(objBuffer.GetSections, "SectionTypeID=" & 0 & "", "SectionTitle")
             If MyCount > MySections.Rows.Count - 1 Then
                 MyCount = 0
             End If

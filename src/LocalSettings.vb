@@ -267,7 +267,7 @@ Public Class LocalSettings
                                 "" & _ShowCategory & "','" & _
                                 "" & _QuickPrint & "'," & _
                                 "" & _StartUpID & "," & _
-                                "" & _DefaultItemQuantity & ",'" & _
+                                "" & _DefaultItemQuantity.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",'" & _
                                 "" & _DefaultLocationAutoID & "','" & _
                                 "" & _MyCheckSum & "','" & _
                                 "" & _BrowserPrinting & "','" & _
@@ -286,7 +286,7 @@ Public Class LocalSettings
                       "ShowCategory='" & _ShowCategory & "'," & _
                       "QuickPrint='" & _QuickPrint & "'," & _
                       "StartUpID=" & _StartUpID & "," & _
-                      "DefaultItemQuantity=" & _DefaultItemQuantity & "," & _
+                      "DefaultItemQuantity=" & _DefaultItemQuantity.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & _
                       "DefaultLocationAutoID='" & _DefaultLocationAutoID & "'," & _
                       "MyCheckSum='" & _MyCheckSum & "'," & _
                       "BrowserPrinting='" & _BrowserPrinting & "'," & _
@@ -297,7 +297,7 @@ Public Class LocalSettings
             End If
             DB.Execute(Str)
         Catch ex As Exception
-            ShowError(Err)
+            Throw
         End Try
     End Sub
     ''' <summary>

@@ -106,8 +106,9 @@ Public Class ManagePermitInformation
                     'Do Nothing
 
                 Case Keys.E And e.Modifiers = Keys.Control
-                    If dgvSearchResult.Focus Then
+                    If dgvSearchResult.Focused Then
                         Call SetDataToControls(Nothing, Nothing)
+                    Else
                         Call AddNew()
                     End If
 
@@ -203,7 +204,9 @@ Public Class ManagePermitInformation
             End If
 
             'VALIDATE PERMIT NUMBER  
-            If Not LiveLine20Functions.ValidateTextInput(txtPermitNumber, "Enter Permit Number", lblStatus, LiveLine20Functions.InputType.Alphabet_OnlySpace) Then
+            If txtPermitNumber.Text.Trim = "" Then
+                LiveLine20Functions.DisplayStatusMessage("Enter Permit Number", lblStatus, Color.Red)
+                txtPermitNumber.Focus()
                 Exit Sub
             End If
 
@@ -255,8 +258,8 @@ Public Class ManagePermitInformation
     End Sub
 
     ''' <summary>
-    ''' Errors are caught and shown here and not rethrown, so UpdateData goes on to refresh and show
-    ''' its success message either way.
+    ''' Errors are passed on to UpdateData, which shows them and stops before the refresh and its
+    ''' success message.
     ''' </summary>
     Private Sub SetDataToObject()
         Try
@@ -267,7 +270,7 @@ Public Class ManagePermitInformation
             objPermitInFormation.ExpiryDate = CDate(Format(dtpExpiryDate.Value, "dd MMM yyyy"))
             objPermitInFormation.Update()
         Catch ex As Exception
-            LiveLine20Functions.ShowError(Err)
+            Throw
         End Try
     End Sub
 

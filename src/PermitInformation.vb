@@ -136,7 +136,7 @@ Public Class PermitInformation
 
         Catch ex As Exception
 
-            ShowError(Err)
+            Throw
 
         End Try
 

@@ -389,7 +389,7 @@ Public Class ManageSection
             objSection.Update()
             LiveLine20Functions.UpdateAccessLog(objSection.SectionAutoID, DLLObjects.CurrentUser.UserInfoAutoID, DLLObjects.CurrentUser.LoginInfo.AuthenticationSignature)
         Catch ex As Exception
-            LiveLine20Functions.ShowError(Err)
+            Throw
         End Try
     End Sub
 #End Region
@@ -540,6 +540,7 @@ Public Class ManageSection
 
             End If
         Catch ex As Exception
+            LiveLine20Functions.ShowError(Err)
         End Try
     End Sub
 
@@ -596,7 +597,7 @@ Public Class ManageSection
             ' The layout designer opens only for default sale point sections. It also needs a
             ' section that was loaded or saved, because bShowLayout is set only then.
             If cmbSectionType.SelectedValue <> AppEnums.SectionType.DEFAULT_SALE_POINT Then Exit Sub
-            Dim sAutoId As String = dgvSearchResult("colSectionAutoID", dgvSearchResult.CurrentRow.Index).Value.ToString
+            Dim sAutoId As String = objSection.SectionAutoID
             If sAutoId = Nothing Then LiveLine20Functions.DisplayStatusMessage("Please Select Section", lblStatus, Color.Red) : Exit Sub
             If Not ApplicationEssential.CheckAccessRight(AppEnums.AccessRights.MANAGE_LAYOUT, True, False) Then Exit Sub
             Dim frm As New LayoutDesigner(sAutoId)

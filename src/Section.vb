@@ -247,11 +247,10 @@ Public Class Section
                 "BlockSection=" & BlockSection & "," &
                 "IsDeleted=" & IsDeleted & " WHERE SectionAutoID = '" & SectionAutoID & "'"
             End If
-            ' A failure is shown and swallowed. Callers get no result telling them whether the
-            ' save happened.
+            ' A failure is passed to the caller, which shows it.
             DB.Execute(SQLQuery)
         Catch ex As Exception
-            ShowError(Err)
+            Throw
         End Try
     End Sub
 

@@ -1,4 +1,5 @@
 Public Class ManageSettings
+    Private blnUpdateFailed As Boolean
 #Region "Methods and Functions"
     Public Sub New()
         InitializeComponent()
@@ -175,12 +176,14 @@ Public Class ManageSettings
             ' Global and local settings are saved separately, each behind its own access right.
             ' One can succeed while the other is refused, and the message below reports which.
             If ApplicationEssential.CheckAccessRight(AppEnums.AccessRights.CONFIGURATION_MANAGE_GLOBAL, True, True) Then
+                blnUpdateFailed = False
                 UpdateGlobleSettingData()
-                BoolGlobel = True
+                BoolGlobel = Not blnUpdateFailed
             End If
             If ApplicationEssential.CheckAccessRight(AppEnums.AccessRights.CONFIGURATION_MANAGE_LOCAL, True, True) Then
+                blnUpdateFailed = False
                 UpdateLocalSettingData()
-                BoolLocal = True
+                BoolLocal = Not blnUpdateFailed
             End If
             Dim Msg As String = Nothing
             If BoolGlobel And BoolLocal Then
@@ -235,6 +238,7 @@ Public Class ManageSettings
             ' The access log entry is written only after Update returns without an error.
             LiveLineD20.LiveLine20Functions.UpdateAccessLog(objSetting.GlobalSetting.SettingGAutoID, LiveLineD20.DLLObjects.CurrentUser.UserInfoAutoID, LiveLineD20.DLLObjects.CurrentUser.LoginInfo.AuthenticationSignature)
         Catch ex As Exception
+            blnUpdateFailed = True
             Me.Cursor = Cursors.Default
             LiveLineD20.LiveLine20Functions.ShowError(Err)
         End Try
@@ -254,6 +258,7 @@ Public Class ManageSettings
             objSetting.LocalSetting.StartUpID = cmbStartupID.SelectedIndex + 1
             objSetting.LocalSetting.Update()
         Catch ex As Exception
+            blnUpdateFailed = True
             LiveLineD20.LiveLine20Functions.ShowError(Err)
         End Try
     End Sub
@@ -375,6 +380,7 @@ Public Class ManageSettings
                     frmToBeOpened = New LiveLineD20.UserManagement
             End Select
             frmToBeOpened.ShowDialog()
+            frmToBeOpened.Dispose()
         Catch ex As Exception
             LiveLineD20.LiveLine20Functions.ShowError(Err)
         End Try

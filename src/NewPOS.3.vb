@@ -151,6 +151,8 @@ Partial Public Class NewPOS
 #End Region
 
     Private Sub _ItemView_ShowGroupPage(ByVal PageTable As DataTable) Handles _ItemView.ShowGroupPage
+        ' The Up button shows a group image that is disposed below.
+        lblNavigateUp.Image = Nothing
         For Each RunLabel As Label In MyGroupCollection
             If PageTable.Rows.Count > 0 Then
                 Dim DR As DataRow = PageTable.Rows(0)
@@ -159,9 +161,9 @@ Partial Public Class NewPOS
                 Dim ImagePath As String = _MyPath & "G" & Format(DR.Item("ItemGroupID"), "00") & ".png"
                 If File.Exists(ImagePath) Then
                     ' Image.FromFile keeps the file open until the image is disposed.
-                    RunLabel.Image = Image.FromFile(ImagePath)
+                    ReplaceLabelImage(RunLabel, Image.FromFile(ImagePath))
                 Else
-                    RunLabel.Image = My.Resources.Tamato
+                    ReplaceLabelImage(RunLabel, My.Resources.Tamato)
                 End If
                 RunLabel.Tag = DR.Item("ItemGroupID")
                 ttPOS.SetToolTip(RunLabel, DR.Item("ItemGroup"))
@@ -169,7 +171,7 @@ Partial Public Class NewPOS
                 ' emptied as the labels fill.
                 PageTable.Rows.Remove(DR)
             Else
-                RunLabel.Image = Nothing
+                ReplaceLabelImage(RunLabel, Nothing)
                 RunLabel.Tag = Nothing
                 ttPOS.SetToolTip(RunLabel, Nothing)
             End If
@@ -235,11 +237,11 @@ Partial Public Class NewPOS
                 Dim DR As DataRow = PageTable.Rows(0)
                 Dim ImagePath As String = _MyPath & DR.Item("ItemReferenceID") & ".png"
                 If File.Exists(ImagePath) Then
-                    RunLabel.Image = Image.FromFile(ImagePath)
+                    ReplaceLabelImage(RunLabel, Image.FromFile(ImagePath))
                     RunLabel.Text = Nothing
                 Else
                     RunLabel.Text = DR.Item("ItemTitle")
-                    RunLabel.Image = MENU_ITEM_BG
+                    ReplaceLabelImage(RunLabel, MENU_ITEM_BG)
                 End If
                 ttPOS.SetToolTip(RunLabel, DR.Item("ItemTitle"))
                 RunLabel.Tag = DR.Item("ItemReferenceID")
@@ -247,7 +249,7 @@ Partial Public Class NewPOS
             Else
                 RunLabel.Tag = Nothing
                 RunLabel.Text = Nothing
-                RunLabel.Image = MENU_ITEM_BG
+                ReplaceLabelImage(RunLabel, MENU_ITEM_BG)
                 ttPOS.SetToolTip(RunLabel, Nothing)
             End If
         Next
@@ -264,11 +266,11 @@ Partial Public Class NewPOS
                 Dim DR As DataRow = PageTable.Rows(0)
                 Dim ImagePath As String = _MyPath & DR.Item("ItemReferenceID") & ".png"
                 If File.Exists(ImagePath) Then
-                    RunLabel.Image = Image.FromFile(ImagePath)
+                    ReplaceLabelImage(RunLabel, Image.FromFile(ImagePath))
                     RunLabel.Text = Nothing
                 Else
                     RunLabel.Text = DR.Item("ItemTitle")
-                    RunLabel.Image = MENU_ITEM_BG
+                    ReplaceLabelImage(RunLabel, MENU_ITEM_BG)
                 End If
                 ttPOS.SetToolTip(RunLabel, DR.Item("ItemTitle"))
                 RunLabel.Tag = DR.Item("ItemReferenceID")
@@ -278,6 +280,13 @@ Partial Public Class NewPOS
                 RunLabel.Text = Nothing
             End If
         Next
+    End Sub
+
+
+    Private Sub ReplaceLabelImage(ByVal TheLabel As Label, ByVal NewImage As Image)
+        Dim OldImage As Image = TheLabel.Image
+        TheLabel.Image = NewImage
+        If OldImage IsNot Nothing AndAlso OldImage IsNot NewImage AndAlso OldImage IsNot MENU_ITEM_BG Then OldImage.Dispose()
     End Sub
 
 

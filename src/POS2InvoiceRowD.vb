@@ -96,12 +96,12 @@ Public Class POS2InvoiceRowD
                 _InvoiceAutoID = .Item("InvoiceAutoID").ToString.Replace("'", "´")
                 _GroupAutoID = .Item("GroupAutoID").ToString.Replace("'", "´")
                 _SessionAutoID = .Item("SessionAutoID").ToString.Replace("'", "´")
-                ' Dates and the two Boolean columns are assigned without conversion. A value that
-                ' cannot convert, such as DBNull, raises an error. Every field after that point
-                ' then keeps its type default.
-                _CheckInDateTime = .Item("CheckInDateTime")
-                _UpdateDateTime = .Item("UpdateDateTime")
-                _InsertionDateTime = .Item("InsertionDateTime")
+                ' Dates and the two Boolean columns are assigned without conversion; DBNull gives
+                ' Date.MinValue or False. Any other value that cannot convert raises an error.
+                ' Every field after that point then keeps its type default.
+                _CheckInDateTime = If(IsDBNull(.Item("CheckInDateTime")), Date.MinValue, .Item("CheckInDateTime"))
+                _UpdateDateTime = If(IsDBNull(.Item("UpdateDateTime")), Date.MinValue, .Item("UpdateDateTime"))
+                _InsertionDateTime = If(IsDBNull(.Item("InsertionDateTime")), Date.MinValue, .Item("InsertionDateTime"))
                 _SalePointTitle = .Item("SalePointTitle").ToString.Replace("'", "´")
                 _InvoiceNumber = .Item("InvoiceNumber").ToString.Replace("'", "´")
                 _SalePersonAutoID = .Item("SalePersonAutoID").ToString.Replace("'", "´")
@@ -119,7 +119,7 @@ Public Class POS2InvoiceRowD
                 _SubItemID = Val(.Item("SubItemID"))
                 _FullItemName = .Item("FullItemName").ToString.Replace("'", "´")
                 _ItemCode = .Item("ItemCode").ToString.Replace("'", "´")
-                _DiscountApplicable = .Item("DiscountApplicable")
+                _DiscountApplicable = If(IsDBNull(.Item("DiscountApplicable")), False, .Item("DiscountApplicable"))
                 _ItemQuantity = Val(.Item("ItemQuantity"))
                 _ItemPrice = Val(.Item("ItemPrice"))
                 _ItemAmount = Val(.Item("ItemAmount"))
@@ -141,7 +141,7 @@ Public Class POS2InvoiceRowD
                 ' The signature is kept exactly as stored. At save time its quotes are doubled
                 ' instead of replaced, so its characters survive the round trip.
                 _AuthenticationSignature = .Item("AuthenticationSignature").ToString
-                _IsDeleted = .Item("IsDeleted")
+                _IsDeleted = If(IsDBNull(.Item("IsDeleted")), False, .Item("IsDeleted"))
             End With
         Catch ex As Exception
             ShowError(Err())
@@ -202,6 +202,7 @@ Public Class POS2InvoiceRowD
     End Sub
 
     Public Sub Update()
+        Dim IsNewRow As Boolean = False
         Try
             Dim MyQuery As String
 
@@ -228,8 +229,9 @@ Public Class POS2InvoiceRowD
             ' takes the insert branch too.
             If _InvoiceAutoID = Nothing Then
                 ' The new GUID is stored on the object before the query runs. The caller can read
-                ' the new line's key from InvoiceAutoID afterwards.
+                ' the new line's key from InvoiceAutoID after a successful save.
                 _InvoiceAutoID = Guid.NewGuid.ToString
+                IsNewRow = True
                 MyQuery += "INSERT INTO [tblInvoice30]("
                 MyQuery += "InvoiceAutoID,"
                 MyQuery += "GroupAutoID,"
@@ -278,16 +280,17 @@ Public Class POS2InvoiceRowD
                 MyQuery += "'" & _GroupAutoID & "',"
                 MyQuery += "'" & _SessionAutoID & "',"
                 ' Day, abbreviated month name, four-digit year and 24-hour time to the second.
-                ' Fractions of a second are dropped, and the month name comes from the current
+                ' Fractions of a second are dropped, and the month name comes from the invariant
                 ' culture.
-                MyQuery += "'" & Format(_CheckInDateTime, "dd-MMM-yyyy HH:mm:ss") & "',"
-                MyQuery += "'" & Format(_UpdateDateTime, "dd-MMM-yyyy HH:mm:ss") & "',"
-                MyQuery += "'" & Format(_InsertionDateTime, "dd-MMM-yyyy HH:mm:ss") & "',"
+                MyQuery += "'" & _CheckInDateTime.ToString("dd-MMM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "',"
+                MyQuery += "'" & _UpdateDateTime.ToString("dd-MMM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "',"
+                MyQuery += "'" & _InsertionDateTime.ToString("dd-MMM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "',"
                 MyQuery += "'" & _SalePointTitle & "',"
                 MyQuery += "'" & _InvoiceNumber & "',"
                 MyQuery += "'" & _SalePersonAutoID & "',"
                 MyQuery += "'" & _SectionAutoID & "',"
-                ' Numbers become text through the current culture's formatting.
+                ' Whole numbers become text through the current culture's formatting; fractional
+                ' values use the invariant culture.
                 MyQuery += _InvoiceStatusID & ","
                 MyQuery += _InvoiceTypeID & ","
                 MyQuery += _InvoiceGroupID & ","
@@ -302,20 +305,20 @@ Public Class POS2InvoiceRowD
                 ' A Boolean joined to a string gives the text True or False, not 1 or 0. CStr on
                 ' IsDeleted below gives the same text.
                 MyQuery += _DiscountApplicable & ","
-                MyQuery += _ItemQuantity & ","
-                MyQuery += _ItemPrice & ","
-                MyQuery += _ItemAmount & ","
-                MyQuery += _VATPercentage & ","
-                MyQuery += _VATAmount & ","
-                MyQuery += _ServiceTaxPercentage & ","
-                MyQuery += _ServiceTaxAmount & ","
-                MyQuery += _ServiceChargesPercentage & ","
-                MyQuery += _ServiceChargeAmount & ","
-                MyQuery += _DiscountPercentage & ","
-                MyQuery += _DiscountAmount & ","
-                MyQuery += _ItemNetAmount & ","
+                MyQuery += _ItemQuantity.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += _ItemPrice.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += _ItemAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += _VATPercentage.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += _VATAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += _ServiceTaxPercentage.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += _ServiceTaxAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += _ServiceChargesPercentage.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += _ServiceChargeAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += _DiscountPercentage.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += _DiscountAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += _ItemNetAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                 MyQuery += _CounterID & ","
-                MyQuery += _OTNumber & ","
+                MyQuery += _OTNumber.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                 MyQuery += _OTStatusID & ","
                 MyQuery += "'" & _OTTag & "',"
                 MyQuery += _PriceListTitleID & ","
@@ -333,9 +336,9 @@ Public Class POS2InvoiceRowD
                 MyQuery += "InvoiceAutoID='" & _InvoiceAutoID & "',"
                 MyQuery += "GroupAutoID='" & _GroupAutoID & "',"
                 MyQuery += "SessionAutoID='" & _SessionAutoID & "',"
-                MyQuery += "CheckInDateTime='" & Format(_CheckInDateTime, "dd-MMM-yyyy HH:mm:ss") & "',"
-                MyQuery += "UpdateDateTime='" & Format(_UpdateDateTime, "dd-MMM-yyyy HH:mm:ss") & "',"
-                MyQuery += "InsertionDateTime='" & Format(_InsertionDateTime, "dd-MMM-yyyy HH:mm:ss") & "',"
+                MyQuery += "CheckInDateTime='" & _CheckInDateTime.ToString("dd-MMM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "',"
+                MyQuery += "UpdateDateTime='" & _UpdateDateTime.ToString("dd-MMM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "',"
+                MyQuery += "InsertionDateTime='" & _InsertionDateTime.ToString("dd-MMM-yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "',"
                 MyQuery += "SalePointTitle='" & _SalePointTitle & "',"
                 MyQuery += "InvoiceNumber='" & _InvoiceNumber & "',"
                 MyQuery += "SalePersonAutoID='" & _SalePersonAutoID & "',"
@@ -352,20 +355,20 @@ Public Class POS2InvoiceRowD
                 MyQuery += "FullItemName='" & _FullItemName & "',"
                 MyQuery += "ItemCode='" & _ItemCode & "',"
                 MyQuery += "DiscountApplicable=" & _DiscountApplicable & ","
-                MyQuery += "ItemQuantity=" & _ItemQuantity & ","
-                MyQuery += "ItemPrice=" & _ItemPrice & ","
-                MyQuery += "ItemAmount=" & _ItemAmount & ","
-                MyQuery += "VATPercentage=" & _VATPercentage & ","
-                MyQuery += "VATAmount=" & _VATAmount & ","
-                MyQuery += "ServiceTaxPercentage=" & _ServiceTaxPercentage & ","
-                MyQuery += "ServiceTaxAmount=" & _ServiceTaxAmount & ","
-                MyQuery += "ServiceChargesPercentage=" & _ServiceChargesPercentage & ","
-                MyQuery += "ServiceChargeAmount=" & _ServiceChargeAmount & ","
-                MyQuery += "DiscountPercentage=" & _DiscountPercentage & ","
-                MyQuery += "DiscountAmount=" & _DiscountAmount & ","
-                MyQuery += "ItemNetAmount=" & _ItemNetAmount & ","
+                MyQuery += "ItemQuantity=" & _ItemQuantity.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += "ItemPrice=" & _ItemPrice.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += "ItemAmount=" & _ItemAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += "VATPercentage=" & _VATPercentage.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += "VATAmount=" & _VATAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += "ServiceTaxPercentage=" & _ServiceTaxPercentage.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += "ServiceTaxAmount=" & _ServiceTaxAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += "ServiceChargesPercentage=" & _ServiceChargesPercentage.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += "ServiceChargeAmount=" & _ServiceChargeAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += "DiscountPercentage=" & _DiscountPercentage.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += "DiscountAmount=" & _DiscountAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                MyQuery += "ItemNetAmount=" & _ItemNetAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                 MyQuery += "CounterID=" & _CounterID & ","
-                MyQuery += "OTNumber=" & _OTNumber & ","
+                MyQuery += "OTNumber=" & _OTNumber.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                 MyQuery += "OTStatusID=" & _OTStatusID & ","
                 MyQuery += "OTTag='" & _OTTag & "',"
                 MyQuery += "PriceListTitleID=" & _PriceListTitleID & ","
@@ -382,6 +385,7 @@ Public Class POS2InvoiceRowD
             DLLObjects.DB.Execute(MyQuery)
         Catch ex As Exception
             ShowError(Err())
+            If IsNewRow Then _InvoiceAutoID = Nothing
         End Try
     End Sub
 

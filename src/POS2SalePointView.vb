@@ -289,6 +289,7 @@ Public Class POS2SalePointView
             RefreshRoomServiceSalePoints()
         Catch ex As Exception
             ShowError(Err)
+            Return False
         End Try
         Return True
     End Function
@@ -368,7 +369,7 @@ Public Class POS2SalePointView
     ''' </summary>
     Public ReadOnly Property IsSalePointRunningOnOtherCounter(ByVal SessionAutoID As String) As Boolean
         Get
-            Dim _Total As Short = DB.GetRowCount("tblSession", "SessionAutoID='" & SqlText(SessionAutoID) & "' AND MachineID<>'' AND MachineID IS NOT NULL AND MachineID<>'" & SqlText(_MachineID) & "'")
+            Dim _Total As Short = DB.GetRowCount("tblSession", "SessionAutoID='" & SqlText(SessionAutoID) & "' AND MachineID<>'' AND MachineID<>'0' AND MachineID IS NOT NULL AND MachineID<>'" & SqlText(_MachineID) & "'")
             If _Total > 0 Then
                 Return True
             Else
@@ -525,6 +526,7 @@ Public Class POS2SalePointView
             GetPage(PageType.SAME_PAGE, drSessionRow(0))
         Catch ex As Exception
             ShowError(Err)
+            Return Nothing
         End Try
         Return _NewSessionId
     End Function
@@ -553,6 +555,7 @@ Public Class POS2SalePointView
             GetPage(PageType.SAME_PAGE, drSessionRow(0))
         Catch ex As Exception
             ShowError(Err)
+            Return False
         End Try
         Return True
     End Function
@@ -719,7 +722,7 @@ Public Class POS2SalePointView
         Dim SectionSessions() As DataRow = _SalePointView.Select("SectionAutoID='" & SectonRow("SectionAutoID") & "'")
         For Each Session As DataRow In SectionSessions
             SalePointTitle = Session("SalePointTitle")
-            SalePointTitle = SalePointTitle.Replace(SectonRow("SectionCharacter"), "").Trim
+            SalePointTitle = If(SectonRow("SectionCharacter").ToString = "", SalePointTitle, SalePointTitle.Replace(SectonRow("SectionCharacter").ToString, "")).Trim
             If MyMax < Val(SalePointTitle) Then
                 MyMax = Val(SalePointTitle)
             End If
@@ -791,7 +794,7 @@ Public Class POS2SalePointView
         "',GuestCount=" & SalePointRow("GuestCount") &
         ",GuestReferenceAutoID='" & SqlText(SalePointRow("GuestReferenceAutoID")) &
         "',SalePointTypeID='" & SqlText(SalePointRow("SalePointTypeID")) &
-        "',DiscountValue=" & SalePointRow("DiscountValue") &
+        "',DiscountValue=" & Convert.ToString(SalePointRow("DiscountValue"), System.Globalization.CultureInfo.InvariantCulture) &
         ",DiscountTypeID=" & SalePointRow("DiscountTypeID") &
         ",SalePersonAutoID='" & SqlText(SalePointRow("SalePersonAutoID")) &
         "' WHERE SessionAutoID = '" & SqlText(SessionAutoID) & "'"

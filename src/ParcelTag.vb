@@ -83,6 +83,7 @@ Public Class ParcelTag
         End Try
     End Sub
     Public Sub Update()
+        Dim _IsNew As Boolean = False
         Try
             If Not _ParcelTagAutoID = Nothing Then _ParcelTagAutoID = _ParcelTagAutoID.ToString.Replace("'", "´")
             If Not _BatchAutoID = Nothing Then _BatchAutoID = _BatchAutoID.ToString.Replace("'", "´")
@@ -97,12 +98,14 @@ Public Class ParcelTag
             Dim _SQL As String = Nothing
             If _ParcelTagAutoID = Nothing Then
                 _ParcelTagAutoID = System.Guid.NewGuid.ToString()
+                _IsNew = True
                 _SQL = "INSERT INTO [tblParcelTag](ParcelTagAutoID,SessionAutoID,SalePoints,Name,Address,Phone,SalesAgentAutoID,ScheduleDate,ScheduleTime,OrderDateTime,Narration,TransactionStatusID,UserAutoID,IsDeleted) VALUES('" & _ParcelTagAutoID & "','" & _BatchAutoID & "','" & _SalePoints & "','" & _Name & "','" & _Address & "','" & _Phone & "','" & _SalesAgentAutoID & "','" & Format(_ScheduleDate, "dd-MMM-yyyy HH:mm:ss") & "','" & Format(_ScheduleTime, "dd-MMM-yyyy HH:mm:ss") & "','" & Format(_OrderDateTime, "dd-MMM-yyyy HH:mm:ss") & "','" & _Narration & "'," & _TransactionStatusID & ",'" & _UserAutoID & "'," & _IsDeleted & ")"
             Else
                 _SQL = "UPDATE [tblParcelTag] SET ParcelTagAutoID='" & _ParcelTagAutoID & "',SessionAutoID='" & _BatchAutoID & "',SalePoints='" & _SalePoints & "',Name='" & _Name & "',Address='" & _Address & "',Phone='" & _Phone & "',SalesAgentAutoID='" & _SalesAgentAutoID & "',ScheduleDate='" & Format(_ScheduleDate, "dd-MMM-yyyy HH:mm:ss") & "',ScheduleTime='" & Format(_ScheduleTime, "dd-MMM-yyyy HH:mm:ss") & "',OrderDateTime='" & Format(_OrderDateTime, "dd-MMM-yyyy HH:mm:ss") & "',Narration='" & _Narration & "',TransactionStatusID=" & _TransactionStatusID & ",UserAutoID='" & _UserAutoID & "',IsDeleted=" & _IsDeleted & " WHERE ParcelTagAutoID = '" & _ParcelTagAutoID & "'"
             End If
             DB.Execute(_SQL)
         Catch ex As Exception
+            If _IsNew Then _ParcelTagAutoID = Nothing
             ShowError(Err())
 
         End Try

@@ -120,7 +120,7 @@ Partial Public Class PaymentSettlement
 
             Dim drArray() As DataRow
 
-            drArray = objBuffer.GetMembers.Select("ContactTitle LIKE '*" & Me.txtSearchCustomer.Text.Trim & "*' OR MembershipNumber LIKE '*" & Me.txtSearchCustomer.Text.Trim & "*'")
+            drArray = objBuffer.GetMembers.Select("ContactTitle LIKE '*" & Me.txtSearchCustomer.Text.Trim.Replace("'", "''") & "*' OR MembershipNumber LIKE '*" & Me.txtSearchCustomer.Text.Trim.Replace("'", "''") & "*'")
             If drArray.Length = 1 Then
                 lblCustomerName.Tag = drArray(0)("ContactManagerAutoID").ToString
                 lblCustomerName.Text = drArray(0)("ContactTitle").ToString
@@ -286,7 +286,7 @@ Partial Public Class PaymentSettlement
 
     Private Sub LoadSubMenu(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAnalysis.Click, lblAccount.Click, lblContactManager.Click
         Dim lbl As Label = CType(sender, Label)
-        Dim objForm As New Form
+        Dim objForm As Form = Nothing
         Select Case lbl.Name
             Case "lblAnalysis"
                 If CheckAccessRight(AppEnums.AccessRights.ANALYSIS_ACCESS, False, False) = False Then Exit Sub
@@ -308,7 +308,9 @@ Partial Public Class PaymentSettlement
                 End If
 
         End Select
+        If objForm Is Nothing Then objForm = New Form
         objForm.ShowDialog()
+        objForm.Dispose()
 
     End Sub
 
@@ -368,6 +370,7 @@ Partial Public Class PaymentSettlement
             End If
             ShowWait(objWaiting, False, "Please Wait ...")
         Catch ex As Exception
+            ShowWait(objWaiting, False, "Please Wait ...")
             ShowError(Err)
         End Try
     End Sub

@@ -143,9 +143,9 @@ Partial Public Class PaymentSettlement
         txtSearchCustomer.Visible = bVisible
         lblRemoveContactReference.Visible = bVisible
 
-        ' With no customer linked, the contact reference is cleared on every call, whatever
-        ' bVisible is.
-        If objPaymentSettlement.AllianceAutoID = Nothing Then RemoveContactReference(Me.lblRemoveContactReference, Nothing)
+        ' With no customer linked or picked, the contact reference is cleared on every call,
+        ' whatever bVisible is.
+        If objPaymentSettlement.AllianceAutoID = Nothing And lblCustomerName.Tag = Nothing Then RemoveContactReference(Me.lblRemoveContactReference, Nothing)
         If bVisible = False And objPaymentSettlement.AllianceAutoID = Nothing Then RemoveContactReference(Me.lblRemoveContactReference, Nothing)
     End Sub
     
@@ -188,9 +188,9 @@ Partial Public Class PaymentSettlement
             ' complimentary.
             If Val(lblCashAmount.Text) < 0 Then lblCashAmount.BackColor = Color.Red Else lblCashAmount.BackColor = Color.White
 
-            ' When the edited box is zero, the customer fields hide even if credit or membership
+            ' When the edited box is zero, the customer fields hide unless credit or membership
             ' still holds an amount elsewhere.
-            If Val(sCtl.Text.Trim.ToString) = 0 Then
+            If Val(sCtl.Text.Trim.ToString) = 0 And Val(Me.txtCreditOnly.Text.Trim.ToString) <= 0 And Val(Me.txtMembershipCard.Text.Trim.ToString) <= 0 Then
                 SetControlsVisibility(False)
             ElseIf Val(Me.txtCreditOnly.Text.Trim.ToString) > 0 Or Val(Me.txtMembershipCard.Text.Trim.ToString) > 0 Then
                 SetControlsVisibility(True)
@@ -350,11 +350,10 @@ Partial Public Class PaymentSettlement
                     DB.Execute("UPDATE tblInvoice30 SET InvoiceTypeID=" & InvoiceTypeID.VOID & ",InvoiceStatusID= " & InvoiceStatusID.BILLED & " WHERE GroupAutoID='" & Replace(objPaymentSettlement.GroupAutoID, "'", "''") & "'")
                 End If
 
-                ' The voucher amount is read from the credit text box, not from the
-                ' iCreditOnlyAmount argument.
-                If Val(txtCreditOnly.Text) > 0 Then
+                ' The voucher amount is taken from the iCreditOnlyAmount argument.
+                If iCreditOnlyAmount > 0 Then
                     objVoucher = New AccountsLib(objPaymentSettlement.AllianceAutoID, GetYearID(objPaymentSettlement.SettlementDateTime, 4))
-                    objVoucher.AddVoucher(objPaymentSettlement.AllianceAutoID, AccountsLib.VoucherType.JV, objPaymentSettlement.SettlementDateTime, Val(txtCreditOnly.Text), objPaymentSettlement.Narration, 0, AccountsLib.VoucherTag.SYSTEM, AccountsLib.PayMode.CREDIT, False, objPaymentSettlement.SettlementAutoID)
+                    objVoucher.AddVoucher(objPaymentSettlement.AllianceAutoID, AccountsLib.VoucherType.JV, objPaymentSettlement.SettlementDateTime, iCreditOnlyAmount, objPaymentSettlement.Narration, 0, AccountsLib.VoucherTag.SYSTEM, AccountsLib.PayMode.CREDIT, False, objPaymentSettlement.SettlementAutoID)
                 End If
 
                 objPaymentSettlement.Update()

@@ -105,16 +105,17 @@ Public Class PermitInformation
             If PermitNumber <> Nothing Then PermitNumber = PermitNumber.ToString.Replace("'", "´")
             If PermitHolderName <> Nothing Then PermitHolderName = PermitHolderName.ToString.Replace("'", "´")
             Dim _sql As String = Nothing
+            Dim _NewAutoID As String = Nothing
 
             ' VB compares a string with Nothing as with an empty string, so an empty ID also
             ' takes the insert branch and gets a new GUID.
             If PermitInformationAutoID = Nothing Then
 
-                PermitInformationAutoID = Guid.NewGuid.ToString
+                _NewAutoID = Guid.NewGuid.ToString
                 ' Dates are written as day, abbreviated month name from the current culture,
                 ' four-digit year and 24-hour time.
                 _sql = "INSERT INTO [tblPermitInformation](PermitInformationAutoID,PermitNumber,PermitHolderName,ExpiryDate,IsDeleted) VALUES('" &
-                          PermitInformationAutoID & "','" &
+                          _NewAutoID & "','" &
                           PermitNumber & "','" &
                           PermitHolderName & "','" &
                           Format(ExpiryDate, "dd-MMM-yyyy HH:mm:ss") & "'," &
@@ -132,6 +133,7 @@ Public Class PermitInformation
 
             End If
             DB.Execute(_sql)
+            If _NewAutoID <> Nothing Then PermitInformationAutoID = _NewAutoID
 
 
         Catch ex As Exception

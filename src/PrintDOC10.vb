@@ -95,6 +95,7 @@ Public Class PrintDOC10
         PPV.Document = _PD
         PPV.WindowState = FormWindowState.Maximized
         PPV.ShowDialog()
+        PPV.Dispose()
     End Sub
 
     ''' <summary>

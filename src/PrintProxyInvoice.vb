@@ -29,8 +29,9 @@ Public Class PrintProxyInvoice
             Dim objMsgBox As LiveLineD20.MessageBox2
 
             ' This filter is reused by all four queries, so items, settlements, payments and the
-            ' invoice list cover the same invoices. Each day runs from 00:00 to 23:59 of its date.
-            InvoiceFilter = "tblInvoice30.IsDeleted=0 AND CheckInDateTime BETWEEN '" & Format(InvoiceFromDate, "dd MMM yyyy") & " 00:00' AND '" & Format(InvoiceToDate, "dd MMM yyyy") & " 23:59' AND InvoiceStatusID=1 AND InvoiceTypeID NOT IN(99)"
+            ' invoice list cover the same invoices. The range runs from 00:00 of the first date up to,
+            ' but not including, 00:00 of the day after the last date.
+            InvoiceFilter = "tblInvoice30.IsDeleted=0 AND CheckInDateTime >= '" & Format(InvoiceFromDate, "dd MMM yyyy") & " 00:00' AND CheckInDateTime < '" & Format(InvoiceToDate.AddDays(1), "dd MMM yyyy") & " 00:00' AND InvoiceStatusID=1 AND InvoiceTypeID NOT IN(99)"
             ' Doubling single quotes keeps the number a single SQL literal. An empty string
             ' compares equal to Nothing in VB, so it adds no filter.
             If InvoiceNumber <> Nothing Then InvoiceFilter = InvoiceFilter & " AND InvoiceNumber='" & Replace(InvoiceNumber, "'", "''") & "'"
@@ -71,12 +72,12 @@ Public Class PrintProxyInvoice
             dtPayments = DLLObjects.DB.ExecuteQuery(sMySQL, True)
 
             'Query 4:
-            sMySQL = "SELECT DISTINCT GroupAutoID,CONVERT(VARCHAR,CheckInDateTime,106) AS CheckInDateTime,InvoiceNumber " & _
+            sMySQL = "SELECT DISTINCT GroupAutoID,CONVERT(VARCHAR,CheckInDateTime,106) AS CheckInDateTime,CONVERT(VARCHAR,CheckInDateTime,23) AS CheckInDay,InvoiceNumber " & _
                      "FROM tblInvoice30 " & _
                      "WHERE " & InvoiceFilter & " " & _
                      "AND InvoiceNumber<>'0' " & _
                      "AND GroupAutoID<>'0' " & _
-                     "ORDER BY CheckInDateTime,InvoiceNumber"
+                     "ORDER BY CheckInDay,InvoiceNumber"
             dtInvoiceGroup = DLLObjects.DB.ExecuteQuery(sMySQL, True)
 
             ' All permits are loaded once and searched per invoice.
@@ -161,7 +162,7 @@ Public Class PrintProxyInvoice
                 Else
                     rForPermit = dtPermits.Select("PermitInformationAutoID='" & dtCurrentGroup.Rows(0).Item("ReferenceAutoID").ToString & "'")
                     If rForPermit.Length > 0 Then
-                        MyReport.ReplaceString("varGuestName", rForPermit(0).Item("PermitHolderName").ToString & " [" & rForPermit(0).Item("PermitNumber").ToString)
+                        MyReport.ReplaceString("varGuestName", rForPermit(0).Item("PermitHolderName").ToString & " [" & rForPermit(0).Item("PermitNumber").ToString & "]")
                     Else
                         MyReport.ReplaceString("varGuestName", "")
                     End If
@@ -175,9 +176,9 @@ Public Class PrintProxyInvoice
                     MyReport.ReplaceString("varGuestAddress", GuestAddress)
                 End If
                 MyReport.ReplaceString("varGuestAddress", "")
-                ' Only the first item row decides whether a discount line appears. The amount
+                ' The discount line appears when any item row carries a discount. The amount
                 ' shown is the sum over all rows.
-                If dtItems.Rows(0).Item("DiscountAmount") = 0 Then
+                If Val(dtItems.Compute("SUM(DiscountAmount)", "")) = 0 Then
                     MyReport.ReplaceString("varXDiscountTitle", "")
                     MyReport.ReplaceString("varDiscount", "")
                 Else

@@ -51,9 +51,10 @@ Public Class Remote
             End If
             Dim da As New MySqlDataAdapter(LiveLineD20.DB30.ToMariaDB(SelectSQLString), _SqlConnection)
             da.Fill(dt)
-            _SqlConnection.Close()
         Catch ex As Exception
             RaiseEvent OnError(Err)
+        Finally
+            If _SqlConnection IsNot Nothing Then _SqlConnection.Close()
         End Try
 
         ' On any failure the caller gets an empty or partly filled table, never Nothing.
@@ -72,9 +73,10 @@ Public Class Remote
             End If
             Dim cmd As New MySqlCommand(LiveLineD20.DB30.ToMariaDB(SQLString), _SqlConnection)
             cmd.ExecuteNonQuery()
-            _SqlConnection.Close()
         Catch ex As Exception
             RaiseEvent OnError(Err)
+        Finally
+            If _SqlConnection IsNot Nothing Then _SqlConnection.Close()
         End Try
     End Sub
 End Class

@@ -193,6 +193,7 @@ Public Class SalePointView
         _Sections.Columns.Add("MyOrder", Type.GetType("System.Int16"))
         Dim drSectionRows() As DataRow
         Dim i As Short = 1
+        _ActiveSectionCount = 0
         For Each drSection As DataRow In _Sections.Rows
             drSectionRows = _SalePointView.Select("SectionAutoID='" & drSection.Item("SectionAutoID").ToString() & "'")
             If drSectionRows.Length = 0 Then Continue For
@@ -683,7 +684,8 @@ Public Class SalePointView
         Dim SalePointName As String = Nothing
         For Each drSalePointTitle As DataRow In _SalePointView.Select("SectionAutoID='" & SectonRow.Item("SectionAutoID") & "'")
             SalePointName = drSalePointTitle.Item("SalePointTitle")
-            SalePointName = SalePointName.Replace(SectonRow.Item("SectionCharacter"), "").Trim
+            If SectonRow.Item("SectionCharacter").ToString <> "" Then SalePointName = SalePointName.Replace(SectonRow.Item("SectionCharacter").ToString, "")
+            SalePointName = SalePointName.Trim
             If MyCount < Val(SalePointName) Then MyCount = Val(SalePointName)
         Next
         SalePointTitle = SectonRow.Item("SectionCharacter").ToString & CStr(MyCount + 1)
@@ -744,7 +746,7 @@ Public Class SalePointView
         & "GuestCount=" & SalePointRow.Item("GuestCount") & "," _
         & "GuestReferenceAutoID='" & SqlText(SalePointRow.Item("GuestReferenceAutoID")) & "'," _
         & "SalePointTypeID='" & SalePointRow.Item("SalePointTypeID") & "'," _
-        & "DiscountValue=" & SalePointRow.Item("DiscountValue") & "," _
+        & "DiscountValue=" & Convert.ToString(SalePointRow.Item("DiscountValue"), System.Globalization.CultureInfo.InvariantCulture) & "," _
         & "DiscountTypeID=" & SalePointRow.Item("DiscountTypeID") & "," _
         & "SalePersonAutoID='" & SqlText(SalePointRow.Item("SalePersonAutoID")) & "'" _
         & " WHERE SessionAutoID = '" & SqlText(SessionAutoID) & "'"
@@ -767,6 +769,10 @@ Public Class SalePointView
 
     Public Function Refresh() As Boolean
         LoadSalePoints()
+        Dim drRs() As DataRow = _Sections.Select("SectionAutoID='RS'")
+        If drRs.Length > 0 Then
+            LoadRoomService()
+        End If
         Return True
     End Function
 

@@ -102,7 +102,9 @@ Public Class SectionFloorLayout
             For Each TBTAG As String In _FloorLayoutCollection
                 Dim TagArr() As String = TBTAG.Split(CChar("|"))
                 Dim PictureBoxName As String = TagArr(0)
-                Dim MyPictureBox As PictureBox = CType(pnlLayout.Controls.Find(PictureBoxName, True)(0), PictureBox)
+                Dim FoundControls() As Control = pnlLayout.Controls.Find(PictureBoxName, True)
+                If FoundControls.Length = 0 Then Continue For
+                Dim MyPictureBox As PictureBox = CType(FoundControls(0), PictureBox)
                 MyPictureBox.Image = Nothing
                 MyPictureBox.BackColor = Color.White
                 MyToolTip.SetToolTip(MyPictureBox, "")
@@ -161,6 +163,8 @@ Public Class SectionFloorLayout
             DisplayStatusMessage("", lblStatus, Color.Green, True)
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            DisplayStatusMessage("", lblStatus, Color.Green, True)
+            Me.Cursor = Cursors.Default
             ShowError(Err)
         End Try
     End Sub

@@ -224,7 +224,7 @@ Partial Public Class frmPOSClassic
             _MyTodaysDate = CType(LiveLineD20.DLLObjects.DB.GetDateTime(0), DateTime)
             lblCheckInDateTime.Text = Format(_MyTodaysDate, "dd MMM yyyy HH:mm").ToString
 
-            _Invoice30 = New POS2Invoice30(CInt(objSetting.LocalSetting.DefaultItemQuantity), CBool(objSetting.GlobalSetting.VATOnDiscountedAmount), CBool(objSetting.GlobalSetting.ServiceTaxOnDiscountedAmount), CBool(objSetting.GlobalSetting.ServiceTaxOnDiscountedAmount), POS2Invoice30.SortItemViewBy.INSERTION_DATE_TIME, CType(objSetting.GlobalSetting.TaxAmountRoundingDigits, Short), CType(objSetting.GlobalSetting.NetAmountRoundingDigits, Short), CType(objSetting.GlobalSetting.NetAmountRoundTypeID, LiveLine20Functions.RoundType), CType(objSetting.GlobalSetting.InvoiceNumberStrategyID, AppEnums.InvoiceStrategies))
+            _Invoice30 = New POS2Invoice30(CInt(objSetting.LocalSetting.DefaultItemQuantity), CBool(objSetting.GlobalSetting.VATOnDiscountedAmount), CBool(objSetting.GlobalSetting.ServiceTaxOnDiscountedAmount), CBool(objSetting.GlobalSetting.ServiceChargeOnDiscountedAmount), POS2Invoice30.SortItemViewBy.INSERTION_DATE_TIME, CType(objSetting.GlobalSetting.TaxAmountRoundingDigits, Short), CType(objSetting.GlobalSetting.NetAmountRoundingDigits, Short), CType(objSetting.GlobalSetting.NetAmountRoundTypeID, LiveLine20Functions.RoundType), CType(objSetting.GlobalSetting.InvoiceNumberStrategyID, AppEnums.InvoiceStrategies))
 
             ' The number of icons drawn is what POS2SalePointView receives, so
             ' InitializeEnvironment must run before this line.

@@ -177,8 +177,8 @@ Partial Public Class frmPOSClassic
          ' The WHERE filter on SalePointStatusID drops left-joined machines with no matching
          ' session. Only machines with active sale points are listed, each with its count in the
          ' title.
-         Dim mySQL As String = "SELECT SettingLAutoID,tblSettingsL.ComputerName + ' [' + COUNT (SalePointStatusID)" +
-                               " + ']' AS ComputerName,COUNT (SalePointStatusID) AS MyCount,ComputerName AS MachineName" +
+         Dim mySQL As String = "SELECT SettingLAutoID,CONCAT(tblSettingsL.ComputerName,' [',COUNT (SalePointStatusID)" +
+                               ",']') AS ComputerName,COUNT (SalePointStatusID) AS MyCount,ComputerName AS MachineName" +
                                " FROM tblSettingsL LEFT OUTER JOIN tblSession ON tblSettingsL.SettingLAutoID=tblSession.MachineID " +
                                " WHERE IsDeleted=0 AND SalePointStatusID=1 AND tblSettingsL.IsDeleted=0" +
                                " GROUP BY SettingLAutoID,ComputerName ORDER BY ComputerName"

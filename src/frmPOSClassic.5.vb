@@ -32,17 +32,20 @@ Partial Public Class frmPOSClassic
 
     Private Sub CloseApplication(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblExit.Click
 
+        Dim wasRunning As Boolean = tmrPOS.Enabled
         tmrPOS.Enabled = False
         tmrPOS.Stop()
 
         Me.Close()
+
+        If wasRunning AndAlso Not Me.IsDisposed AndAlso Me.Visible Then tmrPOS.Start()
 
     End Sub
 
     Private Sub frmPOSClassic_FormClosing(ByVal sender As System.Object, ByVal e As _
                     System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        Dim frm As New CheckOut
+        Using frm As New CheckOut
         frm.ShowDialog()
 
         ' Any result other than Exit cancels the close, so every close attempt, including the one
@@ -52,6 +55,7 @@ Partial Public Class frmPOSClassic
         Else
             e.Cancel = True
         End If
+        End Using
     End Sub
 
 #End Region

@@ -158,9 +158,9 @@ Partial Public Class frmPOSClassic
                     Return
             End Select
 
-            ' dblAmount is set only by the print branch. For the complimentary, remarks and void
-            ' results it is still 0 here.
-            If osec.AutoSettelmentTypeID = AutoSettlementType.CASH And _Enivornment.Setting6 = False Then
+            ' dblAmount is set only by the print branch, which opens its own cash drawer. For the
+            ' complimentary, remarks and void results it is still 0 here.
+            If osec.AutoSettelmentTypeID = AutoSettlementType.CASH And _Enivornment.Setting6 = False And objReturn.ReturnType <> InvoiceSummary.MyScreenReturnType.PRINT_STANDARD Then
                 Dim ob As New LiveLineD20.CashDrawer(dblAmount)
                 ob.ShowDialog()
             End If
@@ -345,20 +345,24 @@ Partial Public Class frmPOSClassic
     ''' </summary>
     Private Sub PrintPendingKOTS()
         bPrintingPendingKOTs = True
-
-        Dim sqlQuery As String = "SELECT * FROM tblPendingOrderTickets WHERE IsDeleted=0 AND IsPrinted=0 AND MachineID='" & Replace(_MachineID, "'", "''") & "'"
-        Dim dt As DataTable = DB.ExecuteQuery(sqlQuery)
-        Dim mystringbuilder As New StringBuilder
-        For Each dr As DataRow In dt.Rows
-            _Invoice30.PrintOrderTicket(dr.Item("SessionAutoID"), dr.Item("OrderTicketNumber"), 1, Nothing)
-            ' The leading semicolon separates the appended UPDATE statements in the batch.
-            sqlQuery = ";UPDATE tblPendingOrderTickets SET IsPrinted=1 WHERE PendingOrderTicketAutoID='" & Replace(dr.Item("PendingOrderTicketAutoID").ToString, "'", "''") & "'"
-            mystringbuilder.Append(sqlQuery)
-        Next
-        sqlQuery = mystringbuilder.ToString
-        ' With no pending rows, nothing is executed.
-        If sqlQuery <> Nothing Then DB.Execute(sqlQuery)
-        bPrintingPendingKOTs = False
+        Try
+            Dim sqlQuery As String = "SELECT * FROM tblPendingOrderTickets WHERE IsDeleted=0 AND IsPrinted=0 AND MachineID='" & Replace(_MachineID, "'", "''") & "'"
+            Dim dt As DataTable = DB.ExecuteQuery(sqlQuery)
+            Dim mystringbuilder As New StringBuilder
+            For Each dr As DataRow In dt.Rows
+                _Invoice30.PrintOrderTicket(dr.Item("SessionAutoID"), dr.Item("OrderTicketNumber"), 1, Nothing)
+                ' The leading semicolon separates the appended UPDATE statements in the batch.
+                sqlQuery = ";UPDATE tblPendingOrderTickets SET IsPrinted=1 WHERE PendingOrderTicketAutoID='" & Replace(dr.Item("PendingOrderTicketAutoID").ToString, "'", "''") & "'"
+                mystringbuilder.Append(sqlQuery)
+            Next
+            sqlQuery = mystringbuilder.ToString
+            ' With no pending rows, nothing is executed.
+            If sqlQuery <> Nothing Then DB.Execute(sqlQuery)
+        Catch ex As Exception
+            ShowError(Err())
+        Finally
+            bPrintingPendingKOTs = False
+        End Try
     End Sub
 
 #End Region 'Events

@@ -23,7 +23,7 @@ Partial Public Class NewPOS
             _MyTodaysDate = DB.GetDateTime(0)
             lblCheckInDateTime.Text = Format(_MyTodaysDate, "dd MMM yyyy HH:mm")
 
-            _Invoice30 = New Invoice30(objSetting.LocalSetting.DefaultItemQuantity, objSetting.GlobalSetting.VATOnDiscountedAmount, objSetting.GlobalSetting.ServiceTaxOnDiscountedAmount, objSetting.GlobalSetting.ServiceTaxOnDiscountedAmount, Invoice30.SortItemViewBy.INSERTION_DATE_TIME, objSetting.GlobalSetting.TaxAmountRoundingDigits, objSetting.GlobalSetting.NetAmountRoundingDigits, objSetting.GlobalSetting.NetAmountRoundTypeID, objSetting.GlobalSetting.InvoiceNumberStrategyID)
+            _Invoice30 = New Invoice30(objSetting.LocalSetting.DefaultItemQuantity, objSetting.GlobalSetting.VATOnDiscountedAmount, objSetting.GlobalSetting.ServiceTaxOnDiscountedAmount, objSetting.GlobalSetting.ServiceChargeOnDiscountedAmount, Invoice30.SortItemViewBy.INSERTION_DATE_TIME, objSetting.GlobalSetting.TaxAmountRoundingDigits, objSetting.GlobalSetting.NetAmountRoundingDigits, objSetting.GlobalSetting.NetAmountRoundTypeID, objSetting.GlobalSetting.InvoiceNumberStrategyID)
             ' The item view exists before the first section is shown, because showing it sets the
             ' section's price list and draws the group tiles.
             _ItemView = New Items20(MyItemCollection.Count, MyGroupCollection.Count, objSetting.LocalSetting.ShowCategory)

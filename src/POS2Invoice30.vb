@@ -1085,7 +1085,7 @@ Public Class POS2Invoice30
             End Select
             For Each noRow As DataRow In _Invoice30.Select("IsDeleted=0", sort)
                 ' Lines merge on FullItemName alone, so one name at two prices becomes one line.
-                noRowViews = _InvoiceView.Select("FullItemName='" & noRow("FullItemName").ToString & "'")
+                noRowViews = _InvoiceView.Select("FullItemName='" & SqlText(noRow("FullItemName")) & "'")
 
                 If noRowViews.Length = 0 Then
 
@@ -1606,17 +1606,17 @@ Public Class POS2Invoice30
             End If
             MyReport.ReplaceString("varGuestAddress", "")
 
-            ' Only the first merged line, the first by FullItemName, decides whether the discount
-            ' line appears and which percentage it shows.
-            If _GroupDetails.Rows(0).Item("DiscountAmount") = 0 Then
+            ' The discount line appears when any merged line carries a discount, with the highest
+            ' percentage.
+            If Val(_GroupDetails.Compute("SUM(DiscountAmount)", "").ToString) = 0 Then
                 MyReport.ReplaceString("varXDiscountTitle", "")
                 MyReport.ReplaceString("varDiscount", "")
             Else
-                If _GroupDetails.Rows(0).Item("DiscountPercentage") = 0 Then
+                If Val(_GroupDetails.Compute("MAX(DiscountPercentage)", "").ToString) = 0 Then
                     MyReport.ReplaceString("varXDiscountTitle", "(-) Discount")
 
                 Else
-                    MyReport.ReplaceString("varXDiscountTitle", "(-) Discount " & _GroupDetails.Rows(0).Item("DiscountPercentage").ToString & "%")
+                    MyReport.ReplaceString("varXDiscountTitle", "(-) Discount " & _GroupDetails.Compute("MAX(DiscountPercentage)", "").ToString & "%")
                 End If
                 MyReport.ReplaceString("varDiscount", Val(_GroupDetails.Compute("SUM(DiscountAmount)".ToString, "")))
             End If
@@ -1776,7 +1776,7 @@ Public Class POS2Invoice30
             End If
             Dim MyTable As New DataTable
             MyTable.Columns.Add("FullItemName")
-            MyTable.Columns.Add("ItemQuantity", Type.GetType("System.Int32"))
+            MyTable.Columns.Add("ItemQuantity", Type.GetType("System.Double"))
             MyTable.Columns.Add("OTTag")
 
             For Each OTNumber As String In OTNumbers.Split(",")
@@ -1789,7 +1789,7 @@ Public Class POS2Invoice30
                 For Each ItemRow As DataRow In dRows
                     ' Lines with the same name and the same tag merge with summed quantity. A
                     ' differing tag keeps its own line.
-                    Dim RowsRows() As DataRow = MyTable.Select("FullItemName='" & ItemRow.Item("FullItemName").ToString & "' AND OTTag='" & ItemRow.Item("OTTag").ToString & "'")
+                    Dim RowsRows() As DataRow = MyTable.Select("FullItemName='" & SqlText(ItemRow.Item("FullItemName")) & "' AND OTTag='" & SqlText(ItemRow.Item("OTTag")) & "'")
                     If RowsRows.Length > 0 Then
                         RowsRows(0).Item("ItemQuantity") = Val(ItemRow.Item("ItemQuantity").ToString) + Val(RowsRows(0).Item("ItemQuantity").ToString)
                     Else
@@ -1941,7 +1941,7 @@ Public Class POS2Invoice30
 #Region "Get Time Slab"
     ''' <summary>
     ''' Maps the check-in hour to a slab using the five thresholds, which must rise. Example: with
-    ''' 6, 11, 16, 19, 23, hour 13 gives 1, hour 3 gives 4 and hour 23 falls through to 0.
+    ''' 6, 11, 16, 19, 23, hour 13 gives 1, hour 3 gives 4 and hour 23 wraps round to 4.
     ''' </summary>
     Private Function GetTimeSlabID(ByVal MyTime As DateTime) As Short
         Dim MyTimeSlabID As Short
@@ -1958,6 +1958,7 @@ Public Class POS2Invoice30
             Case Is < Val(objSetting.GlobalSetting.TimeUptoID5)
                 MyTimeSlabID = 3
             Case Else
+                MyTimeSlabID = 4
         End Select
         Return MyTimeSlabID
     End Function
@@ -2043,8 +2044,7 @@ Public Class POS2Invoice30
 
                 'Calculating VAT and service tax
                 If Me._ApplyVATOnDiscountedAmount Then
-                    ' Only _ApplyVATOnDiscountedAmount picks the base here. The reduced ItemAmount
-                    ' is then used for VAT, service tax and service charge alike.
+                    ' Each tax takes the reduced ItemAmount only when its own flag is set.
                     ItemAmount = ItemAmount - noRow.Item("DiscountAmount")
                 End If
                 If SkipVAT Then
@@ -2053,6 +2053,8 @@ Public Class POS2Invoice30
                     noRow("VATAmount") = LiveLineD20.LiveLine20Functions.Round(ItemAmount * Val(noRow("VATPercentage").ToString) * 0.01, LiveLineD20.LiveLine20Functions.RoundType.RoundToNearestHundred, Me._TaxRoundingDigit)
                 End If
 
+                ItemAmount = noRow.Item("ItemAmount")
+                If Me._ApplyServiceTaxOnDiscountedAmount Then ItemAmount = ItemAmount - noRow.Item("DiscountAmount")
                 If SkipServiceTAX Then
                     noRow("ServiceTaxAmount") = 0
                 Else
@@ -2062,6 +2064,8 @@ Public Class POS2Invoice30
                 ' The given rate replaces each row's own, and _SkipServiceCharge is not consulted
                 ' here.
                 noRow("ServiceChargesPercentage") = ServiceChargePercentage
+                ItemAmount = noRow.Item("ItemAmount")
+                If Me._ApplyServiceChargeOnDiscountedAmount Then ItemAmount = ItemAmount - noRow.Item("DiscountAmount")
                 noRow("ServiceChargeAmount") = LiveLineD20.LiveLine20Functions.Round(ItemAmount * Val(noRow("ServiceChargesPercentage").ToString) * 0.01, LiveLineD20.LiveLine20Functions.RoundType.RoundToNearestHundred, Me._TaxRoundingDigit)
 
                 noRow("ItemNetAmount") = Val(noRow("ItemAmount").ToString) _

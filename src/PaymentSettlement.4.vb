@@ -32,7 +32,7 @@ Partial Public Class PaymentSettlement
             picLogo.Image = Skin.MySkin.LogoImage
 
             With objSetting.GlobalSetting
-                objInvoice30 = New Invoice30(objSetting.LocalSetting.DefaultItemQuantity, .VATOnDiscountedAmount, .ServiceTaxOnDiscountedAmount, .ServiceTaxOnDiscountedAmount, Invoice30.SortItemViewBy.INSERTION_DATE_TIME, .TaxAmountRoundingDigits, .NetAmountRoundingDigits, .NetAmountRoundTypeID, .InvoiceNumberStrategyID)
+                objInvoice30 = New Invoice30(objSetting.LocalSetting.DefaultItemQuantity, .VATOnDiscountedAmount, .ServiceTaxOnDiscountedAmount, .ServiceChargeOnDiscountedAmount, Invoice30.SortItemViewBy.INSERTION_DATE_TIME, .TaxAmountRoundingDigits, .NetAmountRoundingDigits, .NetAmountRoundTypeID, .InvoiceNumberStrategyID)
             End With
 
             ' Today's bills are listed first; the auto refresh and its interval come from the

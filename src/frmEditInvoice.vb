@@ -120,7 +120,7 @@ Public Class frmEditInvoice
             ' filled in below.
             bLoading = True
 
-            _Invoice30 = New Invoice30(DefaultModule.objSetting.LocalSetting.DefaultItemQuantity, DefaultModule.objSetting.GlobalSetting.VATOnDiscountedAmount, DefaultModule.objSetting.GlobalSetting.ServiceTaxOnDiscountedAmount, DefaultModule.objSetting.GlobalSetting.ServiceTaxOnDiscountedAmount, Invoice30.SortItemViewBy.INSERTION_DATE_TIME, DefaultModule.objSetting.GlobalSetting.TaxAmountRoundingDigits, DefaultModule.objSetting.GlobalSetting.NetAmountRoundingDigits, DefaultModule.objSetting.GlobalSetting.NetAmountRoundTypeID, DefaultModule.objSetting.GlobalSetting.InvoiceNumberStrategyID)
+            _Invoice30 = New Invoice30(DefaultModule.objSetting.LocalSetting.DefaultItemQuantity, DefaultModule.objSetting.GlobalSetting.VATOnDiscountedAmount, DefaultModule.objSetting.GlobalSetting.ServiceTaxOnDiscountedAmount, DefaultModule.objSetting.GlobalSetting.ServiceChargeOnDiscountedAmount, Invoice30.SortItemViewBy.INSERTION_DATE_TIME, DefaultModule.objSetting.GlobalSetting.TaxAmountRoundingDigits, DefaultModule.objSetting.GlobalSetting.NetAmountRoundingDigits, DefaultModule.objSetting.GlobalSetting.NetAmountRoundTypeID, DefaultModule.objSetting.GlobalSetting.InvoiceNumberStrategyID)
             _Invoice30.Load(_GroupAutoID)
 
             Dim Sections() As DataRow

@@ -283,7 +283,7 @@ Partial Public Class frmPOSClassic
             Dim SessionAutoID As String = _CurrentSalePoint.SessionAutoID
             _MyTodaysDate = DB.GetDateTime(0)
             lblCheckInDateTime.Text = Format(_MyTodaysDate, "dd MMM yyyy HH:mm").ToString
-            If ReInitializeSettings Then _Invoice30 = New POS2Invoice30(objSetting.LocalSetting.DefaultItemQuantity, objSetting.GlobalSetting.VATOnDiscountedAmount, objSetting.GlobalSetting.ServiceTaxOnDiscountedAmount, objSetting.GlobalSetting.ServiceTaxOnDiscountedAmount, POS2Invoice30.SortItemViewBy.INSERTION_DATE_TIME, objSetting.GlobalSetting.TaxAmountRoundingDigits, objSetting.GlobalSetting.NetAmountRoundingDigits, objSetting.GlobalSetting.NetAmountRoundTypeID, objSetting.GlobalSetting.InvoiceNumberStrategyID)
+            If ReInitializeSettings Then _Invoice30 = New POS2Invoice30(objSetting.LocalSetting.DefaultItemQuantity, objSetting.GlobalSetting.VATOnDiscountedAmount, objSetting.GlobalSetting.ServiceTaxOnDiscountedAmount, objSetting.GlobalSetting.ServiceChargeOnDiscountedAmount, POS2Invoice30.SortItemViewBy.INSERTION_DATE_TIME, objSetting.GlobalSetting.TaxAmountRoundingDigits, objSetting.GlobalSetting.NetAmountRoundingDigits, objSetting.GlobalSetting.NetAmountRoundTypeID, objSetting.GlobalSetting.InvoiceNumberStrategyID)
             _SalePointView = New POS2SalePointView(MySalePointCollection.Count, MachineID, _SectionAutoID)
             ' With no sale points, the section setup screen is shown and this form closes.
             If _SalePointView.GetSalePoints(Nothing).Rows.Count = 0 Then

@@ -199,6 +199,10 @@ Partial Public Class Analysis20
             For Each dr In dt.Rows
                 iPax = dtAPC.Select("PromptValue=" & dr("PromptValue") & "")(0)("PAX")
                 dr("PAX") = iPax
+                If iPax = 0 Then
+                    dr("Avg VAT") = 0 : dr("Avg Service Tax") = 0 : dr("Avg Service Charge") = 0 : dr("Avg Discount") = 0 : dr("APC") = 0
+                    Continue For
+                End If
                 dr("Avg VAT") = Math.Round(dr("VAT") / iPax, 2)
                 dr("Avg Service Tax") = Math.Round(dr("Service TAX") / iPax, 2)
                 dr("Avg Service Charge") = Math.Round(dr("Service Charge") / iPax, 2)
@@ -227,7 +231,7 @@ Partial Public Class Analysis20
                 If drTotal("Avg Service Charge") = 0 Then dt.Columns.Remove("Avg Service Charge")
                 drTotal("Avg Discount") = dt.Compute("SUM([Avg Discount])", "")
                 If drTotal("Avg Discount") = 0 Then dt.Columns.Remove("Avg Discount")
-                drTotal("APC") = drTotal("Net Amount") / drTotal("PAX")
+                drTotal("APC") = If(drTotal("PAX") = 0, 0, drTotal("Net Amount") / drTotal("PAX"))
                 dt.Rows.Add(drTotal)
             End If
 

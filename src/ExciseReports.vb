@@ -125,7 +125,7 @@ Public Class ExciseReports
             Dim ClosingBalanceTable As DataTable = GetItemsClosingBalance(_MyDate.AddDays(1), _PermitRequiredGroup, sLocationAutoID)
             sMySQL = LoadQuery.GetQuery(160)
             sMySQL = sMySQL.Replace("varFromDate", Format(_MyDate, "dd MMM yyyy") & " 00:00")
-            sMySQL = sMySQL.Replace("varToDate", Format(_MyDate, "dd MMM yyyy") & " 23:59")
+            sMySQL = sMySQL.Replace("varToDate", Format(_MyDate, "dd MMM yyyy") & " 23:59:59")
             sMySQL = sMySQL.Replace("varSectionAutoID", _SectionAutoIDs)
             sMySQL = sMySQL.Replace("varItemSubGroupID", _PermitRequiredGroup)
             Dim SalesTable As DataTable = DB.ExecuteQuery(sMySQL)
@@ -551,7 +551,7 @@ Public Class ExciseReports
             Dim SalesTo As String = sMySQL
 
             SalesTo = SalesTo.Replace("varFromDate", Format(FromDate, "dd MMM yyyy") & " 00:00")
-            SalesTo = SalesTo.Replace("varToDate", Format(ToDate, "dd MMM yyyy") & " 23:59")
+            SalesTo = SalesTo.Replace("varToDate", Format(ToDate, "dd MMM yyyy") & " 23:59:59")
             Dim SalesUpto As String = SalesTo
             SalesUpto = SalesUpto.Replace("varItemGroupID", _LocalGroup)
             LocalSalesTable = DB.ExecuteQuery(SalesUpto)
@@ -590,7 +590,7 @@ Public Class ExciseReports
 
 
             SalesTo = SalesTo.Replace("varFromDate", Format(FromDate, "dd MMM yyyy") & " 00:00")
-            SalesTo = SalesTo.Replace("varToDate", Format(ToDate, "dd MMM yyyy") & " 23:59")
+            SalesTo = SalesTo.Replace("varToDate", Format(ToDate, "dd MMM yyyy") & " 23:59:59")
             SalesUpto = SalesTo
             SalesUpto = SalesUpto.Replace("varItemGroupID", _LocalGroup)
             LocalSalesTable = DB.ExecuteQuery(SalesUpto)
@@ -634,7 +634,7 @@ Public Class ExciseReports
 
 
             SalesTo = SalesTo.Replace("varFromDate", Format(FromDate, "dd MMM yyyy") & " 00:00")
-            SalesTo = SalesTo.Replace("varToDate", Format(ToDate, "dd MMM yyyy") & " 23:59")
+            SalesTo = SalesTo.Replace("varToDate", Format(ToDate, "dd MMM yyyy") & " 23:59:59")
             SalesUpto = SalesTo
             SalesUpto = SalesUpto.Replace("varItemGroupID", _LocalGroup)
             LocalSalesTable = DB.ExecuteQuery(SalesUpto)
@@ -989,7 +989,7 @@ Public Class ExciseReports
             Dim MySeletcedRows() As DataRow = Nothing
             For Each MyColumn As DataColumn In FullTable.Columns
                 If (MyColumn.ColumnName <> "GroupAutoID") And (MyColumn.ColumnName <> "Serial No.") And (MyColumn.ColumnName <> "Credit Memo Number") And (MyColumn.ColumnName <> "Date") Then
-                    MySeletcedRows = ValueTable.Select("FullItemName='" & MyColumn.ColumnName.ToString & "'")
+                    MySeletcedRows = ValueTable.Select("FullItemName='" & MyColumn.ColumnName.ToString.Replace("'", "''") & "'")
                     If MySeletcedRows.Length > 0 Then
                         For Each MyDataRow As DataRow In MySeletcedRows
                             Dim MySelectedRows As DataRow() = FullTable.Select("GroupAutoID='" & MyDataRow("GroupAutoID") & "'")
@@ -1141,7 +1141,7 @@ Public Class ExciseReports
             'Getting Purchase Quantites'
                 sMySQL = "SELECT StoreAutoID,ItemMAutoID,SubItemID,IIF(ISNULL(SUM(ApplicableQuantity)),0,SUM(ApplicableQuantity)) AS PurchaseQuantity " & _
                          "FROM tblPurchaseM INNER JOIN tblPurchaseD ON tblPurchaseM.PurchaseMAutoID=tblPurchaseD.PurchaseMAutoID  " & _
-                         "WHERE tblPurchaseM.IsDeleted=0 AND tblPurchaseD.IsDeleted=0 AND PurchaseDate BETWEEN '" & Format(FromDate, "dd MMM yyyy") & "' AND '" & Format(ToDate, "dd MMM yyyy") & " 23:59' AND ReferenceTypeID<>" & REFERENCE_TYPE.INVOICE & " varLocationCondition varItemCondition GROUP BY StoreAutoID,ItemMAutoID,SubItemID"
+                         "WHERE tblPurchaseM.IsDeleted=0 AND tblPurchaseD.IsDeleted=0 AND PurchaseDate BETWEEN '" & Format(FromDate, "dd MMM yyyy") & "' AND '" & Format(ToDate, "dd MMM yyyy") & " 23:59:59' AND ReferenceTypeID<>" & REFERENCE_TYPE.INVOICE & " varLocationCondition varItemCondition GROUP BY StoreAutoID,ItemMAutoID,SubItemID"
             sMySQL = sMySQL.Replace("varItemCondition", ItemCondition)
             If LocationAutoID = Nothing Then
                 sMySQL = sMySQL.Replace("varLocationCondition", "")
@@ -1168,7 +1168,7 @@ Public Class ExciseReports
             'Stock Receipt Start'
 
             'StockTransaction Table Up'
-            sMySQL = "SELECT DestinationAutoID,ItemMAutoID,SubItemID,IIF(ISNULL(SUM(TransactionQuantity)),0,SUM(TransactionQuantity)) AS TransactionQuantity FROM tblStockTransactionM INNER JOIN tblStockTransactionD ON tblStockTransactionM.StockTransactionMAutoID=tblStockTransactionD.StockTransactionMAutoID WHERE tblStockTransactionM.IsDeleted=0 AND tblStockTransactionD.IsDeleted=0 AND TransactionDateTime BETWEEN'" & Format(FromDate, "dd MMM yyyy") & "' AND '" & Format(ToDate, "dd MMM yyyy") & " 23:59' varLocationCondition varItemCondition GROUP BY DestinationAutoID,ItemMAutoID,SubItemID"
+            sMySQL = "SELECT DestinationAutoID,ItemMAutoID,SubItemID,IIF(ISNULL(SUM(TransactionQuantity)),0,SUM(TransactionQuantity)) AS TransactionQuantity FROM tblStockTransactionM INNER JOIN tblStockTransactionD ON tblStockTransactionM.StockTransactionMAutoID=tblStockTransactionD.StockTransactionMAutoID WHERE tblStockTransactionM.IsDeleted=0 AND tblStockTransactionD.IsDeleted=0 AND TransactionDateTime BETWEEN'" & Format(FromDate, "dd MMM yyyy") & "' AND '" & Format(ToDate, "dd MMM yyyy") & " 23:59:59' varLocationCondition varItemCondition GROUP BY DestinationAutoID,ItemMAutoID,SubItemID"
 
             sMySQL = sMySQL.Replace("varItemCondition", ItemCondition)
             If LocationAutoID = Nothing Then

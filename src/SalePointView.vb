@@ -328,6 +328,7 @@ Public Class SalePointView
             RefreshRoomServiceSalePoints()
         Catch Ex As Exception
             ShowError(Err)
+            Return False
         End Try
         Return True
     End Function
@@ -387,7 +388,7 @@ Public Class SalePointView
 
     Public ReadOnly Property IsSalePointRunningOnOtherCounter(ByVal SessionAutoID As String) As Boolean
         Get
-            Dim RowCount As Short = DB.GetRowCount("tblSession", "SessionAutoID='" & SqlText(SessionAutoID) & "' AND MachineID<>'' AND MachineID IS NOT NULL AND MachineID<>'" & SqlText(_MachineID) & "'")
+            Dim RowCount As Short = DB.GetRowCount("tblSession", "SessionAutoID='" & SqlText(SessionAutoID) & "' AND MachineID<>'' AND MachineID<>'0' AND MachineID IS NOT NULL AND MachineID<>'" & SqlText(_MachineID) & "'")
             If RowCount > 0 Then Return True
             Return False
         End Get
@@ -537,6 +538,7 @@ Public Class SalePointView
 
         Catch Ex As Exception
             ShowError(Err)
+            Return Nothing
         End Try
         Return NewSessionAutid
     End Function
@@ -561,6 +563,7 @@ Public Class SalePointView
 
         Catch Ex As Exception
             ShowError(Err)
+            Return False
         End Try
         Return True
     End Function

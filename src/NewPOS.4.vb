@@ -19,22 +19,27 @@ Partial Public Class NewPOS
     ''' </summary>
     Private Sub PrintPendingKOTS()
         bPrintingPendingKOTs = True
-        ' Single quotes in the machine ID are doubled so the value stays inside the SQL literal.
-        Dim sql As String = "SELECT * FROM tblPendingOrderTickets WHERE IsDeleted=0 AND IsPrinted=0 AND MachineID='" & Replace(_MachineID, "'", "''") & "'"
-        Dim dt As DataTable = DB.ExecuteQuery(sql)
-        Dim sqlOut As New StringBuilder
-        For Each dr As DataRow In dt.Rows
-            _Invoice30.PrintOrderTicket(dr("SessionAutoID"), dr("OrderTicketNumber"), 1, Nothing)
-            ' Each UPDATE starts with ";" so the appended pieces form separate statements run in
-            ' one batch after all tickets have printed.
-            sql = ";UPDATE tblPendingOrderTickets SET IsPrinted=1 WHERE PendingOrderTicketAutoID='" & Replace(dr("PendingOrderTicketAutoID").ToString, "'", "''") & "'"
-            sqlOut.Append(sql)
-        Next
-        sql = sqlOut.ToString
-        ' With no pending rows the builder is empty, and VB treats an empty string as equal to
-        ' Nothing, so no statement is sent.
-        If sql <> Nothing Then DB.Execute(sql)
-        bPrintingPendingKOTs = False
+        Try
+            ' Single quotes in the machine ID are doubled so the value stays inside the SQL literal.
+            Dim sql As String = "SELECT * FROM tblPendingOrderTickets WHERE IsDeleted=0 AND IsPrinted=0 AND MachineID='" & Replace(_MachineID, "'", "''") & "'"
+            Dim dt As DataTable = DB.ExecuteQuery(sql)
+            Dim sqlOut As New StringBuilder
+            For Each dr As DataRow In dt.Rows
+                _Invoice30.PrintOrderTicket(dr("SessionAutoID"), dr("OrderTicketNumber"), 1, Nothing)
+                ' Each UPDATE starts with ";" so the appended pieces form separate statements run in
+                ' one batch after all tickets have printed.
+                sql = ";UPDATE tblPendingOrderTickets SET IsPrinted=1 WHERE PendingOrderTicketAutoID='" & Replace(dr("PendingOrderTicketAutoID").ToString, "'", "''") & "'"
+                sqlOut.Append(sql)
+            Next
+            sql = sqlOut.ToString
+            ' With no pending rows the builder is empty, and VB treats an empty string as equal to
+            ' Nothing, so no statement is sent.
+            If sql <> Nothing Then DB.Execute(sql)
+        Catch ex As Exception
+            ShowError(Err())
+        Finally
+            bPrintingPendingKOTs = False
+        End Try
     End Sub
     Private Sub PaymentSettelment(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblPay.Click
         Try

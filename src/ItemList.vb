@@ -277,7 +277,7 @@ Public Class ItemList
     ''' <summary>
     ''' Wraps the characters that LIKE treats specially in brackets so they match literally
     ''' </summary>
-    Private Function EscapeLikeText(ByVal text As String) As String
+    Friend Shared Function EscapeLikeText(ByVal text As String) As String
         Dim sb As New System.Text.StringBuilder()
         For Each ch As Char In text
             If ch = "["c OrElse ch = "]"c OrElse ch = "*"c OrElse ch = "%"c Then

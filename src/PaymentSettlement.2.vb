@@ -120,7 +120,7 @@ Partial Public Class PaymentSettlement
 
             Dim drArray() As DataRow
 
-            drArray = objBuffer.GetMembers.Select("ContactTitle LIKE '*" & Me.txtSearchCustomer.Text.Trim.Replace("'", "''") & "*' OR MembershipNumber LIKE '*" & Me.txtSearchCustomer.Text.Trim.Replace("'", "''") & "*'")
+            drArray = objBuffer.GetMembers.Select("ContactTitle LIKE '*" & ItemList.EscapeLikeText(Me.txtSearchCustomer.Text.Trim).Replace("'", "''") & "*' OR MembershipNumber LIKE '*" & ItemList.EscapeLikeText(Me.txtSearchCustomer.Text.Trim).Replace("'", "''") & "*'")
             If drArray.Length = 1 Then
                 lblCustomerName.Tag = drArray(0)("ContactManagerAutoID").ToString
                 lblCustomerName.Text = drArray(0)("ContactTitle").ToString

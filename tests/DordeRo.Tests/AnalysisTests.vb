@@ -239,6 +239,9 @@ Public Class AnalysisTests
             frm.Show()
             Assert.Contains("No results were found", Messages(Sub() Invoke(frm, "ExportToCSV", Nothing, Nothing)))
         End Using
+        Dim SubGroups As DataTable = Nothing
+        Assert.Equal("", Messages(Sub() SubGroups = New Analysis20(March("01 Jan 2025", "31 Jan 2025")).GenerateSubGroupCollectionReport(False, False)))
+        Assert.Equal(0, SubGroups.Rows.Count)
     End Sub
 
     <Fact>

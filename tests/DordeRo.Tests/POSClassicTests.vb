@@ -57,6 +57,12 @@ Public Class POSClassicTests
 
                 Invoke(frm, "OrderTicket", Nothing, Nothing)
                 Assert.Equal("0", Scalar("SELECT COUNT(*) FROM tblInvoice30 WHERE OTStatusID<>1 OR OTNumber=0"))
+
+                ' A half portion prints on the next ticket without an error.
+                Invoke(frm, "LoadItems", "101")
+                CType(Member(frm, "txtItemQuantity"), TextBox).Text = "0.5"
+                Invoke(frm, "AddItemToInvoiceManually", New Object() {Nothing})
+                Assert.DoesNotContain("ItemQuantity", Messages(Sub() Invoke(frm, "OrderTicket", Nothing, Nothing)))
             End Using
         Finally
             DB.Run("UPDATE tblItemM SET AllowPriceEditing=0 WHERE ItemMAutoID='IM-2'")

@@ -124,8 +124,11 @@ Public Class SettlementTests
             Invoke(frm, "SettleVoid", frm, EventArgs.Empty)
             Assert.Equal(0, CInt(Settlement(GroupAutoID)("SettlementTypeID")))
             CType(Member(frm, "txtNarration"), TextBox).Text = "Wrong table"
+            ' An amount left in the credit box posts no voucher with the void.
+            CType(Member(frm, "txtCreditOnly"), TextBox).Text = "100"
             Invoke(frm, "SettleVoid", frm, EventArgs.Empty)
             Assert.Equal(99, CInt(Settlement(GroupAutoID)("SettlementTypeID")))
+            Assert.Equal(0L, CLng(DB.Scalar("SELECT COUNT(*) FROM AL_Voucher WHERE ControlReferenceID=@p0", Settlement(GroupAutoID)("SettlementAutoID"))))
             Assert.Equal("Wrong table", Settlement(GroupAutoID)("Narration").ToString)
             Assert.Equal(99, CInt(DB.Scalar("SELECT InvoiceTypeID FROM tblInvoice30 WHERE GroupAutoID=@p0", GroupAutoID)))
             ChooseRow(frm, "T-401")

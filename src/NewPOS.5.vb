@@ -470,8 +470,8 @@ Partial Public Class NewPOS
     End Sub
 
     ''' <summary>
-    ''' Bills the current table through Invoice30 (the billing issue's path; the pre-bill review
-    ''' InvoiceSummary unless quick print): cash drawer unless environment setting 6 is on, delivery
+    ''' Bills the current table through Invoice30 (through the pre-bill review InvoiceSummary unless
+    ''' quick print): cash drawer unless environment setting 6 is on, delivery
     ''' details for a home delivery section, the permit where the items need one, pending tickets first.
     ''' </summary>
     Private Sub PrintInvoice(ByVal sender As Object, ByVal e As EventArgs) Handles lblPrint.Click
@@ -551,8 +551,7 @@ Partial Public Class NewPOS
 
     ''' <summary>
     ''' F12: the totalling slip of the last billed table (the session the "Last Invoice" label
-    ''' keeps). The cashier's today's report, the other DailyReport choice, comes from the analysis
-    ''' engine, which is not in the build yet (issues 9 and 10).
+    ''' keeps).
     ''' </summary>
     Private Sub OneDayReport()
         Try

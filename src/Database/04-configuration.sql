@@ -1,4 +1,4 @@
--- The configuration screens (issue 3): the framework's list of access rights, which UserManagement
+-- The configuration screens: the framework's list of access rights, which UserManagement
 -- shows beside each right number. The numbers and names are the project's AppEnums.AccessRights.
 
 USE `DordeRo`;

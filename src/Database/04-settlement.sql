@@ -1,4 +1,4 @@
--- Payment settlement (issue 8): the accounts library stand-in's own voucher table.
+-- Payment settlement: the accounts library stand-in's own voucher table.
 -- stubs/AccountsLib posts a credit settlement here (ControlReferenceID = tblSettlement30.SettlementAutoID)
 -- and deletes it again when the bill is unsettled.
 USE `DordeRo`;

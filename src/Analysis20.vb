@@ -169,7 +169,7 @@ Partial Public Class Analysis20
             For Each Row In DT.Rows
                 For Each ITemColumn In MyTable.Columns
                     If Row("GroupID").ToString = ITemColumn.ColumnName.ToString Then
-                        TempDataRow(CStr(Row("GroupID").ToString)) = Row("SaleAmount")
+                        TempDataRow(Row("GroupID").ToString) = Row("SaleAmount")
                     End If
                 Next
                 TotalSaleValue = TotalSaleValue + Val(Row("SaleAmount"))

@@ -992,7 +992,7 @@ Public Class AnalysisDashboard
                 If _PaymentDataRow.Length > 0 Then
                     dr("Invoice Group") = objBuffer.GetCaption(objBuffer.GetInvoiceGroups, "InvoiceGroupID", _PaymentDataRow(0)("InvoiceGroupID"), "InvoiceGroupTitle")
                     dr("Invoice Count") = Val(_PaymentDataRow(0)("InvoiceCount"))
-                    dr("Invoice Number") = CStr(_PaymentDataRow(0)("InvoiceNumber").ToString)
+                    dr("Invoice Number") = _PaymentDataRow(0)("InvoiceNumber").ToString
                     dr("Cash") = _PaymentDataRow(0)("CashAmount")
                     dr("Credit Card") = _PaymentDataRow(0)("CreditCard")
                     dr("Credit Only") = _PaymentDataRow(0)("CreditOnly")

@@ -522,7 +522,7 @@ Public Class GlobalSettings
             If _SettingGAutoID = Nothing Then
 
                 blnInsert = True
-                _SettingGAutoID = CStr(Guid.NewGuid.ToString)
+                _SettingGAutoID = Guid.NewGuid.ToString
 
                 strSQL = "INSERT INTO [tblSettingsG]" & _
                 "(SettingGAutoID,OutletID,OutletTitle,OutletAddress,FooterNote,LicenseInfo,DwellInnDatabase," & _

@@ -196,7 +196,7 @@ CREATE TABLE tblFloorLayout (
 ) ENGINE=InnoDB;
 
 -- Sale points per terminal; created by SalePointView from tblSection on first start.
--- No IsDeleted here: NewPOS.4.vb:77 joins it to tblSettingsL with an unqualified IsDeleted.
+-- No IsDeleted here: NewPOS.Menu.vb joins it to tblSettingsL with an unqualified IsDeleted.
 CREATE TABLE tblSession (
     SessionAutoID VARCHAR(50) NOT NULL PRIMARY KEY,
     MachineID VARCHAR(50) NULL,

@@ -5,7 +5,7 @@ Imports DordeRo.AppEnums
 
 ''' <summary>
 ''' The start of the touch POS and the handlers its other parts call but do not hold: the tiles are
-''' built and the three views created on Load, on the model of frmPOSClassic.2.vb; the invoice
+''' built and the three views created on Load, on the model of frmPOSClassic.Start.vb; the invoice
 ''' editing follows frmEditInvoice.vb and the ticket, refresh and billing code frmPOSClassicNew.vb.
 ''' </summary>
 Partial Public Class NewPOS

@@ -119,8 +119,9 @@ Partial Public Class PaymentSettlement
             End If
 
             Dim drArray() As DataRow
+            Dim SearchText As String = ItemList.EscapeLikeText(Me.txtSearchCustomer.Text.Trim).Replace("'", "''")
 
-            drArray = objBuffer.GetMembers.Select("ContactTitle LIKE '*" & ItemList.EscapeLikeText(Me.txtSearchCustomer.Text.Trim).Replace("'", "''") & "*' OR MembershipNumber LIKE '*" & ItemList.EscapeLikeText(Me.txtSearchCustomer.Text.Trim).Replace("'", "''") & "*'")
+            drArray = objBuffer.GetMembers.Select("ContactTitle LIKE '*" & SearchText & "*' OR MembershipNumber LIKE '*" & SearchText & "*'")
             If drArray.Length = 1 Then
                 lblCustomerName.Tag = drArray(0)("ContactManagerAutoID").ToString
                 lblCustomerName.Text = drArray(0)("ContactTitle").ToString

@@ -42,7 +42,7 @@ Public Class Items20
     Private _ShowCategories As Boolean = False
     Public WriteOnly Property ShowCategory() As Boolean
         Set(ByVal value As Boolean)
-            _ShowCategories = False
+            _ShowCategories = value
         End Set
     End Property
     ''' <summary>
@@ -577,8 +577,8 @@ Public Class Items20
             Dim Rows() As DataRow
 
             ' The next database check is pushed to midnight of the following day. A matching
-            ' window moves it to that window's end instead. An early return below keeps this
-            ' midnight value.
+            ' window moves it to that window's end instead, and a window that starts later today
+            ' to that start. An early return below keeps this midnight value.
             sNextPriceListChangeDateTime = Format(MyDateTime.AddDays(1), "dd MMM yyyy")
             Dim TempPriceList As DataTable = PriceList.Clone
             Dim defRow() As DataRow = PriceList.Select("PriceListTitleID=" & DefaultPriceListID & "")
@@ -635,6 +635,8 @@ Public Class Items20
                 sNextPriceListChangeDateTime = Rows(0)("EndTime")
                 Return Rows(0)("PriceListTitleID")
             End If
+            Rows = PriceScheduleTable.Select("StartTime>'" & MyDateTime & "'", "StartTime")
+            If Rows.Length > 0 Then sNextPriceListChangeDateTime = Rows(0)("StartTime")
             Return DefaultPriceListID
         Catch ex As Exception
             ShowError(Err)

@@ -14,7 +14,7 @@ Public Class POS2Items20
     Private iMyClassMode As MyClassMode = MyClassMode.ACTION_MODE
     Public WriteOnly Property ShowCategory() As Boolean
         Set(ByVal value As Boolean)
-            _ShowCategories = False
+            _ShowCategories = value
         End Set
     End Property
     Public Enum MyClassMode
@@ -250,6 +250,7 @@ Public Class POS2Items20
                 NewRow("ItemDAutoID") = ItemDAutoID
                 NewRow("PageNumber") = _ItemPageStatus.PageNumber
                 NewRow("Position") = iPosition
+                _FavourItems.Rows.Add(NewRow)
             Else
                 mDataRow(0)("FullItemName") = FullItemName
                 mDataRow(0)("ItemDAutoID") = ItemDAutoID
@@ -679,6 +680,9 @@ Public Class POS2Items20
                 sNextPriceListChangeDateTime = mFilteredDR(0)("EndTime")
                 Return mFilteredDR(0)("PriceListTitleID")
             Else
+                ' A window that starts later today brings the next check forward to its start.
+                mFilteredDR = mDT3.Select("StartTime>'" & MyDateTime & "'", "StartTime")
+                If mFilteredDR.Length > 0 Then sNextPriceListChangeDateTime = mFilteredDR(0)("StartTime")
                 Return DefaultPriceListID
             End If
 

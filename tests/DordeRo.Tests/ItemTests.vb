@@ -111,6 +111,16 @@ Public Class ItemTests
         objItems.GetItemPage(Items20.ItemPageLevels.FAVOURITE_ITEM, "", 1)
         Assert.Equal("ID-6", Page.Rows(2)("ItemReferenceID").ToString)
         Assert.Equal("Masala Chai", Page.Rows(2)("ItemTitle").ToString)
+        ' The classic catalogue keeps a favourite put again on the slot it holds.
+        Dim Classic As New POS2Items20(10, 7, False)
+        Classic.SetPriceList = 1
+        Classic.ChangeClassMode()
+        Classic.UpdateFavouriteItem("Masala Chai", "ID-6", 3)
+        objItems = New Items20(10, 7, False)
+        AddHandler objItems.ShowFavouritePage, Sub(t As DataTable) Page = t.Copy
+        objItems.SetPriceList = 1
+        objItems.GetItemPage(Items20.ItemPageLevels.FAVOURITE_ITEM, "", 1)
+        Assert.Equal("ID-6", Page.Rows(2)("ItemReferenceID").ToString)
     End Sub
 
     <Fact>
@@ -118,7 +128,10 @@ Public Class ItemTests
         TestDatabase.SignInAsAdministrator()
         Dim List2 As Integer = SecondPriceList()
         Assert.Equal(List2, New POS2Items20(10, 7, False).GetCurrentPriceList(1, Today.AddDays(1).AddHours(18)))
-        Assert.Equal(1, New POS2Items20(10, 7, False).GetCurrentPriceList(1, Today.AddDays(1).AddHours(12)))
+        Dim Catalogue As New POS2Items20(10, 7, False)
+        Assert.Equal(1, Catalogue.GetCurrentPriceList(1, Today.AddDays(1).AddHours(12)))
+        ' Asked again once the happy hour has begun, the same catalogue takes its list.
+        Assert.Equal(List2, Catalogue.GetCurrentPriceList(1, Today.AddDays(1).AddHours(18)))
     End Sub
 
 End Class

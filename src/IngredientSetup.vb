@@ -170,9 +170,9 @@ Public Class IngredientSetup
                     ",'" & _ItemDAutoID & "'" & _
                     "," & _SubItemID & _
                     ",'" & _ReferenceID & "'" & _
-                    "," & _IngredientQuantity & _
+                    "," & _IngredientQuantity.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
                     "," & _UOMID & _
-                    "," & _UnitPrice & _
+                    "," & _UnitPrice.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
                     ",'" & _AuthenticationSignature & "'" & _
                     ",'" & _IsDeleted & "'" & _
                     ")"
@@ -183,9 +183,9 @@ Public Class IngredientSetup
                     ",ItemDAutoID='" & _ItemDAutoID & "'" & _
                     ",SubItemID=" & _SubItemID & _
                     ",ReferenceID='" & _ReferenceID & "'" & _
-                    ",IngredientQuantity=" & _IngredientQuantity & _
+                    ",IngredientQuantity=" & _IngredientQuantity.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
                     ",UOMID=" & _UOMID & _
-                    ",UnitPrice=" & _UnitPrice & _
+                    ",UnitPrice=" & _UnitPrice.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
                     ",AuthenticationSignature='" & _AuthenticationSignature & "'" & _
                     ",IsDeleted='" & _IsDeleted & "'" & _
                     " WHERE IngredientSetupAutoID = '" & _IngredientSetupAutoID & "'"

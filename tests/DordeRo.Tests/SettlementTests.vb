@@ -162,6 +162,21 @@ Public Class SettlementTests
         Assert.StartsWith("""Invoice Number""", MyLog(0))
         Assert.StartsWith("""T-502"",", MyLog(MyLog.Length - 1))
         Assert.Equal(2.0, CDbl(DB.Scalar("SELECT ItemQuantity FROM tblInvoice30 WHERE GroupAutoID=@p0", SettledGroup)))
+
+        ' Where the decimal separator is a comma, the line's fractional VAT is saved all the same.
+        Dim CommaGroup As String = AddBill("T-503")
+        Dim MyCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Using frm As New frmEditInvoice(CommaGroup)
+                frm.Show()
+                Invoke(frm, "QuantityChange", Member(frm, "lblIncreaseQuantity"), EventArgs.Empty)
+                Invoke(frm, "SaveInvoice", frm, EventArgs.Empty)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = MyCulture
+        End Try
+        Assert.Equal(37.5, CDbl(DB.Scalar("SELECT VATAmount FROM tblInvoice30 WHERE GroupAutoID=@p0", CommaGroup)))
     End Sub
 
 End Class

@@ -966,6 +966,13 @@ Public Class Invoice30
 
             Dim d As DataTable, dr, drx As DataRow, irD As InvoiceRowD, st1 As Settlement30
             d = GetDistinctInvoiceGroups()
+            ' Every group's number is asked for before any group is billed, so a group that gets
+            ' no number leaves the whole table unbilled, as a first group does.
+            If InvoiceTypeID = AppEnums.InvoiceTypeID.COMPLEMENTRY Or InvoiceTypeID = AppEnums.InvoiceTypeID.STANDARD Then
+                For Each dr In d.Rows
+                    If _InvoiceNumberPolicy.GetInvoiceNumber(dr("InvoiceGroupID"), SalePoint.SectionAutoID, dInvoiceDateTime) = "0" Then Return 0
+                Next
+            End If
 
             For Each dr In d.Rows
                 Dim ds() As DataRow = _Invoice30.Select("GroupAutoID='" & dr("GroupAutoID") & "'")

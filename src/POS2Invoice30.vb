@@ -1177,6 +1177,13 @@ Public Class POS2Invoice30
             'Get distinct groups from invoice
             Dim DistinctGroups As DataTable = Me.GetDistinctInvoiceGroups
             Dim GroupDataRows() As DataRow
+            ' Every group's number is asked for before any group is billed, so a group that gets
+            ' no number leaves the whole table unbilled, as a first group does.
+            If InvoiceTypeID = AppEnums.InvoiceTypeID.STANDARD Or InvoiceTypeID = AppEnums.InvoiceTypeID.COMPLEMENTRY Then
+                For Each _drow As DataRow In DistinctGroups.Rows
+                    If _InvoiceNumberPolicy.GetInvoiceNumber(_drow.Item("InvoiceGroupID"), SalePoint.SectionAutoID, CheckInDatetime) = "0" Then Return 0
+                Next
+            End If
 
             'Loop thru distinct groups
             For Each _drow As DataRow In DistinctGroups.Rows
@@ -1187,9 +1194,8 @@ Public Class POS2Invoice30
                         ' Standard and complimentary bills take a number from the policy for the
                         ' group, section and check-in date. Non-chargeable and void bills use "0".
                         MyInvoiceNumber = _InvoiceNumberPolicy.GetInvoiceNumber(_drow.Item("InvoiceGroupID"), SalePoint.SectionAutoID, CheckInDatetime)
-                        ' When numbering fails, groups earlier in this loop are already written
-                        ' and settled. FreeSession is not raised, and 0 is returned instead of
-                        ' their total.
+                        ' Every group got a number above, so this fails only if numbering fails
+                        ' in between. FreeSession is not raised, and 0 is returned.
                         If MyInvoiceNumber = "0" Then Return 0
                     Case AppEnums.InvoiceTypeID.NON_CHARGEABLE, AppEnums.InvoiceTypeID.VOID
                         MyInvoiceNumber = "0"

@@ -17,10 +17,10 @@ Public Class BillingTests
     End Sub
 
     ''' <summary>Signs in, applies the setting changes and builds the engine as the POS does.</summary>
-    Private Sub StartPOS(Optional ByVal RoundTypeID As Integer = 2, Optional ByVal RoundingDigits As Integer = 0, Optional ByVal VATOnDiscountedAmount As Integer = -1)
+    Private Sub StartPOS(Optional ByVal RoundTypeID As Integer = 2, Optional ByVal RoundingDigits As Integer = 0, Optional ByVal VATOnDiscountedAmount As Integer = -1, Optional ByVal Strategy As AppEnums.InvoiceStrategies = AppEnums.InvoiceStrategies.SECTIONWISE)
         TestDatabase.SignInAsAdministrator()
         With DefaultModule.objSetting.GlobalSetting
-            .InvoiceNumberStrategyID = AppEnums.InvoiceStrategies.SECTIONWISE
+            .InvoiceNumberStrategyID = Strategy
             .NetAmountRoundTypeID = RoundTypeID : .NetAmountRoundingDigits = RoundingDigits : .VATOnDiscountedAmount = VATOnDiscountedAmount
             .OutletTitle = "Test Outlet" : .OutletAddress = "1 Main Road" : .FooterNote = "Thank you" : .LicenseInfo = "VAT 123"
             _Invoice30 = New Invoice30(DefaultModule.objSetting.LocalSetting.DefaultItemQuantity, .VATOnDiscountedAmount, .ServiceTaxOnDiscountedAmount, .ServiceChargeOnDiscountedAmount, Invoice30.SortItemViewBy.INSERTION_DATE_TIME, .TaxAmountRoundingDigits, .NetAmountRoundingDigits, .NetAmountRoundTypeID, .InvoiceNumberStrategyID)
@@ -74,6 +74,22 @@ Public Class BillingTests
         Dim T2 As SalePoint = OrderAt("T2", "ID-5")
         Bill(T2, True)
         Assert.Equal("R" & (Val(NextNumber.Substring(1)) + 1).ToString("0000"), Settlement(T2.SessionAutoID)("InvoiceNumber"))
+    End Sub
+
+    <Fact>
+    Public Sub ATableWithAGroupThatGetsNoNumberIsNotBilledInPart()
+        StartPOS(Strategy:=AppEnums.InvoiceStrategies.GROUPWISE)
+        ' Invoice group 2 has no series of its own.
+        DB.Run("UPDATE tblItemD SET InvoiceGroupID=2 WHERE ItemDAutoID='ID-5'")
+        Dim T2 As SalePoint = Nothing
+        Try
+            T2 = OrderAt("T2", "ID-1", "ID-5")
+            Assert.Equal(0.0, Bill(T2, True))
+            Assert.Equal(0, CInt(DB.Scalar("SELECT COUNT(*) FROM tblSettlement30 WHERE SessionAutoID=@p0", T2.SessionAutoID)))
+        Finally
+            DB.Run("UPDATE tblItemD SET InvoiceGroupID=1 WHERE ItemDAutoID='ID-5'")
+            If T2 IsNot Nothing Then DB.Run("DELETE FROM tblInvoice30 WHERE SessionAutoID=@p0", T2.SessionAutoID) : _SalePointView.FreeSalePoint(T2.SessionAutoID)
+        End Try
     End Sub
 
     <Fact>
